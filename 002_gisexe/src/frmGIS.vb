@@ -1,0 +1,195 @@
+Imports System.IO
+Public Class frmGIS
+
+    Private StrEstr() As String
+
+    Private Sub frmGIS_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim s As String = ""
+        If My.Application.CommandLineArgs.Count > 0 Then
+            ' Only the last command-line argument is read. It is trimmed and lower-cased, so the
+            ' paths and product name in it reach the rest of the program in lower case.
+            s = My.Application.CommandLineArgs(My.Application.CommandLineArgs.Count - 1).Trim.ToLower
+            Dim NEst As Int16
+            ' Fields are split on "~": 0 is the function code, 1 is the file path, 2 is the
+            ' product name and 3 is the language id. For example, "1~c:\a.tif~thopos~1" gives 4
+            ' fields.
+            NEst = estrai("~", s)
+            ' The product name must be set before SelectLanguage, because it picks the language
+            ' folder and replaces %appname% in messages.
+            NomeProdotto = StrEstr(2)
+            ' Val returns 0 for non-numeric text, so an unreadable language id loads Italian.
+            SelectLanguage(Val(StrEstr(3)))
+            ' This runs after the messages are loaded. A missing message id leaves the control
+            ' text empty.
+            ApplicaMessaggi()
+            If NEst > 1 Then 'c'è il parametro di funzione
+                ' An unknown function code does nothing and the program closes.
+                Select Case StrEstr(0)
+                    'ogni case in una funzione
+                    Case "1"    'Importazione raster (raster in GIS) (1~%1~%DA CONVERTIRE%~%IN APPOGGIO~%NOMEDEFAULT~1~STONDECPHASE~NomeProdotto~Language)
+                        ' When the import fails, the target file is removed, so no file is left at
+                        ' that path.
+                        If ImportaRasterGIS(StrEstr(1)) = False Then
+                            If System.IO.File.Exists(StrEstr(1)) = True Then
+                                System.IO.File.Delete(StrEstr(1))
+                            End If
+                        End If
+
+                    Case "2"    'Importazione File DBF SHAPE di UP (shp in GIS) (2~%2~%SHP~%IN APPOGGIO~%NOMEDEFAULT~1~STONDECPHASE~Thopos~0~45002152.9518947~1002114.9779362~45034698.5083271~998969.098342663)
+                        If ImportaFileShape(StrEstr(1)) = False Then
+                            If System.IO.File.Exists(StrEstr(1)) = True Then
+                                System.IO.File.Delete(StrEstr(1))
+                            End If
+                        End If
+
+                    Case "3"    'Esportazione raster (GRID da GIS)
+                        ' Here field 2 is used both as the product name and as the export target.
+                        EsportaRasterGIS(StrEstr(1), StrEstr(2))
+
+                End Select
+                Me.Close()
+                End
+            Else
+                MessageBox.Show("Parametri di comando non validi." & vbCrLf & s, "Attenzione", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Me.Close()
+                End
+            End If
+        Else
+            MessageBox.Show("Parametri di comando non validi. (Riga di comando nulla).", "Attenzione", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Me.Close()
+            End
+        End If
+    End Sub
+
+    Private Sub BtnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnClose.Click
+        Me.Close()
+        End
+    End Sub
+
+    ''' <summary>
+    ''' Returns the number of fields. Split always returns at least one element, so an empty string
+    ''' gives 1.
+    ''' </summary>
+    Private Function estrai(ByVal cr As String, ByVal StriTot As String) As Int16
+        Dim Str1(0) As String
+        Str1(0) = cr
+        StrEstr = StriTot.Split(Str1, StringSplitOptions.None)
+        Try
+            estrai = StrEstr.GetUpperBound(0) + 1
+        Catch
+            estrai = 0
+        End Try
+    End Function
+
+    Private Function ImportaRasterGIS(ByVal FileRas As String) As Boolean
+        Dim Sfonda As New LoadGIS()
+
+        ' The old file is removed first, so a failed import cannot leave stale content at that
+        ' path.
+        If System.IO.File.Exists(FileRas) = True Then
+            System.IO.File.Delete(FileRas)
+        End If
+        If Sfonda.ImportaRaster(FileRas) = True Then
+            Sfonda = Nothing
+            ImportaRasterGIS = True
+        Else
+            Sfonda = Nothing
+            ImportaRasterGIS = False
+        End If
+
+    End Function
+    Private Sub EsportaRasterGIS(ByVal FileRas As String, ByVal FileEsp As String)
+        Dim Sfonda As New LoadGIS()
+
+        'esportazione raster buffer (vano ingrandito)
+        If System.IO.File.Exists(FileEsp) = True Then
+            System.IO.File.Delete(FileEsp)
+        End If
+        Sfonda.EsportaRasterGIS(FileRas, FileEsp)
+    End Sub
+    ''' <summary>
+    ''' The field file layout is: the upper bound of NomeCampo, then names 1 to n; IdxCampo and
+    ''' Nprimitive; then, for each array in turn, its upper bound and every element. The reader must
+    ''' follow the same order and types.
+    ''' </summary>
+    Private Function ImportaFileShape(ByVal FileEnt As String) As Boolean
+        Dim Sfonda As New LoadGIS()
+        Dim IdxCampo As Integer, Nprimitive As Integer, i As Integer
+        Dim LarghezzaCampo(0) As Int16
+        Dim NumCaratteri(0) As Int32
+        Dim EstMinX(0) As Double
+        Dim EstMinY(0) As Double
+        Dim EstMaxX(0) As Double
+        Dim TipoCampo(0) As Int32
+        Dim NomeCampo(0) As String
+        If Sfonda.ImportaShape(IdxCampo, Nprimitive, LarghezzaCampo, NumCaratteri, EstMinX, EstMinY, EstMaxX, TipoCampo, NomeCampo) = True Then
+            ' The file is replaced only after the import succeeds.
+            If System.IO.File.Exists(FileEnt) Then
+                System.IO.File.Delete(FileEnt)
+            End If
+            Using bw = New BinaryWriter(File.Open(FileEnt, FileMode.Create))
+                Dim lung As Integer
+                ' Index 0 is not written. An upper bound of 3 writes 3 and then names 1 to 3.
+                lung = NomeCampo.GetUpperBound(0) '1 based array
+                bw.Write(lung)
+                For i = 1 To lung
+                    bw.Write(NomeCampo(i))
+                Next
+                bw.Write(IdxCampo)
+                bw.Write(Nprimitive)
+                ' The upper bound is written, not the count. A bound of 2 is followed by 3 Int16
+                ' values.
+                lung = LarghezzaCampo.GetUpperBound(0) '0 based array
+                bw.Write(lung)
+                For i = 0 To lung
+                    bw.Write(LarghezzaCampo(i))
+                Next
+                lung = NumCaratteri.GetUpperBound(0) '0 based array
+                bw.Write(lung)
+                For i = 0 To lung
+                    bw.Write(NumCaratteri(i))
+                Next
+                lung = TipoCampo.GetUpperBound(0) '0 based array
+                bw.Write(lung)
+                For i = 0 To lung
+                    bw.Write(TipoCampo(i))
+                Next
+                lung = EstMinX.GetUpperBound(0) '0 based array
+                bw.Write(lung)
+                For i = 0 To lung
+                    bw.Write(EstMinX(i))
+                Next
+                lung = EstMinY.GetUpperBound(0) '0 based array
+                bw.Write(lung)
+                For i = 0 To lung
+                    bw.Write(EstMinY(i))
+                Next
+                lung = EstMaxX.GetUpperBound(0) '0 based array
+                bw.Write(lung)
+                For i = 0 To lung
+                    bw.Write(EstMaxX(i))
+                Next
+            End Using
+            EstMinX = Nothing
+            EstMinY = Nothing
+            EstMaxX = Nothing
+            NumCaratteri = Nothing
+            LarghezzaCampo = Nothing
+            TipoCampo = Nothing
+            NomeCampo = Nothing
+            Sfonda = Nothing
+            ImportaFileShape = True
+        Else
+            Sfonda = Nothing
+            ImportaFileShape = False
+        End If
+
+    End Function
+
+    Private Sub ApplicaMessaggi()
+        Label1.Text = MsgLoader.GetMsg(15751)  'Chiudere manualmente il 
+        'programma
+        BtnClose.Text = MsgLoader.GetMsg(15752)  'Chiudi
+        Me.Text = MsgLoader.GetMsg(15753)  'Cube Link (applicazione esterna)
+    End Sub
+End Class

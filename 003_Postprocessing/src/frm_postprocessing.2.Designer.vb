@@ -1,0 +1,67 @@
+Partial Class frm_postprocessing
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnAnnulla As System.Windows.Forms.Button
+    Friend WithEvents btnAvanti As System.Windows.Forms.Button
+
+    Friend WithEvents TabProcessing As System.Windows.Forms.TabControl
+    Friend WithEvents TabPageProcessing As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageParametri As System.Windows.Forms.TabPage
+    Public WithEvents DataGridViewPunti As System.Windows.Forms.DataGridView
+    Friend WithEvents TabPageDatiGrezzi As System.Windows.Forms.TabPage
+    Friend WithEvents lbl_filegrezzi As System.Windows.Forms.Label
+    Friend WithEvents txt_filedatigrezzi As System.Windows.Forms.TextBox
+    Friend WithEvents btnSelFileDatiGrezzi As System.Windows.Forms.Button
+    Friend WithEvents lbl_datigrezzi As System.Windows.Forms.Label
+    Public WithEvents DataGridViewLog As System.Windows.Forms.DataGridView
+    Friend WithEvents btnselfilerinexbase As System.Windows.Forms.Button
+    Friend WithEvents txt_filerinexbase As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_base As System.Windows.Forms.Label
+    Public WithEvents DataGridViewRiepilogo As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridViewTextBoxColumn7 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn8 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn10 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn11 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewBase As System.Windows.Forms.DataGridView
+    Friend WithEvents ColumnCheck As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents ColonnaStazione As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ColonnaHstazione As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column6 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Public WithEvents DataGridViewNavigazione As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridViewCheckBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column4 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn5 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn6 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn1 As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column5 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn4 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents btnselfilerinexnavigazione As System.Windows.Forms.Button
+    Friend WithEvents txt_filerinexnavigazione As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_nav As System.Windows.Forms.Label
+    Friend WithEvents DataGridViewCheckBoxColumn3 As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn9 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents TabPageRisultati As System.Windows.Forms.TabPage
+    Public WithEvents DataGridViewRisultati As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridViewTextBoxColumn13 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn14 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn15 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn16 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column12 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column16 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn17 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column7 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column8 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column13 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column14 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column15 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column9 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column10 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column11 As Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents btnInterrompe As Windows.Forms.Button
+End Class

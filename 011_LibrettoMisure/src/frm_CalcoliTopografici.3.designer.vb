@@ -1,0 +1,4 @@
+Partial Class frm_CalcoliTopografici
+    Inherits System.Windows.Forms.Form
+
+End Class

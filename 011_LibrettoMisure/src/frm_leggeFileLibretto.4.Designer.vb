@@ -1,0 +1,56 @@
+Partial Class frm_leggeFileLibretto
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripMenuItem11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuStrip As System.Windows.Forms.MenuStrip
+    Friend WithEvents LibrettoMisureToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StampaLibrettoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents VisualizzaTutteLeMisureToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VisualizzaMisureMediateToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents VisualizzaReprortToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents InserisciLibrettoNelLavoroToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MemorizzaLibrettoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CalcoliToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ParametriDiLavoroToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents EsceToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DataGridViewImageColumn1 As System.Windows.Forms.DataGridViewImageColumn
+    Friend WithEvents txt_nota7 As System.Windows.Forms.TextBox
+    Friend WithEvents txt_nota6 As System.Windows.Forms.TextBox
+    Friend WithEvents txt_nota5 As System.Windows.Forms.TextBox
+    Friend WithEvents txt_nota4 As System.Windows.Forms.TextBox
+    Friend WithEvents txt_nota3 As System.Windows.Forms.TextBox
+    Friend WithEvents txt_nota2 As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Nota1 As System.Windows.Forms.TextBox
+    Friend WithEvents txt_descrizione As System.Windows.Forms.TextBox
+    Friend WithEvents txt_strumento As System.Windows.Forms.TextBox
+    Friend WithEvents txt_operatore As System.Windows.Forms.TextBox
+    Friend WithEvents txt_località As System.Windows.Forms.TextBox
+    Friend WithEvents txt_dataStampa As System.Windows.Forms.TextBox
+    Friend WithEvents txt_NomeLibretto As System.Windows.Forms.TextBox
+    Friend WithEvents PoligonaleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CaricaaPuntiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LeggeDaFileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LeggeDaLavoroPresenteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AnnullaPuntiNotiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DettaglioToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CalcoliVariToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CalcolaReteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Column1 As System.Windows.Forms.DataGridViewImageColumn
+    Friend WithEvents ColonnaStazione As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ColonnaHstazione As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ColonnaNome As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ColonnaHpunto As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ColonnaLetturaOrizzontale As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ColonnaLetturaVerticale As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ColonnaDistanza As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ColonnaInformazione As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CalcolaMedieToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
