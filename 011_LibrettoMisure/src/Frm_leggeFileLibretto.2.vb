@@ -18,11 +18,11 @@ Partial Public Class frm_leggeFileLibretto
 
     End Sub
 
-    Dim LavoroDaCancellare As Byte = 0
+    Public LavoroDaCancellare As Byte = 0
     Dim NumTab As Byte = 1
 
-    Public Info As String = "", CodiceStazione As String = "", CodicePunto As String = "", TempoMisura As String = ""
-    Public StartDetailStation As Integer = 0, StartDetailPoint As Integer = 0
+    Public Info As String = ""
+    Public StartDetailStation As Integer = 0
     Public StartDetailAzimut As Double = 0
     Public StartDetailType As Integer = 0
 

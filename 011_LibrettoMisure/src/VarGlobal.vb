@@ -1,4 +1,4 @@
-Module VarGlobal
+Public Module VarGlobal
 
     '######################################################################################
     '#####################     DechiarazioneVariabiliGlobali      #########################
@@ -34,7 +34,7 @@ Module VarGlobal
     ''' Inverse flattening. 0 makes CalcolaSferaLocale use a sphere of radius AsseMaggiore.
     ''' </summary>
     Public Flat As Double = 297
-    Public AsseMaggiore As Double = 63783388
+    Public AsseMaggiore As Double = 6378388
     Public RaggioSferaLocale As Double
 
     ''' <summary>

@@ -47,7 +47,7 @@ Partial Public Class frm_leggeFileLibretto
         ' "rilievo.gsi"; a name with neither is left unchanged.
         ContaBar = Len(NomeLibretto)
         For ContaSlash = ContaBar To 1 Step -1
-            If Mid(NomeLibretto, ContaSlash, 1) = "\" Or Mid(NomeLibretto, ContaSlash, 1) = ":" Then
+            If Mid(NomeLibretto, ContaSlash, 1) = IO.Path.DirectorySeparatorChar Or Mid(NomeLibretto, ContaSlash, 1) = ":" Then
                 NomeLibretto = Mid(NomeLibretto, ContaSlash + 1)
                 Exit For
             End If

@@ -471,6 +471,8 @@ Partial Public Class frm_leggeFileLibretto
         ListBoxRiserva.Items.Clear()
         Dim myDrives() As String
         myDrives = Directory.GetLogicalDrives
+        ' Su Linux il supporto USB dello strumento è una cartella montata sotto /media, /run/media o /mnt.
+        If Path.DirectorySeparatorChar = "/" Then myDrives = {"/media", "/media/" & Environment.UserName, "/run/media/" & Environment.UserName, "/mnt"}.Where(Function(d) Directory.Exists(d)).SelectMany(Function(d) Directory.GetDirectories(d)).ToArray
         ListBoxRiserva.Items.AddRange(myDrives)
         Dim car1 As String
         Dim Trovato() As Boolean
@@ -489,10 +491,10 @@ Partial Public Class frm_leggeFileLibretto
             Trovato(3) = False
             If ListBoxRiserva.Items(ii - 1) <> car1 Then
                 Try
-                    Dim R2disk As New DriveInfo(ListBoxRiserva.Items(ii - 1))
+                    Dim R2disk As DriveInfo = If(Path.DirectorySeparatorChar = "/", Nothing, New DriveInfo(ListBoxRiserva.Items(ii - 1)))
                     ' Drives that are not ready are skipped. Any error while reading a drive is
                     ' ignored, and the scan moves on to the next one.
-                    If R2disk.IsReady Then
+                    If R2disk Is Nothing OrElse R2disk.IsReady Then
                         ' ChDir changes the process's current directory as a side effect, which
                         ' affects any relative path used afterwards.
                         ChDir(ListBoxRiserva.Items(ii - 1))
@@ -501,7 +503,7 @@ Partial Public Class frm_leggeFileLibretto
                         Dim yy As Integer
                         For yy = 1 To ListBoxCopia.Items.Count
                             Dim cartella1 As String
-                            cartella1 = ListBoxCopia.Items(yy - 1)
+                            cartella1 = CStr(ListBoxCopia.Items(yy - 1)).Replace(Path.DirectorySeparatorChar, "")
                             ' InStr matches substrings, so a folder such as "\FILES" also sets the
                             ' FILE flag.
                             If InStr(cartella1, "\FILE") <> 0 Then Trovato(0) = True
@@ -510,7 +512,7 @@ Partial Public Class frm_leggeFileLibretto
                             If InStr(cartella1, "\SYS") <> 0 Then Trovato(3) = True
                         Next
                         If Trovato(0) And Trovato(1) And Trovato(2) And Trovato(3) Then
-                            Cartella = ListBoxRiserva.Items(ii - 1) & "FILE"
+                            Cartella = Path.Combine(ListBoxRiserva.Items(ii - 1), "FILE")
                             Exit For
                         End If
                     End If

@@ -13,93 +13,29 @@ Imports RefSystemDatum
 Partial Public Class frm_leggeFileLibretto
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents DataGridViewMisure As System.Windows.Forms.DataGridView
-    Friend WithEvents LabelMessaggio As System.Windows.Forms.Label
-    Friend WithEvents listSimbDett As System.Windows.Forms.ComboBox
-    Friend WithEvents listSimbStazionni As System.Windows.Forms.ComboBox
-    Friend WithEvents lbl_colore_txt As System.Windows.Forms.Label
-    Friend WithEvents lbl_colore_puntinoti As System.Windows.Forms.Label
-    Friend WithEvents lbl_colore_puntistazione As System.Windows.Forms.Label
-    Friend WithEvents lbl_colore_puntidettaglio As System.Windows.Forms.Label
-    Friend WithEvents listSimbNoti As System.Windows.Forms.ComboBox
-    Friend WithEvents DataGridViewPunti As System.Windows.Forms.DataGridView
-    Friend WithEvents PopMenuColonna As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents ToolStripMenuModificaValore As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuCancellaRigheSelezionate As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents PopMenuColonneRighe As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents txt_nota7 As System.Windows.Forms.TextBox
-    Friend WithEvents txt_nota6 As System.Windows.Forms.TextBox
-    Friend WithEvents txt_nota5 As System.Windows.Forms.TextBox
-    Friend WithEvents txt_nota4 As System.Windows.Forms.TextBox
-    Friend WithEvents txt_nota3 As System.Windows.Forms.TextBox
-    Friend WithEvents txt_nota2 As System.Windows.Forms.TextBox
-    Friend WithEvents txt_Nota1 As System.Windows.Forms.TextBox
-    Friend WithEvents txt_descrizione As System.Windows.Forms.TextBox
-    Friend WithEvents txt_strumento As System.Windows.Forms.TextBox
-    Friend WithEvents txt_operatore As System.Windows.Forms.TextBox
-    Friend WithEvents txt_località As System.Windows.Forms.TextBox
-    Friend WithEvents txt_dataStampa As System.Windows.Forms.TextBox
-    Friend WithEvents txt_NomeLibretto As System.Windows.Forms.TextBox
-    Friend WithEvents ToolStripMenuRinominaPuntiOsservati As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuInserireOsservazione As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuAggiungeOsservazione As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents txt_serialnumber As System.Windows.Forms.TextBox
 
 #Region "Variabili per Undo"
-    Public AllReport As String  ' stringa contenente l'intero report della tabella libretto
 
-    Public InserimentoManuale As Boolean    ' indica se il programma sia in modo di inserimento manuale
 
     ' Variabili per Undo
-    Dim EsistonoMedie As Boolean
-    Dim FileUndo As String
-    Dim ContaUndo As Integer
     ''' <summary>
     ''' When ContaUndo reaches this value, the step being undone is the calculation. It is 0 after
     ''' that step has been undone.
     ''' </summary>
-    Dim UndoCalcolo As Integer
-    Dim ContaUndoPoint As Integer
-    Dim CalcoloEseguito As Boolean
 
-    Public ThpTempDir As String        ' path cartella dei files tabellari di background
 
-    Private ContaPunti As Integer
 
     ' Variabili per assegnazione dati getlibretto
-    Private NomeStazione As String
-    Private Info As String
 
-    Private CodiceStazione As String
-    Private TipoStazione As Short
-    Private AttivoStazione As Short
-    Private Temperatura As Single
-    Private Pressione As Single
-    Private Dislivello As Double ' ATTENZIONE double
-    Private CostantePrisma As Single
-    Private SchedaPunto As Short
-    Private PhotoPunto As Short
-    Private StratoPunto As Short
-    Private AttivoPunto As Short
-    Private TipoPunto As Short
-    Private CodicePunto As String
-    Private TempoMisura As String
 
-    Public CoordP() As CtPunti
 
 
     ' variabili per la gestione del menu a tendina della griglia del libretto per selezione righe
-    Private selectedCellCount As Integer
     ''' <summary>
     ''' Cmin, Cmax, Rmin and Rmax hold the bounding box of the last right-click selection and are
     ''' reused by DeselezionaGridMisure.
     ''' </summary>
-    Private Cmin As Integer     ' minimo della colonna selezionata
-    Private Cmax As Integer     ' massimo della colonna selezionata
-    Private Rmin As Integer     ' minima della riga selezionata
-    Private Rmax As Integer     ' massimo della riga selezionata
 
-    Private OperazioneMenu As String
 #End Region
 
 

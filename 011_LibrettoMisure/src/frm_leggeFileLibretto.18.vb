@@ -680,6 +680,10 @@ Partial Public Class frm_leggeFileLibretto
         Dim f As New frm_CalcoliTopografici
         f.TipoCalcolo = "poligonale"
         f.lbl_istruz.Text = MsgLoader.GetMsg(40100)
+        f.ThpTempDir = ThpTempDir
+        f.CartellaLavoroAttuale = CartellaLavoroAttuale
+        f.ComeRappresento = ComeRappresento
+        f.ContaUndo = ContaUndo
 
         f.ShowDialog()
 

@@ -48,7 +48,7 @@ Partial Public Class frm_leggeFileLibretto
         Dim objstreamwriterC As StreamWriter
         ' False overwrites an existing file. Text.Encoding.Default writes in the system ANSI code
         ' page.
-        objstreamwriterC = New StreamWriter(NomeFileOutput, False, Text.Encoding.Default)
+        objstreamwriterC = New StreamWriter(NomeFileOutput, False, System.Text.Encoding.Default)
 
         objstreamwriterC.WriteLine("HEADER")
         objstreamwriterC.WriteLine(SpazioIniziale & "VERSION 1.0 ")
@@ -394,6 +394,20 @@ Partial Public Class frm_leggeFileLibretto
         Finally
             MyBase.Dispose(disposing)
         End Try
+    End Sub
+
+    ' Chiede il nome del file esportato (vuoto se annullato).
+    Sub NomeLibrettoEsportato(ByVal Estensione As String, ByRef NomeFile As String)
+        Using dlg As New SaveFileDialog With {.Filter = "*." & Estensione & "|*." & Estensione, .DefaultExt = Estensione, .FileName = NomeLibretto, .InitialDirectory = CartellaLavoroAttuale}
+            NomeFile = If(dlg.ShowDialog(Me) = DialogResult.OK, dlg.FileName, "")
+        End Using
+    End Sub
+
+    ' TempoMisura nella forma data/ora dell'IDX (giorno-mese-anno/ora); adesso se vuoto.
+    Sub ComponeTempoMisura()
+        Dim t As Date = Now
+        If Trim(TempoMisura) <> "" AndAlso Not Date.TryParse(TempoMisura, t) Then Exit Sub
+        TempoMisura = t.ToString("dd-MM-yyyy/HH:mm:ss.0", Globalization.CultureInfo.InvariantCulture)
     End Sub
 
 End Class

@@ -113,7 +113,7 @@ Partial Public Class frm_leggeFileLibretto
             End If
             NomeEllissoide = ComboBoxEllissoidi.Text
             ' Val returns 0 for blank or non-numeric text, so empty fields are stored as zero.
-            LatitudineApprossimata = Val(Replace(TextBoxLatitudine.Text, ", ", "."))
+            LatitudineApprossimata = Val(Replace(TextBoxLatitudine.Text, ",", "."))
             ' LatitudineApprossimata must be assigned before this call, because the radius shown
             ' next is derived from it.
             CalcolaSferaLocale()
@@ -135,10 +135,10 @@ Partial Public Class frm_leggeFileLibretto
             DislivelloSferico = CheckBoxSfericitàDislivelli.Checked
             ConsideraRifrazione = CheckBoxRifrazione.Checked
             DistanzaLivelloMare = RadioButtonLivelloMare.Checked
-            RifrazioneAtmosferica = Val(Replace(TextBoxRifrazione.Text, ", ", "."))
-            QuotaMediaLavoro = Val(Replace(TextBoxQuotaMedia.Text, ", ", "."))
-            di = Val(Replace(TextBoxTolleranzaLO.Text, ", ", "."))
-            dv = Val(Replace(TextBoxTolleranzaLV.Text, ", ", "."))
+            RifrazioneAtmosferica = Val(Replace(TextBoxRifrazione.Text, ",", "."))
+            QuotaMediaLavoro = Val(Replace(TextBoxQuotaMedia.Text, ",", "."))
+            di = Val(Replace(TextBoxTolleranzaLO.Text, ",", "."))
+            dv = Val(Replace(TextBoxTolleranzaLV.Text, ",", "."))
             ' With the second angle format, both angular tolerances are rescaled by 100/324000.
             ' For example, 32.4 becomes 0.01.
             If RappresentazioneAngolare = listRappresentazioneAngolare.Items(1) Then
@@ -148,12 +148,12 @@ Partial Public Class frm_leggeFileLibretto
 
             TolleranzaLO = di
             TolleranzaLV = dv
-            TolleranzaDT = Val(Replace(TextBoxTolleranzaDT.Text, ", ", "."))
-            TolleranzaEN = Val(Replace(TextBoxTollCoordinate.Text, ", ", "."))
-            TolleranzaQt = Val(Replace(TextBoxTollQuota.Text, ", ", "."))
+            TolleranzaDT = Val(Replace(TextBoxTolleranzaDT.Text, ",", "."))
+            TolleranzaEN = Val(Replace(TextBoxTollCoordinate.Text, ",", "."))
+            TolleranzaQt = Val(Replace(TextBoxTollQuota.Text, ",", "."))
             NomeFonteTXT = lbl_font.Text
-            DimSimboliTopo = Val(Replace(txtDimSimbolo.Text, ", ", "."))
-            DimTestiFonte = Val(Replace(txtDimFont.Text, ", ", "."))
+            DimSimboliTopo = Val(Replace(txtDimSimbolo.Text, ",", "."))
+            DimTestiFonte = Val(Replace(txtDimFont.Text, ",", "."))
             LayerPuntiNoti = lstLayerNoti.Text
             LayerPuntiStazione = lstLayerStaz.Text
             LayerPuntiDet = lstLayerDett.Text
@@ -277,7 +277,7 @@ Partial Public Class frm_leggeFileLibretto
             ' separator) and the name "rilievo". Without any separator, CartellaLavoroAttuale is
             ' unchanged and NomeLibretto keeps the full text.
             For i = Len(NomeLibretto) To 1 Step -1
-                If Mid(NomeLibretto, i, 1) = "\" Or Mid(NomeLibretto, i, 1) = ":" Then
+                If Mid(NomeLibretto, i, 1) = IO.Path.DirectorySeparatorChar Or Mid(NomeLibretto, i, 1) = ":" Then
                     CartellaLavoroAttuale = Mid(NomeLibretto, 1, i)
                     NomeLibretto = Mid(NomeLibretto, i + 1)
                     Exit Sub

@@ -79,7 +79,7 @@ Partial Public Class frm_leggeFileLibretto
                 Catch ex As Exception
                 End Try
                 Try
-                    ricotherinfo = Val(StrEstr(15))
+                    ricotherinfo = StrEstr(16)
                 Catch ex As Exception
                 End Try
                 Try
@@ -106,7 +106,7 @@ Partial Public Class frm_leggeFileLibretto
                 End If
 
                 If ricstrum <> "" Then
-                    ComeRappresento = Val(ricotherinfo.Trim)
+                    ComeRappresento = Val(ricstrum.Trim)
                 Else
                     ComeRappresento = 0 ' default
                 End If

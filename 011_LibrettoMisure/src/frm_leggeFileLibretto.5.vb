@@ -150,7 +150,7 @@ Partial Public Class frm_leggeFileLibretto
             ' Scans the trimmed path from the end and keeps it up to the last "\" or ":". For
             ' example, C:\lavori\a.gsi gives C:\lavori\ for the next dialog.
             For L = Len(txt_file.Text.Trim) To 1 Step -1
-                If (Mid(txt_file.Text.Trim, L, 1) = "\") Or (Mid(txt_file.Text.Trim, L, 1) = ":") Then
+                If (Mid(txt_file.Text.Trim, L, 1) = IO.Path.DirectorySeparatorChar) Or (Mid(txt_file.Text.Trim, L, 1) = ":") Then
                     CartellaLavoroAttuale = Mid(txt_file.Text.Trim, 1, L)
                     Exit For
                 End If

@@ -34,7 +34,7 @@ Partial Public Class frm_leggeFileLibretto
         ' Scans from the end to the last "\" or ":" and keeps the text after it, so
         ' "C:\dati\lib.txt" gives "lib.txt". With neither character, the whole text stays.
         For i As Integer = Len(NomeLibretto) To 1 Step -1
-            If Mid(NomeLibretto, i, 1) = "\" Or Mid(NomeLibretto, i, 1) = ":" Then
+            If Mid(NomeLibretto, i, 1) = IO.Path.DirectorySeparatorChar Or Mid(NomeLibretto, i, 1) = ":" Then
                 NomeLibretto = Mid(NomeLibretto, i + 1)
                 Exit For
             End If
@@ -117,7 +117,6 @@ Partial Public Class frm_leggeFileLibretto
                 Dim rigaLetta As String
                 rigaLetta = lettoreFile.ReadLine()
                 estrai(",", rigaLetta)
-                NomeLibretto = StrEstr(0).Trim
 
                 ' Blank lines skip the rest of the loop body, so ComponeElementoLibretto is not
                 ' called for them.

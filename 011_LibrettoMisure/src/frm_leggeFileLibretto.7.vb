@@ -31,7 +31,7 @@ Partial Public Class frm_leggeFileLibretto
         ' "a.txt" and "C:a.txt" gives "a.txt". A name with neither character is left unchanged.
         i = Len(NomeLibretto)
         While i >= 1
-            If Mid(NomeLibretto, i, 1) = "\" Or Mid(NomeLibretto, i, 1) = ":" Then
+            If Mid(NomeLibretto, i, 1) = IO.Path.DirectorySeparatorChar Or Mid(NomeLibretto, i, 1) = ":" Then
                 NomeLibretto = Mid(NomeLibretto, i + 1)
                 Exit While
             End If

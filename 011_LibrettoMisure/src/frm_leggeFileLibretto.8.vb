@@ -23,13 +23,13 @@ Partial Public Class frm_leggeFileLibretto
         ' The name is cut after the last "\" or ":". "C:\dati\lib.txt" becomes "lib.txt". A JB
         ' line with an NM field replaces it later.
         For i = Len(NomeLibretto) To 1 Step -1
-            If Mid(NomeLibretto, i, 1) = "\" Or Mid(NomeLibretto, i, 1) = ":" Then
+            If Mid(NomeLibretto, i, 1) = IO.Path.DirectorySeparatorChar Or Mid(NomeLibretto, i, 1) = ":" Then
                 NomeLibretto = Mid(NomeLibretto, i + 1)
                 Exit For
             End If
         Next i
         Dim RigaLibretto As String
-        Dim Eseguito, MedieByDigitale As Boolean
+        Dim Eseguito, MedieByDigitale, StazioneInAttesa As Boolean
         Dim est, nord, quota As Double
         Dim id As Integer
         ContaRigheG = 0
@@ -155,6 +155,7 @@ Partial Public Class frm_leggeFileLibretto
                             Next
                         Catch ex As Exception
                         End Try
+                        If StazioneInAttesa Then Eseguito = True : MedieByDigitale = True : PuntoValido = True : StazioneInAttesa = False
                     Case "OC" ' riga dati di stazione
                         Try
 
@@ -186,9 +187,8 @@ Partial Public Class frm_leggeFileLibretto
                                 End If
 
                                 Info = Replace(StrEstr(5), "--", "")
-                                Eseguito = True
-                                MedieByDigitale = True
-                                PuntoValido = True
+                                ' La stazione si forma alla riga LS che segue, quando arriva la sua altezza strumentale.
+                                StazioneInAttesa = True
                             End If
                         Catch ex As Exception
                         End Try

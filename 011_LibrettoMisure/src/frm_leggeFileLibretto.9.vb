@@ -30,7 +30,7 @@ Partial Public Class frm_leggeFileLibretto
         Dim Indice As Integer
         ' This scans backward for the last "\" or ":" and keeps only the part after it.
         For Indice = Len(NomeLibretto) To 1 Step -1
-            If Mid(NomeLibretto, Indice, 1) = "\" Or Mid(NomeLibretto, Indice, 1) = ":" Then
+            If Mid(NomeLibretto, Indice, 1) = IO.Path.DirectorySeparatorChar Or Mid(NomeLibretto, Indice, 1) = ":" Then
                 NomeLibretto = Mid(NomeLibretto, Indice + 1)
                 Exit For
             End If

@@ -130,7 +130,7 @@ Partial Public Class frm_leggeFileLibretto
     ''' (119). Assigning one never updates its partner.
     ''' </summary>
     Private Hstaz As Double
-    Private CodiceStazione As String
+    Private CodiceStazione As String = ""
     Private TipoStazione As Short
     ''' <summary>
     ''' The station coordinates are Double. A Single near 4,500,000 steps by 0.5, so it could not
@@ -176,11 +176,11 @@ Partial Public Class frm_leggeFileLibretto
     Private AttivoPunto As Short
     Private TipoPunto As Short
     Private Hprisma As Double
-    Private CodicePunto As String
+    Private CodicePunto As String = ""
     ''' <summary>
     ''' TempoMisura is text, not a Date or TimeSpan. Arithmetic on it needs an explicit parse first.
     ''' </summary>
-    Private TempoMisura As String
+    Private TempoMisura As String = ""
 
     ''' <summary>
     ''' CoordP is a public array. Arrays are reference types, so code outside the form that holds

@@ -39,6 +39,17 @@ Public Class MainForm
         Comandi.Add("Firma digitale", AddressOf FirmaDigitale)
         Comandi.Add("Sistema di riferimento", AddressOf SistemaDiRiferimento)
         Comandi.Add("Collegamento USB", Sub() CollegamentoUSB())
+        Comandi.Add("Importa libretto", Sub() Libretto("loadfieldbook"))
+        Comandi.Add("Apri libretto", Sub() Libretto("openfieldbook"))
+        Comandi.Add("Nuovo libretto", Sub() Libretto("newfieldbook"))
+        Comandi.Add("Libretto del lavoro", Sub() Libretto("fromfieldbook"))
+        Comandi.Add("Libretto R1Plus", Sub() Libretto("r1plus"))
+        Comandi.Add("Libretto R2/R2SPlus", Sub() Libretto("r2/r2splus"))
+        Comandi.Add("Libretto R2LPlus", Sub() Libretto("r2lplus"))
+        Comandi.Add("Libretto FieldGenius", Sub() Libretto("r2wfg"))
+        Comandi.Add("Libretto SurvCE", Sub() Libretto("r2wsc"))
+        Comandi.Add("Libretto AntasMobile", Sub() Libretto("r2wam"))
+        Comandi.Add("Schema libretto", AddressOf SchemaDelLibretto)
         For Each nome As String In Comandi.Keys
             Dim n As String = nome
             MenuComandi.DropDownItems.Add(n, Nothing, Sub() Esegui(n))

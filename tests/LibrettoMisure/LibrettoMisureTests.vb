@@ -1,0 +1,168 @@
+Imports System.Reflection
+Imports LibrettoMisure
+Imports AppShared
+
+Public Class LibrettoMisureTests
+    Implements IDisposable
+
+    Private Radice As String
+    Private Finestra As CadHost.MainForm
+    Private Errore As Exception
+    Private ReadOnly Visti As New List(Of String)
+
+    ' The host on a temporary job folder and temporary folder, with the book's settings as shipped.
+    Private Function Host() As CadHost.MainForm
+        CadHost.Host.Avvia()
+        CadHost.Host.Documento = New CubeDoc.CubeDocument(New CubeDoc.CubeDocument.CreateCubeDocumentOptions With {.createLayer0 = True})
+        Radice = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Radice)
+        CType(GetType(frm_leggeFileLibretto).Assembly.GetType("LibrettoMisure.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase).Reset()
+        Finestra = New CadHost.MainForm With {.CartellaTemp = Path.Combine(Radice, "temp"), .CartellaLavoro = Path.Combine(Radice, "lavoro") & Path.DirectorySeparatorChar}
+        Return Finestra
+    End Function
+
+    ' The forms the part leaves undisposed are finalized while the test's display is still there.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            f.Dispose()
+        Next
+        Finestra?.Dispose()
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+        If Errore IsNot Nothing Then Throw Errore
+    End Sub
+
+    Private Shared Function Prova(ByVal nome As String) As String
+        Return Path.GetFullPath(Path.Combine(CadHost.Host.CartellaDati, "..", "tests", "LibrettoMisure", nome))
+    End Function
+
+    ''' <summary>
+    ''' Runs the steps one after another, each on the window of its type name when no dialog stands over
+    ''' it; a message box's text is kept in Visti.
+    ''' </summary>
+    Private Sub Passi(ByVal ParamArray passi() As (Tipo As String, Azione As Action(Of Form)))
+        Dim n As Integer = 0
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               If n >= passi.Length Then t.Stop() : Exit Sub
+                               Dim aperti = Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).ToList
+                               Dim f As Form = aperti.FirstOrDefault(Function(x) x.GetType.Name = passi(n).Tipo)
+                               If f Is Nothing OrElse (aperti.Count > 1 AndAlso f Is aperti(0)) Then Exit Sub
+                               If f.GetType.Name = "MessageBoxForm" Then Visti.Add(CStr(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                               Dim azione As Action(Of Form) = passi(n).Azione
+                               n += 1
+                               f.BeginInvoke(Sub()
+                                                 Try
+                                                     azione(f)
+                                                 Catch ex As Exception
+                                                     ' a failed step leaves: the dialogs are hidden and the test fails
+                                                     Errore = ex
+                                                     Application.OpenForms.Cast(Of Form).ToList.ForEach(Sub(x) x.Hide())
+                                                 End Try
+                                             End Sub)
+                           End Sub
+        t.Start()
+    End Sub
+
+    ' Mono's file dialog answered with a path, as typed by the user (its folder first).
+    Private Shared Function Scrive(ByVal nome As String) As (String, Action(Of Form))
+        Return ("DialogForm", Sub(d)
+                                  Dim fd As Object = d.GetType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d)
+                                  Dim campo = Function(n As String) GetType(FileDialog).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fd)
+                                  For Each voce As String In {Path.GetDirectoryName(nome), nome}
+                                      CType(campo("fileNameComboBox"), ComboBox).Text = voce
+                                      CType(campo("openSaveButton"), Button).PerformClick()
+                                  Next
+                              End Sub)
+    End Function
+
+    Private Shared Function Risponde(ByVal risposta As DialogResult) As (String, Action(Of Form))
+        Return ("MessageBoxForm", Sub(m) m.DialogResult = risposta)
+    End Function
+
+    Private Shared Function Su(ByVal azione As Action(Of frm_leggeFileLibretto)) As (String, Action(Of Form))
+        Return ("frm_leggeFileLibretto", Sub(f) azione(CType(f, frm_leggeFileLibretto)))
+    End Function
+
+    Private Shared Function Menu(ByVal f As Form, ByVal nome As String) As ToolStripMenuItem
+        Return CType(f.GetType.GetField("_" & nome, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), ToolStripMenuItem)
+    End Function
+
+    Private Shared Function C(Of T As Control)(ByVal f As Form, ByVal nome As String) As T
+        Return CType(f.Controls.Find(nome, True)(0), T)
+    End Function
+
+    Private Shared Function Righe(ByVal f As Form, ByVal nome As String) As List(Of String)
+        Return C(Of DataGridView)(f, nome).Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(If(c.Value, "")).Trim))).ToList
+    End Function
+
+    ' The import of an instrument file as the user does it, through the host's command: the file
+    ' chosen in the dialog, book or points mode, Procedi; then the passi that follow.
+    Private Sub Importa(ByVal h As CadHost.MainForm, ByVal comando As String, ByVal file As String, ByVal libretto As Boolean, ByVal ParamArray poi() As (String, Action(Of Form)))
+        Passi({Su(Sub(f)
+                      C(Of RadioButton)(f, If(libretto, "rbt_Libretto", "rbt_Punti")).Checked = True
+                      Clicca(f, "btnSelFile")
+                  End Sub), Scrive(Prova(file)), Su(Sub(f) Clicca(f, "btnAvanti"))}.Concat(poi).ToArray)
+        h.Esegui(comando)
+    End Sub
+
+    ' The job's points with their layers.
+    Private Shared Function Punti() As List(Of String)
+        Dim doc = CadHost.Host.Documento
+        Return Enumerable.Range(1, doc.GetPuntiTopo.GetCount).Select(Function(i) doc.GetPuntiTopo.PointByIndex(i)).Where(Function(p) Not p.isDeleted).
+            Select(Function(p) p.Nome & " " & doc.GetLayers.LayerByIndex(p.Layer).Nome).ToList
+    End Function
+
+    Private Shared Function Vista(ByVal h As CadHost.MainForm) As List(Of String)
+        Return h.Vista.Items.Cast(Of String).ToList
+    End Function
+
+    ' Each reader: face I and II paired and averaged, the pair out of distance tolerance listed,
+    ' the book's station and points taken into the job.
+    <Theory>
+    <InlineData("rilievo8.gsi", "98.00000")>
+    <InlineData("rilievo16.gsi", "98.00000")>
+    <InlineData("rilievo.mes", "98.00000")>
+    <InlineData("rilievo.dat", "98.00000")>
+    <InlineData("rilievo.raw", "90.00000")>
+    <InlineData("rilievo.rw5", "98.00000")>
+    <InlineData("rilievo.csv", "98.00000")>
+    Public Sub ImportaLibrettoMediaFacceEFuoriTolleranza(ByVal file As String, ByVal zenitale102 As String)
+        Dim h = Host()
+        Dim messaggio As String = "", griglia As List(Of String) = Nothing, fuori As List(Of String) = Nothing
+        Importa(h, "Importa libretto", file, True, ("frm_messaggio", Sub(m)
+                                                                       messaggio = m.Controls.Find("LabelMessaggio", True)(0).Text
+                                                                       m.Close()
+                                                                   End Sub),
+              Su(Sub(f)
+                     griglia = Righe(f, "DataGridViewMisure")
+                     Clicca(f, "btn_fuoriTolleranza")
+                     fuori = C(Of ListBox)(f, "ListBoxElencoFuoritolleranza").Items.Cast(Of String).ToList
+                     Clicca(f, "btnEsceFT")
+                     Menu(f, "InserisciLibrettoNelLavoroToolStripMenuItem").PerformClick()
+                 End Sub), Risponde(DialogResult.Yes), Su(Sub(f) Clicca(f, "btnAvanti")))
+        Assert.Contains(MsgLoader.GetMsg(40074) & " 1", messaggio)
+        Assert.Equal({"|100|1.500|101|1.600|50.00100|100.00000|50.002", "|100|1.500|102|1.600|120.00000|" & zenitale102 & "|30.020"}, griglia.Select(Function(r) String.Join("|", r.Split("|"c).Take(8))))
+        Assert.Equal("102", Assert.Single(fuori).Split({" "c}, StringSplitOptions.RemoveEmptyEntries)(3))
+        Assert.Contains("Punto 100 codice : 1000; 2000; 100", Vista(h))
+        Assert.Equal(3, Vista(h).Where(Function(r) r.StartsWith("Punto ")).Count)
+        Assert.EndsWith(": 3 punti nel lavoro", Vista(h).Last)
+    End Sub
+
+    ' Points mode: the coordinates the instrument computed, averaged per point within the
+    ' coordinate tolerance, into the job on their layers.
+    <Fact>
+    Public Sub ImportaPuntiMediaCoordinate()
+        Dim h = Host()
+        Dim griglia As List(Of String) = Nothing
+        Importa(h, "Importa libretto", "rilievo.csv", False, Su(Sub(f)
+                                                                    griglia = Righe(f, "DataGridViewPunti")
+                                                                    Clicca(f, "btnAvanti")
+                                                                End Sub))
+        Assert.Equal({"1|100|1000.000|2000.000|100.000|0.000|0.000|0.000|stazione", "2|101|1035.356|2035.357|99.900|-0.001|-0.001|0.000|casa",
+                      "3|102|1028.517|1990.734|100.843|-0.020|0.000|0.000|muro", "4|102|1028.557|1990.734|100.843|0.020|0.000|0.000|muro"}, griglia)
+        Assert.Contains("Punto 101 codice : 1035.356; 2035.3565; 99.9", Vista(h))
+        Assert.Equal({"100 Point", "101 Point", "102 Point", "102 Point"}, Punti())
+    End Sub
+
+End Class
