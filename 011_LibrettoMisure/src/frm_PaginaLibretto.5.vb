@@ -69,7 +69,7 @@ Partial Public Class frm_PaginaLibretto
         InfoPunto.txt_informazione.Text = txt_infostazione.Text
         ' A form shown with ShowDialog is not disposed when it closes, so both branches dispose it
         ' explicitly.
-        InfoPunto.ShowDialog()
+        InfoPunto.ShowDialog() : Enabled = True
         ' On cancel the station note is left as it was.
         If InfoPunto.Annulla Then
             InfoPunto.Close()
@@ -89,7 +89,7 @@ Partial Public Class frm_PaginaLibretto
         InfoPunto.txt_informazione.Text = txt_InfoPunto.Text
         ' Same modal pattern as the station note. The dialog opens with the current note and
         ' writes back only when it is not cancelled.
-        InfoPunto.ShowDialog()
+        InfoPunto.ShowDialog() : Enabled = True
         If InfoPunto.Annulla Then
             InfoPunto.Close()
             InfoPunto.Dispose()

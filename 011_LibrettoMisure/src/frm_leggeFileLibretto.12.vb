@@ -38,7 +38,7 @@ Partial Public Class frm_leggeFileLibretto
                 selrpt.ListBoxReport.Items.Add(ListaReport(j - 1))
                 selrpt.reportList(j - 1) = ListaReport(j - 1)
             Next
-            selrpt.ShowDialog()
+            selrpt.ShowDialog() : Enabled = True
             If selrpt.Annulla Then
                 selrpt.Close()
                 selrpt.Dispose()

@@ -103,7 +103,8 @@ Partial Public Class frm_leggeFileLibretto
                 f.Inserimentolinea = False
                 f.AggiungeLinea = False
                 f.RadioButtonProvvisorieStazione.Checked = True
-                f.ShowDialog()
+                ' Mono leaves this form disabled after a dialog that ends with Hide.
+                f.ShowDialog() : Enabled = True
 
                 If f.Annulla Then
                     If Nt = 0 Then

@@ -26,7 +26,7 @@ Partial Public Class frm_leggeFileLibretto
                 formMis.EsistonoMedie = EsistonoMedie
                 formMis.Inserimentolinea = False
                 formMis.AggiungeLinea = False
-                formMis.ShowDialog()
+                formMis.ShowDialog() : Enabled = True
                 If formMis.Annulla Then
                     formMis.Close()
                     formMis.Dispose()
@@ -452,7 +452,7 @@ Partial Public Class frm_leggeFileLibretto
             Case 2, 4 : formModifica.TipoValore = 1
             Case Else : formModifica.TipoValore = 0
         End Select
-        formModifica.ShowDialog()
+        formModifica.ShowDialog() : Enabled = True
 
         If formModifica.Annulla Then
             formModifica.Close()
@@ -548,7 +548,7 @@ Partial Public Class frm_leggeFileLibretto
                         formcontrolla.txt_nomenuovo.Text = valore
                         formcontrolla.txt_nomevecchio.Text = NomeVecchio
 
-                        formcontrolla.ShowDialog()
+                        formcontrolla.ShowDialog() : Enabled = True
 
                         If formcontrolla.Annulla Then
                             formcontrolla.Close()

@@ -188,7 +188,7 @@ Partial Public Class frm_leggeFileLibretto
 
         FT.InputCosa = "filepunti"
         FT.CartellaLavoroAttuale = CartellaLavoroAttuale
-        FT.ShowDialog()
+        FT.ShowDialog() : Enabled = True
         If FT.Annulla = True Then
             FT.Close()
             FT.Dispose()
@@ -415,7 +415,7 @@ Partial Public Class frm_leggeFileLibretto
                     M_modcoord.txt_coord_z.Text = MyOutFormat(CoordP(i - 1).Cz, Dec_Quota, 0)
                     M_modcoord.txt_info.Text = CoordP(i - 1).Info
 
-                    M_modcoord.ShowDialog()
+                    M_modcoord.ShowDialog() : Enabled = True
 
                     If M_modcoord.Annulla = True Then
                         M_modcoord.Close()

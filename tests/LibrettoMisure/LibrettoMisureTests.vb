@@ -165,4 +165,69 @@ Public Class LibrettoMisureTests
         Assert.Equal({"100 Point", "101 Point", "102 Point", "102 Point"}, Punti())
     End Sub
 
+    ' The book saved from the menu (Memorizza libretto) under the name given in the dialog.
+    Private Shared Function Memorizza(ByVal file As String, ByVal letto As Action(Of frm_leggeFileLibretto)) As (String, Action(Of Form))()
+        Return {Su(Sub(f)
+                       letto(f)
+                       Menu(f, "MemorizzaLibrettoToolStripMenuItem").PerformClick()
+                   End Sub), Su(Sub(f) Clicca(f, "btnAvanti")), Scrive(file), Risponde(DialogResult.OK),
+                Su(Sub(f) Clicca(f, "btnAnnulla")), Risponde(DialogResult.Yes)}
+    End Function
+
+    ' A book read from an instrument and saved, opened again and saved again: the same grid, the
+    ' same book (but the date of its header).
+    <Fact>
+    Public Sub MemorizzaEApreLibretto()
+        Dim h = Host()
+        Dim primo As String = Path.Combine(Radice, "primo.cubefbk"), secondo As String = Path.Combine(Radice, "secondo.cubefbk")
+        Dim letta As List(Of String) = Nothing, aperta As List(Of String) = Nothing
+        Importa(h, "Importa libretto", "rilievo8.gsi", True, New(String, Action(Of Form))() {("frm_messaggio", Sub(m) m.Close())}.Concat(Memorizza(primo, Sub(f) letta = Righe(f, "DataGridViewMisure"))).ToArray)
+        Passi({Scrive(primo), ("frm_messaggio", Sub(m) m.Close())}.Concat(Memorizza(secondo, Sub(f) aperta = Righe(f, "DataGridViewMisure"))).ToArray)
+        h.Esegui("Apri libretto")
+        Assert.Equal(letta, aperta)
+        Assert.Equal(File.ReadAllLines(primo).Skip(2), File.ReadAllLines(secondo).Skip(2))
+        Assert.Equal(File.ReadAllLines(primo)(1).Split(Chr(1)).Skip(2), File.ReadAllLines(secondo)(1).Split(Chr(1)).Skip(2))
+        Assert.Contains(MsgLoader.GetMsg(40090), Visti(0))
+    End Sub
+
+    ' The book taken into the job comes back from the job (fromfieldbook) as it was.
+    <Fact>
+    Public Sub LibrettoDelLavoro()
+        Dim h = Host()
+        Dim letta As List(Of String) = Nothing, riletta As List(Of String) = Nothing
+        Importa(h, "Importa libretto", "rilievo.rw5", True, ("frm_messaggio", Sub(m) m.Close()),
+                Su(Sub(f)
+                       letta = Righe(f, "DataGridViewMisure")
+                       Menu(f, "InserisciLibrettoNelLavoroToolStripMenuItem").PerformClick()
+                   End Sub), Risponde(DialogResult.Yes), Su(Sub(f) Clicca(f, "btnAvanti")))
+        Passi(("frm_messaggio", Sub(m) m.Close()), Su(Sub(f)
+                     riletta = Righe(f, "DataGridViewMisure")
+                     Clicca(f, "btnAnnulla")
+                 End Sub), Risponde(DialogResult.Yes))
+        h.Esegui("Libretto del lavoro")
+        Assert.Equal({"rilievorw5"}, h.NomiLibretti)
+        Assert.Equal(letta, riletta)
+    End Sub
+
+    ' A new book by hand: its first station 100 and point 101 on the page, then saved.
+    <Fact>
+    Public Sub NuovoLibrettoAMano()
+        Dim h = Host()
+        Dim file As String = Path.Combine(Radice, "nuovo.cubefbk")
+        Dim griglia As List(Of String) = Nothing
+        Passi({Su(Sub(f)
+                      C(Of TextBox)(f, "txt_NomeLibretto").Text = "nuovo"
+                      Clicca(f, "btnAvanti")
+                  End Sub),
+               ("frm_PaginaLibretto", Sub(p)
+                                          C(Of TextBox)(p, "txt_Hstrumentale").Text = "1.55"
+                                          C(Of TextBox)(p, "txt_LOmedia").Text = "50"
+                                          C(Of TextBox)(p, "txt_DTmedia").Text = "25"
+                                          Clicca(p, "btnAvanti")
+                                      End Sub), Su(Sub(f) Clicca(f, "btnAvanti"))}.Concat(Memorizza(file, Sub(f) griglia = Righe(f, "DataGridViewMisure"))).ToArray)
+        h.Esegui("Nuovo libretto")
+        Assert.Equal("|100|1.550|101|1.000|50.00000|100.00000|25.000", String.Join("|", Assert.Single(griglia).Split("|"c).Take(8)))
+        Assert.StartsWith("nuovo" & Chr(1), IO.File.ReadAllLines(file)(1))
+    End Sub
+
 End Class
