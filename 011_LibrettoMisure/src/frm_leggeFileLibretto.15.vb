@@ -504,7 +504,7 @@ Partial Public Class frm_leggeFileLibretto
                         Dim yy As Integer
                         For yy = 1 To ListBoxCopia.Items.Count
                             Dim cartella1 As String
-                            cartella1 = CStr(ListBoxCopia.Items(yy - 1)).Replace(Path.DirectorySeparatorChar, "")
+                            cartella1 = CStr(ListBoxCopia.Items(yy - 1)).Replace(Path.DirectorySeparatorChar, "\")
                             ' InStr matches substrings, so a folder such as "\FILES" also sets the
                             ' FILE flag.
                             If InStr(cartella1, "\FILE") <> 0 Then Trovato(0) = True

@@ -230,4 +230,36 @@ Public Class LibrettoMisureTests
         Assert.StartsWith("nuovo" & Chr(1), IO.File.ReadAllLines(file)(1))
     End Sub
 
+    ' The instrument's USB storage: its root (FILE, CODE, ROAD, SYS) found among the mounted media,
+    ' the book chosen in its FILE folder and read.
+    <Fact>
+    Public Sub LibrettoDallaMemoriaUsbDelloStrumento()
+        Dim h = Host()
+        Dim supporto As String = Path.Combine("/mnt", Path.GetFileName(Radice))
+        For Each c As String In {"FILE", "CODE", "ROAD", "SYS"}
+            Directory.CreateDirectory(Path.Combine(supporto, c))
+        Next
+        File.Copy(Prova("rilievo.dat"), Path.Combine(supporto, "FILE", "rilievo.dat"))
+        Dim scelto As String = "", griglia As List(Of String) = Nothing
+        Try
+            Passi(Su(Sub(f)
+                         C(Of RadioButton)(f, "rbt_Libretto").Checked = True
+                         Clicca(f, "btnUSB")
+                     End Sub), Scrive(Path.Combine(supporto, "FILE", "rilievo.dat")),
+                  Su(Sub(f)
+                         scelto = C(Of TextBox)(f, "txt_file").Text
+                         Clicca(f, "btnAvanti")
+                     End Sub), ("frm_messaggio", Sub(m) m.Close()),
+                  Su(Sub(f)
+                         griglia = Righe(f, "DataGridViewMisure")
+                         Clicca(f, "btnAnnulla")
+                     End Sub), Risponde(DialogResult.Yes))
+            h.Esegui("Libretto R2/R2SPlus")
+        Finally
+            Directory.Delete(supporto, True)
+        End Try
+        Assert.Equal(Path.Combine(supporto, "FILE", "rilievo.dat"), scelto)
+        Assert.Equal(2, griglia.Count)
+    End Sub
+
 End Class
