@@ -476,7 +476,7 @@ Partial Public Class frm_leggeFileLibretto
         caricaColori(sender, e, lbl_colore_puntinoti)
     End Sub
 
-    Private Sub PopMenuSelez_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub PopMenuSelez_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles PopMenuColonna.Opening
 
     End Sub
 

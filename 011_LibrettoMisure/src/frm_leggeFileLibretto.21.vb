@@ -1,0 +1,116 @@
+Imports System.IO
+Imports AppShared
+
+Partial Public Class frm_leggeFileLibretto
+    Inherits System.Windows.Forms.Form
+
+    ' Ridisegna la griglia nella vista scelta.
+    Private Sub RidisegnaGriglia()
+        If OperazioneMenu = "visualizzatutto" Then MetteTuttoLibrettoInGriglia() Else MetteLibrettoInGriglia()
+        RiempieBoxPoint()
+    End Sub
+
+    ' Mostra un dialogo; sotto Mono la finestra resta disabilitata dopo un dialogo chiuso con Hide.
+    Private Sub Dialogo(ByVal f As Form)
+        f.ShowDialog()
+        Enabled = False
+        Enabled = True
+    End Sub
+
+    ' Apre la pagina del libretto per una nuova osservazione (inserita prima della riga o aggiunta
+    ' alla stazione); se annullata toglie il passo di undo.
+    Private Sub NuovaOsservazione(ByVal Istaz As Integer, ByVal Ipnt As Integer, ByVal Inserisce As Boolean)
+        ScriveUndo()
+        Dim formMis As New frm_PaginaLibretto
+        formMis.Istaz = Istaz
+        formMis.Ipnt = Ipnt
+        formMis.ComeRappresento = ComeRappresento
+        formMis.EsistonoMedie = EsistonoMedie
+        formMis.InserimentoManuale = InserimentoManuale
+        formMis.Inserimentolinea = Inserisce
+        formMis.AggiungeLinea = Not Inserisce
+        Dialogo(formMis)
+        If formMis.Annulla Then
+            CancellaUltimoUndo(ContaUndo)
+            ContaUndo -= 1
+        Else
+            RidisegnaGriglia()
+        End If
+        formMis.Dispose()
+    End Sub
+
+    Private Sub ToolStripMenuInserireOsservazione_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuInserireOsservazione.Click
+        NuovaOsservazione(IndGriglia(Rmin).stazione, IndGriglia(Rmin).punto, True)
+    End Sub
+
+    Private Sub ToolStripMenuAggiungeOsservazione_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuAggiungeOsservazione.Click
+        NuovaOsservazione(IndGriglia(Rmin).stazione, IndGriglia(Rmin).punto, False)
+    End Sub
+
+    Private Sub btn_nuovaOsservazione_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_nuovaOsservazione.Click
+        If ContaStazioni = 0 Then Exit Sub
+        NuovaOsservazione(If(cmb_stazioni.SelectedIndex >= 0, cmb_stazioni.SelectedIndex + 1, ContaStazioni), 1, False)
+    End Sub
+
+    ' Rinumera i punti osservati selezionati: il primo prende il nome nuovo, i seguenti la sua parte
+    ' numerica più l'incremento.
+    Private Sub ToolStripMenuRinominaPuntiOsservati_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuRinominaPuntiOsservati.Click
+        Dim f As New frm_numeraPunti
+        Dialogo(f)
+        If f.Annulla Then f.Dispose() : Exit Sub
+        Dim Sinistra As String = "", Destra As String = "", Numero As Long = 0
+        AnalisiNome(f.txt_nomenuovo.Text.Trim, Sinistra, Destra, Numero)
+        Dim Incremento As Integer = Val(f.txt_incremento.Text.Trim)
+        f.Dispose()
+        ScriveUndo()
+        For r As Integer = Rmin To Rmax
+            Dim s As Integer = IndGriglia(r).stazione, p As Integer = IndGriglia(r).punto
+            If p < 1 Then Continue For
+            Dim Nome As String = Sinistra & (Numero + (r - Rmin) * Incremento).ToString & Destra
+            Do
+                FieldBook(s - 1).NomePunto(p - 1) = Nome
+                p += 1
+            Loop While p <= FieldBook(s - 1).NomePunto.Length AndAlso FieldBook(s - 1).AttivoPunto(p - 1) = -10
+        Next
+        RidisegnaGriglia()
+    End Sub
+
+    Private Sub ToolStripMenuManuale_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuManuale.Click
+        InserimentoManuale = True
+        PanelTesta.Visible = True
+        PanelTesta.Enabled = True
+        PanelTesta.BringToFront()
+    End Sub
+
+    ' Una nuova stazione in fondo al libretto, con un primo punto, scritta nella pagina del libretto.
+    Private Sub btn_NuovaStazione_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_NuovaStazione.Click
+        Dim Nt As Integer = 0
+        If Not IsNothing(FieldBook) Then Nt = FieldBook.Length
+        ScriveUndo()
+        SetMemoStazione(True, Nt + 1, "", 1.0R, "", "", 0, 0.0R, 0.0R, 0.0R, 0.0R, 0.0R, 0.0R, 0, 0.0R, 0.0R, 0.0R)
+        SetMemoPunto(True, Nt + 1, 1, "", 1.0R, "", "", 0.0R, -1.0R, 0.0R, 0.0R, 0.0R, 100.0R, -1.0R, -1.0R, -1.0R, -1.0R, 0.0R, 0.0R, 0.0R, 0.0R, 0.0R, 0.0R, 0.0R, 20, 760, 0, 0, 0, 0, 0.0R, 0.0R, 0.0R, 0.0R, 0.0R, 0.0R, 0, 0, 1, 0, "", 0.0R, 0.0R, 0.0R)
+        Dim f As New frm_PaginaLibretto
+        f.nuovoInserimento = True
+        f.Istaz = Nt + 1
+        f.Ipnt = 1
+        f.ComeRappresento = ComeRappresento
+        f.EsistonoMedie = EsistonoMedie
+        f.RadioButtonProvvisorieStazione.Checked = True
+        Dialogo(f)
+        If f.Annulla Then
+            ReDim Preserve FieldBook(Nt - 1)
+            CancellaUltimoUndo(ContaUndo)
+            ContaUndo -= 1
+        Else
+            ContaStazioni = Nt + 1
+            RidisegnaGriglia()
+            cmb_stazioni.Items.Add(FieldBook(Nt).NomeStazione)
+        End If
+        f.Dispose()
+    End Sub
+
+    Private Sub EsceToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles EsceToolStripMenuItem.Click
+        btnAnnulla_Click(sender, e)
+    End Sub
+
+End Class
