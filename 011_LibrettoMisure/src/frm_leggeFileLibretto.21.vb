@@ -109,6 +109,54 @@ Partial Public Class frm_leggeFileLibretto
         f.Dispose()
     End Sub
 
+    ''' <summary>
+    ''' Scrive il libretto in formato Leica GSI a 16 o 8 caratteri per dato, con le parole che legge
+    ''' LeggeFileGSI: stazione 11, 84, 85, 86, 88; osservazione (medie) 11, 21, 22, 31, 87 e 41 col
+    ''' codice. Angoli in gon (5 decimali), lunghezze in mm.
+    ''' </summary>
+    Sub EsportaLibrettoInGSI(ByVal Gsi16 As Boolean)
+        Dim NomeFileOutput As String = ""
+        NomeLibrettoEsportato("gsi", NomeFileOutput)
+        If NomeFileOutput = "" OrElse IsNothing(FieldBook) Then Exit Sub
+        Dim Cifre As Integer = If(Gsi16, 16, 8)
+        Dim Riga As Integer = 0
+        ' Una parola: codice, numero di riga o unità, segno e dato a Cifre caratteri.
+        Dim Parola = Function(Codice As String, Valore As Object) As String
+                         Dim Testo As String = If(TypeOf Valore Is String, CStr(Valore), Math.Abs(CLng(Valore)).ToString)
+                         If Testo.Length > Cifre Then Testo = Testo.Substring(Testo.Length - Cifre)
+                         Return Codice & If(TypeOf Valore Is String OrElse CLng(Valore) >= 0, "+", "-") & Testo.PadLeft(Cifre, "0"c) & " "
+                     End Function
+        Dim Linea = Function(Nome As String) As String
+                        Riga += 1
+                        Return If(Gsi16, "*", "") & Parola("11" & (Riga Mod 10000).ToString("0000"), Nome)
+                    End Function
+        Using sw As New StreamWriter(NomeFileOutput, False, System.Text.Encoding.Default)
+            For i As Integer = 1 To FieldBook.Length
+                With FieldBook(i - 1)
+                    If .NomeStazione = "" Then Continue For
+                    sw.WriteLine((Linea(.NomeStazione) & Parola("84..10", Math.Round(.CoordinateStazione.x * 1000)) & Parola("85..10", Math.Round(.CoordinateStazione.y * 1000)) &
+                                  Parola("86..10", Math.Round(.CoordinateStazione.z * 1000)) & Parola("88..10", Math.Round(.HsStazione * 1000))).TrimEnd)
+                    For k As Integer = 1 To If(.NomePunto Is Nothing, 0, .NomePunto.Length)
+                        If .NomePunto(k - 1) = "" OrElse .AttivoPunto(k - 1) = -10 Then Continue For
+                        Dim Testo As String = Linea(.NomePunto(k - 1)) & Parola("21.322", Math.Round(.LOmedia(k - 1) * 100000)) & Parola("22.322", Math.Round(.LVmedia(k - 1) * 100000)) &
+                                              Parola("31..00", Math.Round(.DTmedia(k - 1) * 1000)) & Parola("87..10", Math.Round(.HpPunto(k - 1) * 1000))
+                        If Trim(.InfoPunto(k - 1)) <> "" Then Testo &= Parola("41" & (Riga Mod 10000).ToString("0000"), .InfoPunto(k - 1).Trim)
+                        sw.WriteLine(Testo.TrimEnd)
+                    Next
+                End With
+            Next
+        End Using
+        MessageBox.Show(MsgLoader.GetMsg(1397) + " " + NomeFileOutput, "OK", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+    End Sub
+
+    Private Sub ToolStripMenuGSI16bit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuGSI16bit.Click
+        EsportaLibrettoInGSI(True)
+    End Sub
+
+    Private Sub ToolStripMenuGSI8bit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuGSI8bit.Click
+        EsportaLibrettoInGSI(False)
+    End Sub
+
     Private Sub EsceToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles EsceToolStripMenuItem.Click
         btnAnnulla_Click(sender, e)
     End Sub

@@ -10,6 +10,7 @@ Public Class Libretto2Tests
     Private Errore As Exception
 
     Private Function Host() As CadHost.MainForm
+        Finestra?.Dispose()
         CadHost.Host.Avvia()
         CadHost.Host.Documento = New CubeDoc.CubeDocument(New CubeDoc.CubeDocument.CreateCubeDocumentOptions With {.createLayer0 = True})
         Dim radice As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
@@ -36,6 +37,8 @@ Public Class Libretto2Tests
         AddHandler t.Tick, Sub()
                                If n >= passi.Length Then t.Stop() : Exit Sub
                                Dim aperti = Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).ToList
+                               ' the import's message of readings out of tolerance is closed
+                               aperti.FirstOrDefault(Function(x) x.GetType.Name = "frm_messaggio")?.Close()
                                Dim f As Form = aperti.FirstOrDefault(Function(x) x.GetType.Name = passi(n).Tipo)
                                If f Is Nothing OrElse (aperti.Count > 1 AndAlso f Is aperti(0)) Then Exit Sub
                                Dim azione As Action(Of Form) = passi(n).Azione
@@ -53,11 +56,11 @@ Public Class Libretto2Tests
     End Sub
 
     ' Mono's file dialog answered with a path (its folder first).
-    Private Shared Function Scrive(ByVal nome As String) As (String, Action(Of Form))
+    Private Shared Function Scrive(ByVal nome As String, Optional ByVal cartella As Boolean = True) As (String, Action(Of Form))
         Return ("DialogForm", Sub(d)
                                   Dim fd As Object = d.GetType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d)
                                   Dim campo = Function(n As String) GetType(FileDialog).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fd)
-                                  For Each voce As String In {Path.GetDirectoryName(nome), nome}
+                                  For Each voce As String In If(cartella, {Path.GetDirectoryName(nome), nome}, {nome})
                                       CType(campo("fileNameComboBox"), ComboBox).Text = voce
                                       CType(campo("openSaveButton"), Button).PerformClick()
                                   Next
@@ -94,8 +97,7 @@ Public Class Libretto2Tests
         Passi({Su("frm_leggeFileLibretto", Sub(f)
                                                C(Of RadioButton)(f, "rbt_Libretto").Checked = True
                                                Clicca(f, "btnSelFile")
-                                           End Sub), Scrive(If(Path.IsPathRooted(file), file, Prova(file))), Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti")),
-               Su("frm_messaggio", Sub(m) m.Close())}.Concat(poi).ToArray)
+                                           End Sub), Scrive(If(Path.IsPathRooted(file), file, Prova(file))), Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti"))}.Concat(poi).ToArray)
         h.Esegui("Importa libretto")
     End Sub
 
@@ -150,6 +152,26 @@ Public Class Libretto2Tests
         Assert.Equal(viste(2), viste(6))
         Assert.Equal(viste(1), viste(7))
         Assert.Equal(viste(0), viste(8))
+    End Sub
+
+    ' Each export of a book read from GSI-16, read back, gives the same book.
+    <Theory>
+    <InlineData("ToolStripMenuGSI16bit")>
+    <InlineData("ToolStripMenuGSI8bit")>
+    Public Sub EsportaGSIERilegge(ByVal comando As String)
+        Dim prima As List(Of String) = Nothing, dopo As List(Of String) = Nothing
+        Dim file As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "esportato.gsi")
+        Dim esci = Function(azione As Action(Of Form)) {Su("frm_leggeFileLibretto", Sub(f)
+                                                                                       azione(f)
+                                                                                       Voce(f, "EsceToolStripMenuItem")
+                                                                                   End Sub), ("MessageBoxForm", Sub(m) m.DialogResult = DialogResult.Yes)}
+        Libretto("rilievo16.gsi", Su("frm_leggeFileLibretto", Sub(f)
+                                                                  prima = Righe(f)
+                                                                  Voce(f, comando)
+                                                              End Sub), Scrive(file, False), Ok(), esci(Sub(f) Return)(0), esci(Nothing)(1))
+        Libretto(file, esci(Sub(f) dopo = Righe(f)))
+        Assert.Equal(2, prima.Count)
+        Assert.Equal(prima, dopo)
     End Sub
 
 End Class
