@@ -59,8 +59,6 @@ Partial Public Class frm_leggeFileLibretto
         End If
         objstreamwriterC.WriteLine(SpazioIniziale & "UNITS")
         Dim StringA As String = "GRADS"
-        ' ComeRappresento = 1 selects DMS. Any other value selects GRADS.
-        If ComeRappresento = 1 Then StringA = "DMS"
         objstreamwriterC.WriteLine(SpazioIniziale & SpazioIniziale & "ANGULAR" & SpazioIniziale & StringA)
         objstreamwriterC.WriteLine(SpazioIniziale & SpazioIniziale & "LINEAR" & SpazioIniziale & "METRE")
         objstreamwriterC.WriteLine(SpazioIniziale & SpazioIniziale & "TEMP" & SpazioIniziale & "CELSIUS")
@@ -73,7 +71,7 @@ Partial Public Class frm_leggeFileLibretto
         i = 0
         Do
             i += 1
-            If i >= NumStaz Then Exit Do
+            If i > NumStaz Then Exit Do
             If VarGlobal.FieldBook(i - 1).NomeStazione.Trim <> "" Then
                 ' A setup whose NomePunto array is Nothing has no points, so it is treated as zero
                 ' points instead of failing.
@@ -149,9 +147,10 @@ Partial Public Class frm_leggeFileLibretto
                     End If
 
                     TempoMisura = ""
+                    r = 0
                     Do
                         r += 1
-                        If r >= NumStaz Then Exit Do
+                        If r > NumStaz Then Exit Do
                         ' The station's own setup is skipped. Its date is taken from another setup
                         ' where it was observed as a target.
                         If r = i Then Continue Do
@@ -248,7 +247,7 @@ Partial Public Class frm_leggeFileLibretto
 
         '*** METEO SECTION
         objstreamwriterC.WriteLine("METEO")
-        objstreamwriterC.WriteLine(SpazioIniziale & "ELEMENTS (StnNo, StnID, Date, DryTemp, AtmPress, RefCoeff)StnNo, StnID, Date, DryTemp, AtmPress, RefCoeff")
+        objstreamwriterC.WriteLine(SpazioIniziale & "ELEMENTS (StnNo, StnID, Date, DryTemp, AtmPress, RefCoeff)")
         For i = 1 To NumStaz
             If VarGlobal.FieldBook(i - 1).NomeStazione <> "" Then
                 Dim Indice As Long = 0
@@ -301,7 +300,7 @@ Partial Public Class frm_leggeFileLibretto
         End If
 
         TestoStaz = SpazioIniziale & SpazioIniziale & Chr(34) & TestoStaz & Chr(34) & "," & SpazioIniziale
-        TestoStaz += SerialNumber & "," & SpazioIniziale & "0" & SpazioIniziale & "ZENITH;"
+        TestoStaz += SerialNumber & "," & SpazioIniziale & "0," & SpazioIniziale & "ZENITH;"
         objstreamwriterC.WriteLine(TestoStaz)
 
         objstreamwriterC.WriteLine(SpazioIniziale & "END INSTRUMENTS")

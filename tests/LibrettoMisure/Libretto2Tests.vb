@@ -174,4 +174,19 @@ Public Class Libretto2Tests
         Assert.Equal(prima, dopo)
     End Sub
 
+    ' The IDX export: angles in gon, one METEO header, each point once, the slopes of each station.
+    <Fact>
+    Public Sub EsportaIDX()
+        Dim file As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "esportato.idx")
+        Libretto("rilievo16.gsi", Su("frm_leggeFileLibretto", Sub(f) Voce(f, "ToolStripMenuItemExpIDX")), Scrive(file, False), Ok(),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "EsceToolStripMenuItem")), ("MessageBoxForm", Sub(m) m.DialogResult = DialogResult.Yes))
+        Dim righe As List(Of String) = IO.File.ReadAllLines(file).Select(Function(r) r.Replace(vbTab, " ").Trim).ToList
+        Assert.Contains("ANGULAR GRADS", righe)
+        Assert.Contains("ELEMENTS (StnNo, StnID, Date, DryTemp, AtmPress, RefCoeff)", righe)
+        Assert.Contains("""NN"", , 0, ZENITH;", righe)
+        Assert.Equal({"1", "2", "3"}, righe.SkipWhile(Function(r) Not r.StartsWith("POINTS")).Skip(1).TakeWhile(Function(r) r <> "END POINTS").Select(Function(r) r.Split(","c)(0)))
+        Assert.Equal({"2, ""101"", 50.001000, 100.000000, 50.002000, 1.600000, """";", "3, ""102"", 120.000000, 98.000000, 30.020000, 1.600000, """";"},
+                     righe.SkipWhile(Function(r) Not r.StartsWith("SLOPE")).Skip(1).TakeWhile(Function(r) r <> "END SLOPE").Select(Function(r) System.Text.RegularExpressions.Regex.Replace(r, " +", " ")))
+    End Sub
+
 End Class
