@@ -337,7 +337,7 @@ Partial Public Class frm_CalcoliTopografici
 
             ' The default cursor is shown while the modal dialog waits.
             Me.Cursor = Cursors.Default
-            dg.ShowDialog()
+            dg.ShowDialog() : Enabled = False : Enabled = True ' sotto Mono la finestra resta disabilitata dopo Hide
 
             ' On cancel the report is closed. No keeps the form open; Yes restores the undo copy
             ' and closes the form.

@@ -685,7 +685,7 @@ Partial Public Class frm_leggeFileLibretto
         f.ComeRappresento = ComeRappresento
         f.ContaUndo = ContaUndo
 
-        f.ShowDialog()
+        Dialogo(f)
 
     End Sub
 

@@ -44,7 +44,7 @@ Partial Public Class frm_leggeFileLibretto
         Dim st As String = Chr(1)
         frmRip.StriIntest = txt_NomeLibretto.Text + st + txt_dataStampa.Text + st + txt_località.Text + st + txt_operatore.Text + st + txt_strumento.Text + st + txt_serialnumber.Text + st + txt_descrizione.Text + st + txt_Nota1.Text + st + txt_nota2.Text + st + txt_nota3.Text + st + txt_nota4.Text + st + txt_nota5.Text + st + txt_nota6.Text + st + txt_nota7.Text + st + AllReport
 
-        frmRip.ShowDialog()
+        Dialogo(frmRip)
         ' On cancel, no result or starting value is copied back from the dialog.
         If frmRip.Annulla = True Then
             frmRip.Close()

@@ -189,4 +189,30 @@ Public Class Libretto2Tests
                      righe.SkipWhile(Function(r) Not r.StartsWith("SLOPE")).Skip(1).TakeWhile(Function(r) r <> "END SLOPE").Select(Function(r) System.Text.RegularExpressions.Regex.Replace(r, " +", " ")))
     End Sub
 
+    ' Detail points of the book from the starting orientation: the report through the viewer, the
+    ' computed points into the job.
+    <Fact>
+    Public Sub CalcoloDettaglio()
+        Dim vertici As List(Of String) = Nothing, report As String = Nothing, visto As String = Nothing
+        Libretto("rilievo16.gsi", Su("frm_leggeFileLibretto", Sub(f) Voce(f, "DettaglioToolStripMenuItem")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  Clicca(k, "btn_trasferisce")
+                                                  Clicca(k, "btnAvanti")
+                                              End Sub), Su("frm_OrientamentoPartenza", Sub(o) Clicca(o, "btnAvanti")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  vertici = C(Of ListBox)(k, "lst_vertici").Items.Cast(Of String).ToList
+                                                  report = IO.File.ReadAllText(Path.Combine(Finestra.CartellaTemp, "reportDetail.prt"))
+                                                  Clicca(k, "btn_report")
+                                              End Sub), Su("frmEditor", Sub(v)
+                                                                            visto = CStr(v.GetType.GetField("OpenFile").GetValue(v))
+                                                                            v.Close()
+                                                                        End Sub), Su("frm_CalcoliTopografici", Sub(k) Clicca(k, "btn_conferma")),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "InserisciLibrettoNelLavoroToolStripMenuItem")),
+                 Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti")))
+        Assert.Equal({"● 100"}, vertici)
+        Assert.Contains("101", report)
+        Assert.EndsWith("reportDetail.prt", visto)
+        Assert.Contains("Punto 101 codice : 1035.357", String.Join(vbLf, Finestra.Vista.Items.Cast(Of String)))
+    End Sub
+
 End Class
