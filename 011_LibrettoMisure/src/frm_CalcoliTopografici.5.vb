@@ -24,7 +24,8 @@ Partial Public Class frm_CalcoliTopografici
         btn_ripete.Visible = False
         ' Poligonale vincolata
         Dim EstPartenza = ListaStazioniPoliginale(0).CoorrdinateMisurate.x
-        Dim NordPartenza = ListaStazioniPoliginale(0).CoorrdinateMisurate.x
+        Dim NordPartenza = ListaStazioniPoliginale(0).CoorrdinateMisurate.y
+        PoligonaleChiusa = ContaStazioniPoligonale > 2 AndAlso ListaStazioniPoliginale(ContaStazioniPoligonale - 1).Stazione = ListaStazioniPoliginale(0).Stazione
 
 
         If PoligonaleVincolataAperta Then 'Aperta o vincolata (a un altro punto)
@@ -208,6 +209,7 @@ Partial Public Class frm_CalcoliTopografici
                 End If
             End If
         Next ii
+        FinePoligonale(myEst, myNord)
 
         btn_report.Visible = True
         btn_conferma.Visible = True

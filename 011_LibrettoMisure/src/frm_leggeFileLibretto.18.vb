@@ -686,6 +686,7 @@ Partial Public Class frm_leggeFileLibretto
         f.ContaUndo = ContaUndo
 
         Dialogo(f)
+        If f.CalcoloPoligonaleFine Then ContaUndo = f.ContaUndo : UndoCalcolo = ContaUndo : CalcoloEseguito = True
 
     End Sub
 

@@ -162,3 +162,44 @@ Partial Public Class frm_leggeFileLibretto
     End Sub
 
 End Class
+
+Partial Public Class frm_CalcoliTopografici
+
+    ''' <summary>
+    ''' Fine del calcolo della poligonale: l'errore di chiusura (poligonale chiusa sulla stazione di
+    ''' partenza o vincolata), le coordinate delle stazioni nel libretto e il report.
+    ''' </summary>
+    Private Sub FinePoligonale(ByVal myEst As Double, ByVal myNord As Double)
+        Dim Ultima As Integer = ContaStazioniPoligonale - 1
+        If PoligonaleChiusa Then ListaStazioniPoliginale(Ultima).CoorrdinateMisurate = ListaStazioniPoliginale(0).CoorrdinateMisurate
+        Dim fE As Double = myEst - ListaStazioniPoliginale(Ultima).CoorrdinateMisurate.x
+        Dim fN As Double = myNord - ListaStazioniPoliginale(Ultima).CoorrdinateMisurate.y
+        ScriveUndo()
+        myStream = New StreamWriter(ThpTempDir & "\reportDetail_2.prt", False)
+        RigheTab = 3
+        For i As Integer = 0 To Ultima
+            With ListaStazioniPoliginale(i)
+                FieldBook(.IndiLibretto - 1).CoordinateStazione = .CoorrdinateMisurate
+                ' 1 calcolata, salvo che sia nota (2)
+                If FieldBook(.IndiLibretto - 1).TipoStazione <> 2 Then FieldBook(.IndiLibretto - 1).TipoStazione = 1
+                AggiungeTabellaStazione(.IndiLibretto, .CoorrdinateMisurate.x, .CoorrdinateMisurate.y, .CoorrdinateMisurate.z)
+            End With
+        Next
+        If PoligonaleChiusa Or PoligonaleVincolata Then
+            RigheTab += 1
+            For Each Cella As String() In New String()() {New String() {"1", MsgLoader.GetMsg(40340)}, New String() {"3", MyOutFormat(Math.Sqrt(fE * fE + fN * fN), Dec_Coord, 0)}, New String() {"4", MyOutFormat(fE, Dec_Coord, 0)}, New String() {"5", MyOutFormat(fN, Dec_Coord, 0)}}
+                myStream.WriteLine("CELLTEXT")
+                myStream.WriteLine(RigheTab.ToString)
+                myStream.WriteLine(Cella(0))
+                myStream.WriteLine(Cella(1))
+            Next
+        End If
+        myStream.Close()
+        myStream = New StreamWriter(ThpTempDir & "\reportDetail_1.prt", False)
+        TestaTabellaDettaglio()
+        myStream.Close()
+        FormaFileTabella()
+        CalcoloPoligonaleFine = True
+    End Sub
+
+End Class

@@ -215,4 +215,29 @@ Public Class Libretto2Tests
         Assert.Contains("Punto 101 codice : 1035.357", String.Join(vbLf, Finestra.Vista.Items.Cast(Of String)))
     End Sub
 
+    ' A traverse on a made-up square loop of 100 m whose last side is 1 cm long: closed on its
+    ' starting station (the misclosure in the report) or open on the first three stations.
+    <Theory>
+    <InlineData(5, "Punto 4", "1100;2000", "0.010")>
+    <InlineData(3, "Punto 3", "1100;2100", Nothing)>
+    Public Sub CalcoloPoligonale(ByVal vertici As Integer, ByVal punto As String, ByVal coordinate As String, ByVal chiusura As String)
+        Dim report As String() = Nothing
+        Libretto("poligonale.gsi", Su("frm_leggeFileLibretto", Sub(f) Voce(f, "PoligonaleToolStripMenuItem")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  For i As Integer = 0 To vertici - 1
+                                                      C(Of ListBox)(k, "lst_stazioni").SelectedIndex = i
+                                                  Next
+                                                  Clicca(k, "btnAvanti")
+                                                  report = IO.File.ReadAllLines(Path.Combine(Finestra.CartellaTemp, "reportDetail.prt"))
+                                                  Clicca(k, "btn_report")
+                                              End Sub), Su("frmEditor", Sub(v) v.Close()), Su("frm_CalcoliTopografici", Sub(k) Clicca(k, "btn_conferma")),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "InserisciLibrettoNelLavoroToolStripMenuItem")),
+                 Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti")))
+        Dim riga As Integer = Array.IndexOf(report, AppShared.MsgLoader.GetMsg(40340))
+        Assert.Equal(chiusura, If(riga < 0, Nothing, report(riga + 4)))
+        ' the first line of the point is its station, computed
+        Dim valori = Finestra.Vista.Items.Cast(Of String).First(Function(r) r.StartsWith(punto & " codice : ")).Split(":"c)(1).Split(";"c)
+        Assert.Equal(coordinate, String.Join(";", valori.Take(2).Select(Function(v) Math.Round(Val(v), 3))))
+    End Sub
+
 End Class
