@@ -40,7 +40,8 @@ Public Class Libretto2Tests
                                ' the import's message of readings out of tolerance is closed
                                aperti.FirstOrDefault(Function(x) x.GetType.Name = "frm_messaggio")?.Close()
                                Dim f As Form = aperti.FirstOrDefault(Function(x) x.GetType.Name = passi(n).Tipo)
-                               If f Is Nothing OrElse (aperti.Count > 1 AndAlso f Is aperti(0)) Then Exit Sub
+                               ' a window still at work (its DoEvents let the timer in) is waited for
+                               If f Is Nothing OrElse (aperti.Count > 1 AndAlso f Is aperti(0)) OrElse f.Cursor Is Cursors.WaitCursor Then Exit Sub
                                Dim azione As Action(Of Form) = passi(n).Azione
                                n += 1
                                f.BeginInvoke(Sub()
