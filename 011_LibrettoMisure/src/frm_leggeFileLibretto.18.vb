@@ -684,6 +684,7 @@ Partial Public Class frm_leggeFileLibretto
         f.CartellaLavoroAttuale = CartellaLavoroAttuale
         f.ComeRappresento = ComeRappresento
         f.ContaUndo = ContaUndo
+        f.NomeLibretto = NomeLibretto
 
         Dialogo(f)
         If f.CalcoloPoligonaleFine Then ContaUndo = f.ContaUndo : UndoCalcolo = ContaUndo : CalcoloEseguito = True
