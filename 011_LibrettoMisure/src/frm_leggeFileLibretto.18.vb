@@ -684,8 +684,10 @@ Partial Public Class frm_leggeFileLibretto
         f.CartellaLavoroAttuale = CartellaLavoroAttuale
         f.ComeRappresento = ComeRappresento
         f.ContaUndo = ContaUndo
+        f.NomeLibretto = NomeLibretto
 
-        f.ShowDialog()
+        Dialogo(f)
+        If f.CalcoloPoligonaleFine Then ContaUndo = f.ContaUndo : UndoCalcolo = ContaUndo : CalcoloEseguito = True
 
     End Sub
 

@@ -1,0 +1,244 @@
+Imports System.Reflection
+Imports LibrettoMisure
+
+' The field book's editing handlers, its GSI and IDX exports and its calculations, from the host's
+' commands on a book imported from a GSI file.
+Public Class Libretto2Tests
+    Implements IDisposable
+
+    Private Finestra As CadHost.MainForm
+    Private Errore As Exception
+
+    Private Function Host() As CadHost.MainForm
+        Finestra?.Dispose()
+        CadHost.Host.Avvia()
+        CadHost.Host.Documento = New CubeDoc.CubeDocument(New CubeDoc.CubeDocument.CreateCubeDocumentOptions With {.createLayer0 = True})
+        Dim radice As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        CType(GetType(frm_leggeFileLibretto).Assembly.GetType("LibrettoMisure.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase).Reset()
+        Finestra = New CadHost.MainForm With {.CartellaTemp = Path.Combine(radice, "temp"), .CartellaLavoro = Path.Combine(radice, "lavoro") & Path.DirectorySeparatorChar}
+        Directory.CreateDirectory(Finestra.CartellaLavoro)
+        Return Finestra
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            f.Dispose()
+        Next
+        Finestra?.Dispose()
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+        If Errore IsNot Nothing Then Throw Errore
+    End Sub
+
+    ' Runs the steps one after another, each on the topmost visible window of its type name.
+    Private Sub Passi(ByVal ParamArray passi() As (Tipo As String, Azione As Action(Of Form)))
+        Dim n As Integer = 0
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               If n >= passi.Length Then t.Stop() : Exit Sub
+                               Dim aperti = Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).ToList
+                               ' the import's message of readings out of tolerance is closed
+                               aperti.FirstOrDefault(Function(x) x.GetType.Name = "frm_messaggio")?.Close()
+                               Dim f As Form = aperti.FirstOrDefault(Function(x) x.GetType.Name = passi(n).Tipo)
+                               ' a window still at work (its DoEvents let the timer in) is waited for
+                               If f Is Nothing OrElse (aperti.Count > 1 AndAlso f Is aperti(0)) OrElse f.Cursor Is Cursors.WaitCursor Then Exit Sub
+                               Dim azione As Action(Of Form) = passi(n).Azione
+                               n += 1
+                               f.BeginInvoke(Sub()
+                                                 Try
+                                                     azione(f)
+                                                 Catch ex As Exception
+                                                     Errore = ex
+                                                     Application.OpenForms.Cast(Of Form).ToList.ForEach(Sub(x) x.Hide())
+                                                 End Try
+                                             End Sub)
+                           End Sub
+        t.Start()
+    End Sub
+
+    ' Mono's file dialog answered with a path (its folder first).
+    Private Shared Function Scrive(ByVal nome As String, Optional ByVal cartella As Boolean = True) As (String, Action(Of Form))
+        Return ("DialogForm", Sub(d)
+                                  Dim fd As Object = d.GetType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d)
+                                  Dim campo = Function(n As String) GetType(FileDialog).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fd)
+                                  For Each voce As String In If(cartella, {Path.GetDirectoryName(nome), nome}, {nome})
+                                      CType(campo("fileNameComboBox"), ComboBox).Text = voce
+                                      CType(campo("openSaveButton"), Button).PerformClick()
+                                  Next
+                              End Sub)
+    End Function
+
+    Private Shared Function Su(ByVal tipo As String, ByVal azione As Action(Of Form)) As (String, Action(Of Form))
+        Return (tipo, azione)
+    End Function
+
+    Private Shared Function Ok() As (String, Action(Of Form))
+        Return ("MessageBoxForm", Sub(m) m.DialogResult = DialogResult.OK)
+    End Function
+
+    Private Shared Function C(Of T As Control)(ByVal f As Form, ByVal nome As String) As T
+        Return CType(f.Controls.Find(nome, True)(0), T)
+    End Function
+
+    Private Shared Sub Voce(ByVal f As Form, ByVal nome As String)
+        CType(f.GetType.GetField("_" & nome, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), ToolStripMenuItem).PerformClick()
+    End Sub
+
+    Private Shared Sub Indietro(ByVal f As Form)
+        f.GetType.GetMethod("PictureBoxUndo_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
+    End Sub
+
+    Private Shared Function Righe(ByVal f As Form) As List(Of String)
+        Return C(Of DataGridView)(f, "DataGridViewMisure").Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Take(8).Select(Function(x) CStr(If(x.Value, "")).Trim))).ToList
+    End Function
+
+    ' The book of a GSI file in book mode, then the steps on the book's form; Esci leaves it.
+    Private Sub Libretto(ByVal file As String, ByVal ParamArray poi() As (String, Action(Of Form)))
+        Dim h = Host()
+        Passi({Su("frm_leggeFileLibretto", Sub(f)
+                                               C(Of RadioButton)(f, "rbt_Libretto").Checked = True
+                                               Clicca(f, "btnSelFile")
+                                           End Sub), Scrive(If(Path.IsPathRooted(file), file, Prova(file))), Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti"))}.Concat(poi).ToArray)
+        h.Esegui("Importa libretto")
+    End Sub
+
+    Private Shared Function Prova(ByVal nome As String) As String
+        Return Path.GetFullPath(Path.Combine(CadHost.Host.CartellaDati, "..", "tests", "LibrettoMisure", nome))
+    End Function
+
+    Private Shared Function Campo(ByVal f As Form, ByVal nome As String) As Object
+        Return f.GetType.GetField(nome, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+    End Function
+
+    ' Insert before row 1, renumber both rows, a new station by hand with its observation, then
+    ' undo each step back to the book as read; a cancelled page leaves no undo step.
+    <Fact>
+    Public Sub InserisceRinumeraENuovaStazioneConUndo()
+        Dim viste As New List(Of List(Of String)), undo As New List(Of Integer)
+        Dim pagina = Function(nome As String) Su("frm_PaginaLibretto", Sub(p)
+                                                                           C(Of TextBox)(p, "txt_NomePunto").Text = nome
+                                                                           Clicca(p, "btnAvanti")
+                                                                       End Sub)
+        Dim annulla = Su("frm_PaginaLibretto", Sub(p) Clicca(p, "btnAnnulla"))
+        Dim guarda = Function(azione As Action(Of Form)) Su("frm_leggeFileLibretto", Sub(f)
+                                                                                        viste.Add(Righe(f))
+                                                                                        undo.Add(CInt(Campo(f, "ContaUndo")))
+                                                                                        azione(f)
+                                                                                    End Sub)
+        Libretto("rilievo16.gsi",
+                 guarda(Sub(f) Voce(f, "ToolStripMenuInserireOsservazione")), pagina("150"),
+                 guarda(Sub(f)
+                            f.GetType.GetField("Rmax", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, 1)
+                            Voce(f, "ToolStripMenuRinominaPuntiOsservati")
+                        End Sub), Su("frm_numeraPunti", Sub(n)
+                                                            C(Of TextBox)(n, "txt_nomenuovo").Text = "P7"
+                                                            C(Of TextBox)(n, "txt_incremento").Text = "2"
+                                                            Clicca(n, "btnAvanti")
+                                                        End Sub),
+                 guarda(Sub(f) Voce(f, "ToolStripMenuManuale")), guarda(Sub(f) Clicca(f, "btn_NuovaStazione")),
+                 Su("frm_PaginaLibretto", Sub(p)
+                                              C(Of TextBox)(p, "txt_nomestazione").Text = "200"
+                                              C(Of TextBox)(p, "txt_NomePunto").Text = "201"
+                                              Clicca(p, "btnAvanti")
+                                          End Sub),
+                 guarda(Sub(f) Clicca(f, "btn_nuovaOsservazione")), annulla,
+                 guarda(Sub(f) Indietro(f)), Ok(), guarda(Sub(f) Indietro(f)), Ok(),
+                 guarda(Sub(f) Indietro(f)), Ok(), guarda(Sub(f) Voce(f, "EsceToolStripMenuItem")),
+                 ("MessageBoxForm", Sub(m) m.DialogResult = DialogResult.Yes))
+        Assert.Equal({"100|101", "100|102"}, viste(0).Select(Function(r) String.Join("|", r.Split("|"c)(1), r.Split("|"c)(3))))
+        Assert.Equal({"150", "101", "102"}, viste(1).Select(Function(r) r.Split("|"c)(3)))
+        Assert.Equal({"P7", "P9", "102"}, viste(2).Select(Function(r) r.Split("|"c)(3)))
+        Assert.Equal("200|1.000|201", String.Join("|", viste(4).Last.Split("|"c).Skip(1).Take(3)))
+        Assert.Equal({0, 1, 2, 2, 3, 3, 2, 1, 0}, undo)
+        Assert.Equal(viste(2), viste(6))
+        Assert.Equal(viste(1), viste(7))
+        Assert.Equal(viste(0), viste(8))
+    End Sub
+
+    ' Each export of a book read from GSI-16, read back, gives the same book.
+    <Theory>
+    <InlineData("ToolStripMenuGSI16bit")>
+    <InlineData("ToolStripMenuGSI8bit")>
+    Public Sub EsportaGSIERilegge(ByVal comando As String)
+        Dim prima As List(Of String) = Nothing, dopo As List(Of String) = Nothing
+        Dim file As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "esportato.gsi")
+        Dim esci = Function(azione As Action(Of Form)) {Su("frm_leggeFileLibretto", Sub(f)
+                                                                                       azione(f)
+                                                                                       Voce(f, "EsceToolStripMenuItem")
+                                                                                   End Sub), ("MessageBoxForm", Sub(m) m.DialogResult = DialogResult.Yes)}
+        Libretto("rilievo16.gsi", Su("frm_leggeFileLibretto", Sub(f)
+                                                                  prima = Righe(f)
+                                                                  Voce(f, comando)
+                                                              End Sub), Scrive(file, False), Ok(), esci(Sub(f) Return)(0), esci(Nothing)(1))
+        Libretto(file, esci(Sub(f) dopo = Righe(f)))
+        Assert.Equal(2, prima.Count)
+        Assert.Equal(prima, dopo)
+    End Sub
+
+    ' The IDX export: angles in gon, one METEO header, each point once, the slopes of each station.
+    <Fact>
+    Public Sub EsportaIDX()
+        Dim file As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "esportato.idx")
+        Libretto("rilievo16.gsi", Su("frm_leggeFileLibretto", Sub(f) Voce(f, "ToolStripMenuItemExpIDX")), Scrive(file, False), Ok(),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "EsceToolStripMenuItem")), ("MessageBoxForm", Sub(m) m.DialogResult = DialogResult.Yes))
+        Dim righe As List(Of String) = IO.File.ReadAllLines(file).Select(Function(r) r.Replace(vbTab, " ").Trim).ToList
+        Assert.Contains("ANGULAR GRADS", righe)
+        Assert.Contains("ELEMENTS (StnNo, StnID, Date, DryTemp, AtmPress, RefCoeff)", righe)
+        Assert.Contains("""NN"", , 0, ZENITH;", righe)
+        Assert.Equal({"1", "2", "3"}, righe.SkipWhile(Function(r) Not r.StartsWith("POINTS")).Skip(1).TakeWhile(Function(r) r <> "END POINTS").Select(Function(r) r.Split(","c)(0)))
+        Assert.Equal({"2, ""101"", 50.001000, 100.000000, 50.002000, 1.600000, """";", "3, ""102"", 120.000000, 98.000000, 30.020000, 1.600000, """";"},
+                     righe.SkipWhile(Function(r) Not r.StartsWith("SLOPE")).Skip(1).TakeWhile(Function(r) r <> "END SLOPE").Select(Function(r) System.Text.RegularExpressions.Regex.Replace(r, " +", " ")))
+    End Sub
+
+    ' Detail points of the book from the starting orientation: the report through the viewer, the
+    ' computed points into the job.
+    <Fact>
+    Public Sub CalcoloDettaglio()
+        Dim vertici As List(Of String) = Nothing, report As String = Nothing, visto As String = Nothing
+        Libretto("rilievo16.gsi", Su("frm_leggeFileLibretto", Sub(f) Voce(f, "DettaglioToolStripMenuItem")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  Clicca(k, "btn_trasferisce")
+                                                  Clicca(k, "btnAvanti")
+                                              End Sub), Su("frm_OrientamentoPartenza", Sub(o) Clicca(o, "btnAvanti")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  vertici = C(Of ListBox)(k, "lst_vertici").Items.Cast(Of String).ToList
+                                                  report = IO.File.ReadAllText(Path.Combine(Finestra.CartellaTemp, "reportDetail.prt"))
+                                                  Clicca(k, "btn_report")
+                                              End Sub), Su("frmEditor", Sub(v)
+                                                                            visto = CStr(v.GetType.GetField("OpenFile").GetValue(v))
+                                                                            v.Close()
+                                                                        End Sub), Su("frm_CalcoliTopografici", Sub(k) Clicca(k, "btn_conferma")),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "InserisciLibrettoNelLavoroToolStripMenuItem")),
+                 Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti")))
+        Assert.Equal({"● 100"}, vertici)
+        Assert.Contains("101", report)
+        Assert.EndsWith("reportDetail.prt", visto)
+        Assert.Contains("Punto 101 codice : 1035.357", String.Join(vbLf, Finestra.Vista.Items.Cast(Of String)))
+    End Sub
+
+    ' A traverse on a made-up square loop of 100 m whose last side is 1 cm long: closed on its
+    ' starting station (the misclosure in the report) or open on the first three stations.
+    <Theory>
+    <InlineData(5, "Punto 4", "1100;2000", "0.010")>
+    <InlineData(3, "Punto 3", "1100;2100", Nothing)>
+    Public Sub CalcoloPoligonale(ByVal vertici As Integer, ByVal punto As String, ByVal coordinate As String, ByVal chiusura As String)
+        Dim report As String() = Nothing
+        Libretto("poligonale.gsi", Su("frm_leggeFileLibretto", Sub(f) Voce(f, "PoligonaleToolStripMenuItem")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  For i As Integer = 0 To vertici - 1
+                                                      C(Of ListBox)(k, "lst_stazioni").SelectedIndex = i
+                                                  Next
+                                                  Clicca(k, "btnAvanti")
+                                                  report = IO.File.ReadAllLines(Path.Combine(Finestra.CartellaTemp, "reportDetail.prt"))
+                                                  Clicca(k, "btn_report")
+                                              End Sub), Su("frmEditor", Sub(v) v.Close()), Su("frm_CalcoliTopografici", Sub(k) Clicca(k, "btn_conferma")),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "InserisciLibrettoNelLavoroToolStripMenuItem")),
+                 Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti")))
+        Dim riga As Integer = Array.IndexOf(report, AppShared.MsgLoader.GetMsg(40340))
+        Assert.Equal(chiusura, If(riga < 0, Nothing, report(riga + 4)))
+        ' the first line of the point is its station, computed
+        Dim valori = Finestra.Vista.Items.Cast(Of String).First(Function(r) r.StartsWith(punto & " codice : ")).Split(":"c)(1).Split(";"c)
+        Assert.Equal(coordinate, String.Join(";", valori.Take(2).Select(Function(v) Math.Round(Val(v), 3))))
+    End Sub
+
+End Class
