@@ -8,6 +8,7 @@ Public Class LibrettoMisureTests
     Private Radice As String
     Private Finestra As CadHost.MainForm
     Private Errore As Exception
+    Private ReadOnly Orologi As New List(Of Func(Of Integer))
     Private ReadOnly Visti As New List(Of String)
 
     ' The host on a temporary job folder and temporary folder, with the book's settings as shipped.
@@ -30,6 +31,8 @@ Public Class LibrettoMisureTests
         GC.Collect()
         GC.WaitForPendingFinalizers()
         If Errore IsNot Nothing Then Throw Errore
+        ' every step taken, none left to act on the next test's windows
+        Assert.All(Orologi, Sub(o) Assert.Equal(0, o()))
     End Sub
 
     Private Shared Function Prova(ByVal nome As String) As String
@@ -38,16 +41,20 @@ Public Class LibrettoMisureTests
 
     ''' <summary>
     ''' Runs the steps one after another, each on the window of its type name when no dialog stands over
-    ''' it; a message box's text is kept in Visti.
+    ''' it and it is enabled; a message box's text is kept in Visti.
     ''' </summary>
     Private Sub Passi(ByVal ParamArray passi() As (Tipo As String, Azione As Action(Of Form)))
         Dim n As Integer = 0
         Dim t As New Timer With {.Interval = 100}
+        Orologi.Add(Function()
+                        t.Stop()
+                        Return passi.Length - n
+                    End Function)
         AddHandler t.Tick, Sub()
                                If n >= passi.Length Then t.Stop() : Exit Sub
                                Dim aperti = Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).ToList
                                Dim f As Form = aperti.FirstOrDefault(Function(x) x.GetType.Name = passi(n).Tipo)
-                               If f Is Nothing OrElse (aperti.Count > 1 AndAlso f Is aperti(0)) Then Exit Sub
+                               If f Is Nothing OrElse Not f.Enabled OrElse (aperti.Count > 1 AndAlso f Is aperti(0)) Then Exit Sub
                                If f.GetType.Name = "MessageBoxForm" Then Visti.Add(CStr(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                                Dim azione As Action(Of Form) = passi(n).Azione
                                n += 1
@@ -203,7 +210,7 @@ Public Class LibrettoMisureTests
         Passi(("frm_messaggio", Sub(m) m.Close()), Su(Sub(f)
                      riletta = Righe(f, "DataGridViewMisure")
                      Clicca(f, "btnAnnulla")
-                 End Sub), Risponde(DialogResult.Yes))
+                 End Sub))
         h.Esegui("Libretto del lavoro")
         Assert.Equal({"rilievorw5"}, h.NomiLibretti)
         Assert.Equal(letta, riletta)
@@ -256,6 +263,8 @@ Public Class LibrettoMisureTests
                      End Sub), Risponde(DialogResult.Yes))
             h.Esegui("Libretto R2/R2SPlus")
         Finally
+            ' the search leaves the process in the support's folder (ChDir)
+            Directory.SetCurrentDirectory(Radice)
             Directory.Delete(supporto, True)
         End Try
         Assert.Equal(Path.Combine(supporto, "FILE", "rilievo.dat"), scelto)
