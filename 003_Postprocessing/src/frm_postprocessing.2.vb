@@ -324,13 +324,13 @@ Partial Public Class frm_postprocessing
         If ckbCode = True And ckbL1 = False And ckbL2 = False And ckbL5 = False Then
             ConfiguraCalcolo = "dgps"
         End If
-        ' l1 is always present, even when ckbL1 is unchecked. L2 plus L5 gives "l1+l2+l5".
+        ' l1 is always present, even when ckbL1 is unchecked. L2 plus L5 gives "l1+2+3" (RTKLIB).
         ConfiguraFrequenze = "l1"
         If ckbL2 Then
-            ConfiguraFrequenze += "+l2"
+            ConfiguraFrequenze += "+2"
         End If
         If ckbL5 Then
-            ConfiguraFrequenze += "+l5"
+            ConfiguraFrequenze += "+3"
         End If
 
         ConfiguraSegnaleRumore = ""

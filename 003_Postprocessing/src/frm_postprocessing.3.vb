@@ -11,7 +11,7 @@ Partial Public Class frm_postprocessing
         Dim sr As New System.IO.StreamWriter(ConfPoint, False)
         ' Any other TipoCalcolo writes an empty file.
         Select Case TipoCalcolo
-            Case "Stop&Go"
+            Case "Stop&Go", "Static"
                 ' Values are padded to 11 characters so the trailing # comment stays in one
                 ' column.
                 For t As Integer = 1 To RigheStaticConf
@@ -279,7 +279,7 @@ Partial Public Class frm_postprocessing
             Dim YYLog As String = ""
             CtRinex += 1
             ReDim Preserve RinexOutput(CtRinex - 1)
-            RinexOutput(CtRinex - 1) &= ThpTempDir & "\RinexOut_" & NumLog.ToString & ".obs"
+            RinexOutput(CtRinex - 1) &= Path.Combine(ThpTempDir, "RinexOut_" & NumLog.ToString & ".obs")
             ' Any old output is deleted first so the existence check below reflects only this
             ' conversion.
             If File.Exists(RinexOutput(CtRinex - 1)) Then File.Delete(RinexOutput(CtRinex - 1))
@@ -290,6 +290,7 @@ Partial Public Class frm_postprocessing
             ' A missing output makes the caller drop the file's grid row.
             If Not File.Exists(RinexOutput(CtRinex - 1)) Then
                 MessageBox.Show(MsgLoader.GetMsg(63006) & " " & NomeLog, MsgLoader.GetMsg(452), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                CtRinex -= 1
                 Return False
             End If
         End If
@@ -388,10 +389,10 @@ Partial Public Class frm_postprocessing
         openFileDialog1.Dispose()
         If txt_filedatigrezzi.Text.Trim <> "" Then
             txt_filedatigrezzi.Text.Trim()
-            ' Scans back to the last "\" or ":" and keeps the path up to it, separator included;
-            ' "C:\Lavori\a.log" gives "C:\Lavori\".
+            ' Scans back to the last path separator or ":" and keeps the path up to it, separator
+            ' included; "C:\Lavori\a.log" gives "C:\Lavori\".
             For w As Integer = Len(txt_filedatigrezzi.Text.Trim) To 1 Step -1
-                If Mid(txt_filedatigrezzi.Text.Trim, w, 1) = "\" Or Mid(txt_filedatigrezzi.Text.Trim, w, 1) = ":" Then
+                If Mid(txt_filedatigrezzi.Text.Trim, w, 1) = Path.DirectorySeparatorChar Or Mid(txt_filedatigrezzi.Text.Trim, w, 1) = ":" Then
                     CartellaLavoroAttuale = Mid(txt_filedatigrezzi.Text.Trim, 1, w)
                     Exit For
                 End If

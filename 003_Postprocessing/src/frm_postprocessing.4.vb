@@ -284,6 +284,7 @@ Partial Public Class frm_postprocessing
                                             eWGS, AsseMinoreWGS, AsseMaggioreWGS)
             BGeoLat = GeoLatBase * 180 / PI
             BGeoLon = GeoLonBase * 180 / PI
+            BGeoAlt = AltBase
 
             Dim secoB As Double
             secoB = tsi
@@ -509,7 +510,7 @@ Partial Public Class frm_postprocessing
             Lon = PostProcessPoint(I - 1).Measured.Lon
             Alt = PostProcessPoint(I - 1).Measured.Alt
 
-            If Lon < LonMin Or Lon > LonMax Or Alt < LatMin Or Lat > LatMax Or
+            If Lon < LonMin Or Lon > LonMax Or Lat < LatMin Or Lat > LatMax Or
            Lon < LonMin Or Lon > LonMax Or Lat < LatMin Or Lat > LatMax Then
                 MessageBox.Show(MsgLoader.GetMsg(2456), MsgLoader.GetMsg(458), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Return False
@@ -544,12 +545,12 @@ Partial Public Class frm_postprocessing
         Dim Lon As Double
         Dim Alt As Double
 
-        ' The first point's Measured fields go in as the geocentric inputs. PostProcessPoint must
+        ' The first point's geocentric coordinates go in. PostProcessPoint must
         ' hold at least one element here. The outputs come back in radians and are turned into
         ' degrees for VerificaSistemaRiferimento.
-        RefSystemDatum.Geodesia.Da_Geocentriche_a_Geografiche(PostProcessPoint(0).Measured.Lat, _
-                                                      PostProcessPoint(0).Measured.Lon, _
-                                                      PostProcessPoint(0).Measured.Alt, _
+        RefSystemDatum.Geodesia.Da_Geocentriche_a_Geografiche(PostProcessPoint(0).Geocentrica.x, _
+                                                      PostProcessPoint(0).Geocentrica.y, _
+                                                      PostProcessPoint(0).Geocentrica.z, _
                                                       Lat, Lon, Alt, _
                                                       eWGS, _
                                                       AsseMinoreWGS, _

@@ -16,12 +16,12 @@ Partial Public Class frm_postprocessing
 
         If NumeroFileLog = 0 Then
             MessageBox.Show(MsgLoader.GetMsg(63017), MsgLoader.GetMsg(458), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            TabProcessing.TabIndex = 1
+            TabProcessing.SelectedIndex = 1
             Exit Sub
         End If
         If DataGridViewBase.RowCount = 0 Then
             MessageBox.Show(MsgLoader.GetMsg(63018), MsgLoader.GetMsg(458), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            TabProcessing.TabIndex = 1
+            TabProcessing.SelectedIndex = 1
             Exit Sub
         End If
 
@@ -37,7 +37,7 @@ Partial Public Class frm_postprocessing
         Next
         If ContaSat = 0 Then
             MessageBox.Show(MsgLoader.GetMsg(63019), MsgLoader.GetMsg(458), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            TabProcessing.TabIndex = 1
+            TabProcessing.SelectedIndex = 1
             Exit Sub
         End If
 
@@ -203,7 +203,7 @@ Partial Public Class frm_postprocessing
                     FormVisualizza.Dispose()
                     objReaderRINEX2.Close()
                     objReaderRINEX2.Dispose()
-                    MessageBox.Show(MsgLoader.GetMsg(63006) & " " & DataGridViewLog.Rows(CtRinex - 1).Cells(1).Value, MsgLoader.GetMsg(452), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    MessageBox.Show(MsgLoader.GetMsg(63006) & " " & DataGridViewLog.Rows(i - 1).Cells(1).Value, MsgLoader.GetMsg(452), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Exit Sub
                 End If
 
@@ -242,7 +242,7 @@ Partial Public Class frm_postprocessing
                         Exit Sub
                     End If
 
-                    input = objReaderRINEX2.ReadLine().Trim
+                    input = objReaderRINEX2.ReadLine()
                     ' Lines with these exact prefixes, and the marker, antenna-delta and
                     ' approximate-position lines, are blanked. They are then neither parsed as
                     ' epochs nor kept as they were.
@@ -404,7 +404,7 @@ Partial Public Class frm_postprocessing
 
                         Else
 
-                            StringaNuovaRinex = ThpTempDir & "\RinexOut_" & i.ToString & "_Point_" & Punto & ".obs"
+                            StringaNuovaRinex = Path.Combine(ThpTempDir, "RinexOut_" & i.ToString & "_Point_" & Punto & ".obs")
                             objWriterBase = New StreamWriter(StringaNuovaRinex, False)
 
                             For k As Integer = 1 To LineeRINEX2
@@ -482,7 +482,7 @@ Partial Public Class frm_postprocessing
                                     Exit Sub
                                 End If
 
-                                input = objReaderRINEX2.ReadLine().Trim
+                                input = objReaderRINEX2.ReadLine()
                                 If input.StartsWith(">                              3  5") Then
                                     input = ""
                                 End If
@@ -609,15 +609,15 @@ Partial Public Class frm_postprocessing
 
                             ' StringaCenter is reused for the configuration path. The epoch line
                             ' it held has already been written.
-                            StringaCenter = ThpTempDir & "\Conf_" & i.ToString & "_Point_" & Punto & ".txt"
+                            StringaCenter = Path.Combine(ThpTempDir, "Conf_" & i.ToString & "_Point_" & Punto & ".txt")
                             PreparaConfigurazioni(StringaCenter, NumeroPunto, CoordLat, CoordLon, CoordAlt, NomeAnt, MinimoRapporto)
-                            RigaDaEseguire = "rnx2rtkp -k """ & StringaCenter & """ """ & StringaNuovaRinex & """ " & RinexBaseObs & " "
+                            RigaDaEseguire = "rnx2rtkp -k """ & StringaCenter & """ """ & StringaNuovaRinex & """ """ & RinexBaseObs & """ "
 
                             StrCord = ""
                             For ContaD As Integer = 1 To DataGridViewNavigazione.Rows.Count
                                 If DataGridViewNavigazione.Rows(ContaD - 1).Cells(0).Value = True Then
                                     If Not DataGridViewNavigazione.Rows(ContaD - 1).Cells(1).Value = "" Then
-                                        StrCord = StrCord & DataGridViewNavigazione.Rows(ContaD - 1).Cells(1).Value & " "
+                                        StrCord = StrCord & """" & DataGridViewNavigazione.Rows(ContaD - 1).Cells(1).Value & """ "
                                     End If
                                 End If
                             Next
@@ -627,7 +627,7 @@ Partial Public Class frm_postprocessing
                             [Global] = True
                             ' The old output file is deleted first, so the existence check after
                             ' the solver reflects only this run.
-                            Dim StringaOutput As String = ThpTempDir & "\Result_" & Punto & ".txt"
+                            Dim StringaOutput As String = Path.Combine(ThpTempDir, "Result_" & Punto & ".txt")
                             If File.Exists(StringaOutput) Then
                                 File.Delete(StringaOutput)
                             End If
@@ -672,7 +672,7 @@ Partial Public Class frm_postprocessing
                                     input = objReader5.ReadLine().Trim
                                     If Not input.Trim = "" Then
                                         Select Case TipoCalcolo
-                                            Case "Stop&Go"
+                                            Case "Stop&Go", "Static"
                                                 RigaStd = input
                                                 ' Lines starting with "%" are skipped. RigaStd still
                                                 ' ends up holding the last non-blank line, which may
@@ -780,7 +780,7 @@ Partial Public Class frm_postprocessing
                             End If
 
                             Select Case TipoCalcolo
-                                Case "Stop&Go"
+                                Case "Stop&Go", "Static"
                                     ' If the last line is a "%" line, there were no solution rows
                                     ' after it, and the point gets no result.
                                     If Mid(RigaStd, 1, 1) = "%" Then
@@ -818,7 +818,7 @@ Partial Public Class frm_postprocessing
 
                             If [Global] = True Then
                                 Select Case TipoCalcolo
-                                    Case "Stop&Go"
+                                    Case "Stop&Go", "Static"
                                         ' The last quality-1 row is preferred. Without one, the
                                         ' last row read is used.
                                         If Not TestRis = "" Then RigaStd = TestRis
@@ -888,8 +888,9 @@ Partial Public Class frm_postprocessing
                             ' Stop&Go row read had quality 1, or when the ratio threshold has
                             ' reached 1 or below. Otherwise the ratio is lowered and the solver
                             ' runs again. Starting from MinRatio 3.0, the passes run at 3.0, 2.9,
-                            ' 2.8 and so on until the threshold drops to about 1.
-                            If Not [Global] = True OrElse TestPerfomance = 1 OrElse MinimoRapporto <= 1 Then
+                            ' 2.8 and so on until the threshold drops to about 1. Kinematic runs once:
+                            ' its configuration takes no ratio.
+                            If Not [Global] = True OrElse TestPerfomance = 1 OrElse MinimoRapporto <= 1 OrElse TipoCalcolo = "Kinematic" Then
                                 Exit Do
                             End If
 
@@ -1002,19 +1003,19 @@ Partial Public Class frm_postprocessing
                             CalcolaArcoSecondo(CoordLatR, CoordLonR, [ME], MN, MetriE, MetriN)
                             DataGridViewRisultati.Rows(ContaRisultati - 1).Cells(12).Value = MyOutFormat((CoordLat - CoordLatR) * MetriN, "0.0000", 0)
                             DataGridViewRisultati.Rows(ContaRisultati - 1).Cells(13).Value = MyOutFormat((CoordLon - CoordLonR) * MetriE, "0.0000", 0)
-                            DataGridViewRisultati.Rows(ContaRisultati - 1).Cells(14).Value = MyOutFormat(CoordAlt - CoordAltR + DhB, "0.0000", 0)
+                            DataGridViewRisultati.Rows(ContaRisultati - 1).Cells(14).Value = MyOutFormat(CoordAlt - (CoordAltR + DhB), "0.0000", 0)
 
                             ' The new plane coordinates are the measured ones shifted by those
                             ' metric differences. East goes to x, north to y and height to z. The
                             ' same values are shown in the coordinates grid.
                             PostProcessPoint(NumeroPunto - 1).NewCoordinates.x = PostProcessPoint(NumeroPunto - 1).MeasCoord.x - (CoordLon - CoordLonR) * MetriE
                             PostProcessPoint(NumeroPunto - 1).NewCoordinates.y = PostProcessPoint(NumeroPunto - 1).MeasCoord.y - (CoordLat - CoordLatR) * MetriN
-                            PostProcessPoint(NumeroPunto - 1).NewCoordinates.z = PostProcessPoint(NumeroPunto - 1).MeasCoord.z - (CoordAlt - CoordAltR + DhB)
+                            PostProcessPoint(NumeroPunto - 1).NewCoordinates.z = PostProcessPoint(NumeroPunto - 1).MeasCoord.z - (CoordAlt - (CoordAltR + DhB))
 
                             DataGridViewCoordinates.Rows(ContaRisultati - 1).Cells(0).Value = Punto
                             DataGridViewCoordinates.Rows(ContaRisultati - 1).Cells(1).Value = MyOutFormat(PostProcessPoint(NumeroPunto - 1).MeasCoord.x - (CoordLon - CoordLonR) * MetriE, "0.0000", 0)
                             DataGridViewCoordinates.Rows(ContaRisultati - 1).Cells(2).Value = MyOutFormat(PostProcessPoint(NumeroPunto - 1).MeasCoord.y - (CoordLat - CoordLatR) * MetriN, "0.0000", 0)
-                            DataGridViewCoordinates.Rows(ContaRisultati - 1).Cells(3).Value = MyOutFormat(PostProcessPoint(NumeroPunto - 1).MeasCoord.z - (CoordAlt - CoordAltR + DhB), "0.0000", 0)
+                            DataGridViewCoordinates.Rows(ContaRisultati - 1).Cells(3).Value = MyOutFormat(PostProcessPoint(NumeroPunto - 1).MeasCoord.z - (CoordAlt - (CoordAltR + DhB)), "0.0000", 0)
 
                         Else
 

@@ -74,6 +74,7 @@ Partial Public Class frm_postprocessing
         ' fifteen-row block. Example: two complete points and one 63022 row add 15 + 15 + 3 = 33
         ' rows.
         For i = 1 To Me.DataGridViewRisultati.Rows.Count
+            If Me.DataGridViewRisultati.Rows(i - 1).IsNewRow Then Exit For
             If Me.DataGridViewRisultati.Rows(i - 1).Cells(1).Value = MsgLoader.GetMsg(63022) Then
                 cont = cont + 3
             Else
@@ -930,9 +931,7 @@ Partial Public Class frm_postprocessing
         Me.Cursor = Cursors.Default
 
         Dim editPrt As New ThEditor.ShowEditor
-        ' Windows file names are not case-sensitive, so "Postprocessing.prt" opens the file
-        ' written as "postprocessing.prt".
-        editPrt.VisualizzaEditor(ThpTempDir & "\" & "Postprocessing.prt", 2, Nothing, 0, 0)
+        editPrt.VisualizzaEditor(ThpTempDir & "\" & "postprocessing.prt", 2, Nothing, 0, 0)
 
     End Sub
 

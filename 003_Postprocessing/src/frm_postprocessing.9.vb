@@ -136,7 +136,7 @@ Partial Public Class frm_postprocessing
                             ' The output name uses the grid row number i, not CtRinex, so row 3
                             ' always gives ThpTempDir\RinexOut_3.obs. Rows that are unselected or
                             ' already Rinex leave gaps in the numbering but never share a name.
-                            RinexOutput(CtRinex - 1) += ThpTempDir & "\" & "RinexOut_" & i.ToString & ".obs"
+                            RinexOutput(CtRinex - 1) += Path.Combine(ThpTempDir, "RinexOut_" & i.ToString & ".obs")
 
                             'cancella il file di output se gia esiste
                             If File.Exists(RinexOutput(CtRinex - 1)) = True Then

@@ -21,6 +21,7 @@ Public Class MainForm
         Comandi.Add("Apri report", AddressOf ApriReport)
         Comandi.Add("Triangolazione", AddressOf Triangolazione)
         Comandi.Add("Caratteristiche punti GPS", AddressOf CaratteristicheGPS)
+        Comandi.Add("Postprocessing GPS", AddressOf PostprocessingGPS)
         For Each nome As String In Comandi.Keys
             Dim n As String = nome
             MenuComandi.DropDownItems.Add(n, Nothing, Sub() Esegui(n))

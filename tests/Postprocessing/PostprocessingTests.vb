@@ -1,0 +1,220 @@
+Imports System.Reflection
+Imports Postprocessing
+
+Public Class PostprocessingTests
+
+    ' I dati sintetici di genera.py, fatti una volta: base.24o, base.24n, rover.obs, controller.db, vero.txt
+    Private Shared ReadOnly Dati As String = Genera()
+
+    Private Shared Function Genera() As String
+        CadHost.Host.Avvia()
+        Dim d As String = Path.Combine(Path.GetTempPath, "PostprocessingTest")
+        Dim p = Process.Start(New ProcessStartInfo("python3", """" & Path.Combine(CadHost.Host.CartellaDati, "..", "tests", "Postprocessing", "genera.py") & """ """ & d & """") With {.UseShellExecute = False})
+        p.WaitForExit()
+        Return d
+    End Function
+
+    ' nome -> latitudine, longitudine, quota ellissoidica, est, nord veri
+    Private Shared Function Vero() As Dictionary(Of String, Double())
+        Return File.ReadAllLines(Path.Combine(Dati, "vero.txt")).Select(Function(r) r.Split(" "c)).ToDictionary(Function(c) c(0), Function(c) c.Skip(1).Select(Function(v) Val(v)).ToArray)
+    End Function
+
+    Private Shared Function Ctl(Of T As Control)(ByVal f As Form, ByVal nome As String) As T
+        Return DirectCast(f.Controls.Find(nome, True)(0), T)
+    End Function
+
+    ' Scrive il file nel dialogo di apertura che si apre e preme Apri.
+    Private Shared Sub ScegliFile(ByVal nome As String)
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub() Apri(timer, Path.Combine(Dati, nome))
+        timer.Start()
+    End Sub
+
+    Private Shared Sub Apri(ByVal timer As Timer, ByVal file As String)
+        Dim f = Application.OpenForms.OfType(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso x.Text = "Open")
+        If f Is Nothing Then Exit Sub
+        timer.Stop()
+        Dim dlg = f.GetType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+        Dim campo = Function(n As String) GetType(FileDialog).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg)
+        campo("fileNameComboBox").Text = """" & file & """"
+        campo("openSaveButton").PerformClick()
+    End Sub
+
+    ' Porta in vista la scheda del pulsante e lo preme.
+    Private Shared Sub Premi(ByVal f As Form, ByVal nome As String)
+        Dim b As Control = Ctl(Of Control)(f, nome), p As Control = b
+        While Not TypeOf p Is TabPage
+            p = p.Parent
+        End While
+        DirectCast(p.Parent, TabControl).SelectedTab = DirectCast(p, TabPage)
+        Clicca(f, nome)
+    End Sub
+
+    ' Il dialogo del sistema di riferimento si chiude solo quando il suo ciclo modale è partito.
+    Private Shared Sub Dopo(ByVal azione As Action)
+        Dim t As New Timer With {.Interval = 500}
+        AddHandler t.Tick, Sub(s, e)
+                               t.Stop()
+                               azione()
+                           End Sub
+        t.Start()
+    End Sub
+
+    Private Shared Sub Voce(ByVal f As Form, ByVal nome As String)
+        DirectCast(f.GetType.GetProperty("PopMenuProcessamento", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), ContextMenuStrip).Items(nome).PerformClick()
+    End Sub
+
+    ' Chiude i messaggi che si aprono (una domanda chiusa vale come "non No").
+    Private Shared Function ChiudiMessaggi() As Timer
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each m In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.Name = "MessageBoxForm").ToList
+                                   m.Close()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ' Apre il comando dell'host sul database del controller, carica rover e base (la navigazione la trova da sé),
+    ' riprende i parametri predefiniti e fa lavorare il form.
+    Private Shared Function Esegui(ByVal lavoro As Action(Of frm_postprocessing)) As CadHost.MainForm
+        Dim host As New CadHost.MainForm, msg As Timer = ChiudiMessaggi()
+        Rispondi(Of frm_postprocessing)(Sub(f)
+                                            ScegliFile("rover.obs")
+                                            Premi(f, "btnSelFileDatiGrezzi")
+                                            ScegliFile("base.24o")
+                                            Premi(f, "btnselfilerinexbase")
+                                            Premi(f, "btn_ripristina")
+                                            lavoro(f)
+                                        End Sub)
+        host.PostprocessingGPS(Path.Combine(Dati, "controller.db"))
+        msg.Stop()
+        Return host
+    End Function
+
+    ' Calcolo nel modo dato; ogni punto corretto cade sul vero entro la deviazione che RTKLIB dichiara.
+    Private Shared Sub Calcola(ByVal f As frm_postprocessing, ByVal modo As String, ByVal stato As String)
+        Ctl(Of ComboBox)(f, "cmb_process").Text = modo
+        Premi(f, "btn_calcolo")
+        Dim v = Vero()
+        For Each p In f.PostProcessPoint
+            Assert.Equal(stato, p.NuovoStato)
+            Assert.InRange((p.Corrected.Lat - v(p.Nome)(0)) * 111137.0, -p.StDevN, p.StDevN)
+            Assert.InRange((p.Corrected.Lon - v(p.Nome)(1)) * 78239.0, -p.StDevE, p.StDevE)
+            Assert.InRange(p.Corrected.Alt - v(p.Nome)(2), -p.StDevQ, p.StDevQ)
+            Assert.InRange(p.NewCoordinates.z - v(p.Nome)(2), -p.StDevQ, p.StDevQ)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub CaricaRoverBaseNavigazioneEParametriConIPredefiniti()
+        Dim log, base, nav As String, elev As String = ""
+        Esegui(Sub(f)
+                   log = f.DataGridViewLog.Rows(0).Cells(2).Value & " " & f.DataGridViewLog.Rows(0).Cells(3).Value & " " & f.DataGridViewLog.Rows(0).Cells(4).Value
+                   base = Ctl(Of DataGridView)(f, "DataGridViewBase").Rows(0).Cells(2).Value
+                   nav = f.DataGridViewNavigazione.Rows(0).Cells(1).Value
+                   Ctl(Of TextBox)(f, "txt_elevation").Text = "30"
+                   Premi(f, "btn_ripristina")
+                   elev = Ctl(Of TextBox)(f, "txt_elevation").Text
+                   Clicca(f, "btnAnnulla")
+               End Sub)
+        Assert.Equal("Rinex 12-03-2024/10:00:00.0000000 12-03-2024/10:02:55.0000000", log)
+        Assert.Equal("BASE", base)
+        Assert.Equal(Path.Combine(Dati, "base.24n"), nav)
+        Assert.Equal("15", elev)
+    End Sub
+
+    <Fact>
+    Public Sub StopAndGoRisolveFixedAncheRilanciandoIPuntiNonCalcolati()
+        Dim nd As String = "", host = Esegui(Sub(f)
+                                                  Ctl(Of TextBox)(f, "txt_elevation").Text = "85"
+                                                  Premi(f, "btn_calcolo")
+                                                  nd = f.DataGridViewRisultati.Rows(0).Cells(1).Value & " " & f.DataGridViewRiassunto.Rows(0).Cells(1).Value
+                                                  Ctl(Of TextBox)(f, "txt_elevation").Text = "15"
+                                                  Voce(f, "ToolStripMenuItemRicalcolaND")
+                                                  Calcola(f, "Stop&Go", "fixed")
+                                                  Clicca(f, "btnAnnulla")
+                                              End Sub)
+        Assert.Equal("N.D. 3", nd)
+    End Sub
+
+    <Fact>
+    Public Sub CinematicoStaticoEUnPuntoSoloDannoIPuntiVeri()
+        Dim testo As String = ""
+        Esegui(Sub(f)
+                   Calcola(f, "Kinematic", "fixed")
+                   Calcola(f, "Static", "fixed")
+                   f.DataGridViewRisultati.GetType.GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.DataGridViewRisultati, {New DataGridViewCellEventArgs(0, 1)})
+                   Voce(f, "ToolStripMenuItemProcessamento")
+                   testo = Ctl(Of Button)(f, "btn_calcolo").Text
+                   Calcola(f, "Stop&Go", "fixed")
+                   Clicca(f, "btnAnnulla")
+               End Sub)
+        Assert.Equal("Calcola il punto P2", testo)
+    End Sub
+
+    <Fact>
+    Public Sub IlSistemaDiRiferimentoProiettaIPuntiInUtm()
+        Dim v = Vero(), utm = New ProjNet.CoordinateSystems.Transformations.CoordinateTransformationFactory().CreateFromCoordinateSystems(
+            ProjNet.CoordinateSystems.GeographicCoordinateSystem.WGS84, ProjNet.CoordinateSystems.ProjectedCoordinateSystem.WGS84_UTM(32, True)).MathTransform
+        Esegui(Sub(f)
+                   Calcola(f, "Stop&Go", "fixed")
+                   ' il dialogo offre "Null" (nessun geoide) se c'è la cartella dei geoidi
+                   Directory.CreateDirectory(Path.Combine(CadHost.Host.CartellaDati, "Geoids"))
+                   Rispondi(Of RefSystemDatum.Frm_refDatum)(Sub(d) Dopo(Sub() Clicca(d, "btnAvanti")))
+                   Premi(f, "btn_sistemariferimento")
+                   Premi(f, "btn_calcola")
+                   For Each p In f.PostProcessPoint
+                       Dim en() As Double = utm.Transform({v(p.Nome)(1), v(p.Nome)(0)})
+                       Assert.InRange(p.NewCoordinates.x - en(0), -p.StDevE, p.StDevE)
+                       Assert.InRange(p.NewCoordinates.y - en(1), -p.StDevN, p.StDevN)
+                   Next
+                   Assert.Equal("UTM zone 32N", Ctl(Of TextBox)(f, "txt_proiezione").Text)
+                   Clicca(f, "btnAnnulla")
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub IlReportSiVedeNelVisoreDi001()
+        Dim testi As New List(Of String)
+        Esegui(Sub(f)
+                   Calcola(f, "Stop&Go", "fixed")
+                   Rispondi(Of ThEditor.frmEditor)(Sub(e)
+                                                       testi.AddRange(e.Pagine.SelectMany(Function(pg) pg).Select(Function(x) x.Testo))
+                                                       e.Close()
+                                                   End Sub)
+                   Premi(f, "btn_report")
+                   Clicca(f, "btnAnnulla")
+               End Sub)
+        Assert.Contains("Soluzioni fixed: 3", testi)
+        Assert.Contains("Nome punto Stato Satelliti Maschera elevazione Soglia ratio", testi)
+        Assert.Equal(3, testi.LongCount(Function(t) t.StartsWith("P") And t.Contains(" fixed 8 15.0 ")))
+    End Sub
+
+    <Fact>
+    Public Sub FineLavoroPortaIPuntiNelDocumentoDellHost()
+        Dim nuovi As frm_postprocessing.pp() = Nothing
+        For Each nuovo In {True, False}
+            Dim host = Esegui(Sub(f)
+                                  Calcola(f, "Stop&Go", "fixed")
+                                  Rispondi(Of frm_prosegue)(Sub(p)
+                                                                Ctl(Of TextBox)(p, "txt_nomelibretto").Text = "Rilievo PP"
+                                                                Ctl(Of TextBox)(p, "txt_estensione").Text = "_pp"
+                                                                Clicca(p, If(nuovo, "btn_nuovolavoro", "btn_sostituisce"))
+                                                            End Sub)
+                                  Clicca(f, "btnAvanti")
+                                  nuovi = f.PostProcessPoint
+                              End Sub)
+            Assert.Equal(If(nuovo, "Nuovo libretto GPS Rilievo PP: 3 punti", "Punti GPS sostituiti: 3 punti"), host.Vista.Items(host.Vista.Items.Count - 1))
+            Dim doc = CadHost.Host.Documento
+            For Each p In nuovi
+                Dim pt = Enumerable.Range(1, doc.GetPuntiTopo.GetCount).Select(Function(k) doc.GetPuntiTopo.PointByIndex(k)).Last(Function(q) q.Nome = p.Nome & If(nuovo, "_pp", ""))
+                Assert.Equal({p.NewCoordinates.x, p.NewCoordinates.y, p.NewCoordinates.z, 7}, {pt.Pos.x, pt.Pos.y, pt.Pos.z, pt.ColoreSimb})
+                Assert.Equal(AppShared.MsgLoader.GetMsg(61500), doc.GetLayers.LayerByIndex(pt.Layer).Nome)
+                Assert.Equal(If(nuovo, "Rilievo PP", "controller"), pt.Descrizione)
+            Next
+        Next
+    End Sub
+
+End Class
