@@ -570,6 +570,8 @@ Partial Public Class frm_postprocessing
         Annulla = dlg.Annulla
         dlg.Close()
         dlg.Dispose()
+        ' Mono leaves this form disabled after a dialog that ends with Hide.
+        Enabled = True
 
 
         If Annulla = False Then

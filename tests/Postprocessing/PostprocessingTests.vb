@@ -188,8 +188,9 @@ Public Class PostprocessingTests
                    Clicca(f, "btnAnnulla")
                End Sub)
         Assert.Contains("Soluzioni fixed: 3", testi)
-        Assert.Contains("Nome punto Stato Satelliti Maschera elevazione Soglia ratio", testi)
-        Assert.Equal(3, testi.LongCount(Function(t) t.StartsWith("P") And t.Contains(" fixed 8 15.0 ")))
+        Assert.Equal({"P1", "fixed", "8", "15.0", "3.0"}, testi.Skip(testi.IndexOf("P1")).Take(5))
+        Assert.Equal(3, testi.Where(Function(t) t = "fixed").Count)
+        Assert.Contains("Frequenze           : L1+2+3", testi)
     End Sub
 
     <Fact>
@@ -207,11 +208,12 @@ Public Class PostprocessingTests
                                   nuovi = f.PostProcessPoint
                               End Sub)
             Assert.Equal(If(nuovo, "Nuovo libretto GPS Rilievo PP: 3 punti", "Punti GPS sostituiti: 3 punti"), host.Vista.Items(host.Vista.Items.Count - 1))
-            Dim doc = CadHost.Host.Documento
+            Dim doc = CadHost.Host.Documento, c As New CaratteristichePuntiGPS.frm_caratteristichePuntiGPS(doc)
+            c.Show() : c.Close()
             For Each p In nuovi
                 Dim pt = Enumerable.Range(1, doc.GetPuntiTopo.GetCount).Select(Function(k) doc.GetPuntiTopo.PointByIndex(k)).Last(Function(q) q.Nome = p.Nome & If(nuovo, "_pp", ""))
-                Assert.Equal({p.NewCoordinates.x, p.NewCoordinates.y, p.NewCoordinates.z, 7}, {pt.Pos.x, pt.Pos.y, pt.Pos.z, pt.ColoreSimb})
-                Assert.Equal(AppShared.MsgLoader.GetMsg(61500), doc.GetLayers.LayerByIndex(pt.Layer).Nome)
+                Assert.Equal({p.NewCoordinates.x, p.NewCoordinates.y, p.NewCoordinates.z, c.ColoreFixed, c.NumeroSimboloFixed}, {pt.Pos.x, pt.Pos.y, pt.Pos.z, pt.ColoreSimb, pt.Simbolo})
+                Assert.Equal(c.LayerFixed, doc.GetLayers.LayerByIndex(pt.Layer).Nome)
                 Assert.Equal(If(nuovo, "Rilievo PP", "controller"), pt.Descrizione)
             Next
         Next
