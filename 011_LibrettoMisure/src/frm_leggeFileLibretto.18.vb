@@ -26,7 +26,7 @@ Partial Public Class frm_leggeFileLibretto
                 formMis.EsistonoMedie = EsistonoMedie
                 formMis.Inserimentolinea = False
                 formMis.AggiungeLinea = False
-                formMis.ShowDialog()
+                formMis.ShowDialog() : Enabled = True
                 If formMis.Annulla Then
                     formMis.Close()
                     formMis.Dispose()
@@ -452,7 +452,7 @@ Partial Public Class frm_leggeFileLibretto
             Case 2, 4 : formModifica.TipoValore = 1
             Case Else : formModifica.TipoValore = 0
         End Select
-        formModifica.ShowDialog()
+        formModifica.ShowDialog() : Enabled = True
 
         If formModifica.Annulla Then
             formModifica.Close()
@@ -548,7 +548,7 @@ Partial Public Class frm_leggeFileLibretto
                         formcontrolla.txt_nomenuovo.Text = valore
                         formcontrolla.txt_nomevecchio.Text = NomeVecchio
 
-                        formcontrolla.ShowDialog()
+                        formcontrolla.ShowDialog() : Enabled = True
 
                         If formcontrolla.Annulla Then
                             formcontrolla.Close()
@@ -680,8 +680,14 @@ Partial Public Class frm_leggeFileLibretto
         Dim f As New frm_CalcoliTopografici
         f.TipoCalcolo = "poligonale"
         f.lbl_istruz.Text = MsgLoader.GetMsg(40100)
+        f.ThpTempDir = ThpTempDir
+        f.CartellaLavoroAttuale = CartellaLavoroAttuale
+        f.ComeRappresento = ComeRappresento
+        f.ContaUndo = ContaUndo
+        f.NomeLibretto = NomeLibretto
 
-        f.ShowDialog()
+        Dialogo(f)
+        If f.CalcoloPoligonaleFine Then ContaUndo = f.ContaUndo : UndoCalcolo = ContaUndo : CalcoloEseguito = True
 
     End Sub
 

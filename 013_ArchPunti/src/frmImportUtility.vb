@@ -83,7 +83,7 @@ Public Class frmImportUtility
                 Exit For
             End If
         Next
-        NomeFile = Percorso & "\" & NomeFile
+        NomeFile = Path.Combine(Percorso, Path.GetFileName(NomeFile))
         ' File.Copy without the overwrite flag throws if the target exists, so any file of the
         ' same name is deleted first.
         If File.Exists(NomeFile) Then
