@@ -21,6 +21,7 @@ Public Class MainForm
         Comandi.Add("Apri report", AddressOf ApriReport)
         Comandi.Add("Triangolazione", AddressOf Triangolazione)
         Comandi.Add("Caratteristiche punti GPS", AddressOf CaratteristicheGPS)
+        Comandi.Add("Postprocessing GPS", AddressOf PostprocessingGPS)
         Comandi.Add("Archivio punti", Sub() ArchivioPunti(1))
         Comandi.Add("Coordinate da archivio", Sub() ArchivioPunti(2))
         Comandi.Add("Lat. Long. da archivio", Sub() ArchivioPunti(3))
