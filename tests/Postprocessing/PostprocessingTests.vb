@@ -78,10 +78,10 @@ Public Class PostprocessingTests
 
     ' Apre il comando dell'host sul database del controller, carica rover e base (la navigazione la trova da sé),
     ' riprende i parametri predefiniti e fa lavorare il form.
-    Private Shared Function Esegui(ByVal lavoro As Action(Of frm_postprocessing)) As CadHost.MainForm
+    Private Shared Function Esegui(ByVal lavoro As Action(Of frm_postprocessing), Optional ByVal rover As String = "rover.obs") As CadHost.MainForm
         Dim host As New CadHost.MainForm, msg As Timer = ChiudiMessaggi()
         Rispondi(Of frm_postprocessing)(Sub(f)
-                                            ScegliFile("rover.obs")
+                                            ScegliFile(rover)
                                             Premi(f, "btnSelFileDatiGrezzi")
                                             ScegliFile("base.24o")
                                             Premi(f, "btnselfilerinexbase")
@@ -123,6 +123,17 @@ Public Class PostprocessingTests
         Assert.Equal("BASE", base)
         Assert.Equal(Path.Combine(Dati, "base.24n"), nav)
         Assert.Equal("15", elev)
+    End Sub
+
+    <Theory, InlineData("rover.ubx", "Ublox"), InlineData("rover.log", "NovAtel")>
+    Public Sub IlLogGrezzoDelRoverPassaPerConvbin(ByVal log As String, ByVal scheda As String)
+        Dim riga As String = ""
+        Esegui(Sub(f)
+                   riga = String.Join(" ", Enumerable.Range(2, 3).Select(Function(c) f.DataGridViewLog.Rows(0).Cells(c).Value))
+                   Calcola(f, "Stop&Go", "fixed")
+                   Clicca(f, "btnAnnulla")
+               End Sub, log)
+        Assert.Equal(scheda & " 12-03-2024/10:00:00.0000000 12-03-2024/10:02:55.0000000", riga)
     End Sub
 
     <Fact>

@@ -1,9 +1,10 @@
 #!/usr/bin/env python3
 # Dati sintetici per il postprocessing: effemeridi broadcast GPS (base.24n), base Rinex 2.11
 # (base.24o), rover Rinex 3.02 fermo 60 s su ogni punto (rover.obs), database del controller
-# (controller.db, tabelle Point e GPSCoordinate di 008) e coordinate vere (vero.txt).
+# (controller.db, tabelle Point e GPSCoordinate di 008) e coordinate vere (vero.txt); le stesse
+# osservazioni del rover come log u-blox (rover.ubx, UBX-RXM-RAWX) e NovAtel (rover.log, RANGEB).
 # Codice e fase L1/L2 senza rumore né atmosfera, ambiguità intere. Uso: genera.py cartella
-import math, os, random, re, sqlite3, sys
+import math, os, random, re, sqlite3, struct, sys, zlib
 
 C, MU, OMGE = 299792458.0, 3.986005e14, 7.2921151467e-5
 LAM = (C / 1575.42e6, C / 1227.60e6)
@@ -119,15 +120,32 @@ with open(os.path.join(dir_, 'base.24o'), 'w') as f:
         f.write(' 24  3 12%3d%3d%11.7f  0%3d' % (cal(t)[3:] + (len(o),)) + ''.join('G%02d' % s for s, _, _ in o) + '\n')
         for s, p, l in o:
             f.write('%14.3f  %14.3f  %14.3f  %14.3f  \n' % (p, l[0], l[1], p))
-vero = []
+vero, rov = [], []
 with open(os.path.join(dir_, 'rover.obs'), 'w') as f:
     f.write(testata(3.02, 'ROVER', xyz(*punti['P1']), 0, 'G    4 C1C L1C C2W L2W                                      SYS / # / OBS TYPES'))
     for k, t in enumerate(epoche):
         pt = punti['P%d' % (k // EPOCHE + 1)]
         o = oss([a + HP * b for a, b in zip(xyz(*pt), su(*pt[:2]))], t)
+        rov.append((t, o))
         f.write('> %4d %02d %02d %02d %02d%11.7f  0%3d\n' % (cal(t) + (len(o),)))
         for s, p, l in o:
             f.write('G%02d%14.3f  %14.3f  %14.3f  %14.3f  \n' % (s, p, l[0], l[1], p))
+
+# Log grezzi: u-blox con L1C/A e L2CL (sigId 0 e 3), trkStat pr, fase e mezzo ciclo validi, checksum
+# Fletcher; NovAtel RANGEB con L1C/A e L2P semicodeless (tipo 0 e 9), ADR = -fase, CRC-32 con
+# registro iniziale 0. Tempo di aggancio crescente, così convbin non segna salti di ciclo.
+with open(os.path.join(dir_, 'rover.ubx'), 'wb') as u, open(os.path.join(dir_, 'rover.log'), 'wb') as n:
+    for k, (t, o) in enumerate(rov):
+        m = struct.pack('<dHbBBB2x', t, WEEK, 18, 2 * len(o), 1, 1) + b''.join(
+            struct.pack('<ddfBBBBHBBBBBx', p, l[j], 0, 0, s, 3 * j, 0, min(64500, int(t - t0) * 1000 + 1000), 45, 0, 0, 0, 7)
+            for s, p, l in o for j in (0, 1))
+        m = bytes([2, 0x15]) + struct.pack('<H', len(m)) + m
+        u.write(b'\xb5\x62' + m + bytes([sum(m) % 256, sum((len(m) - i) * b for i, b in enumerate(m)) % 256]))
+        m = struct.pack('<I', 2 * len(o)) + b''.join(
+            struct.pack('<HHdfdffffI', s, 0, p, 0.1, -l[j], 0.01, 0, 45, t - t0 + 10, 0x1C04 | 9 * j << 21)
+            for s, p, l in o for j in (0, 1))
+        m = b'\xaa\x44\x12\x1c' + struct.pack('<HBBHHBBHIIHH', 43, 0, 32, len(m), k, 0, 180, WEEK, int(t * 1000), 0, 0, 0) + m
+        n.write(m + struct.pack('<I', zlib.crc32(m, 0xFFFFFFFF) ^ 0xFFFFFFFF))
 
 # Database del controller: le tabelle come le crea 008, posizioni misurate a circa un metro dal vero
 src = os.path.join(os.path.dirname(os.path.abspath(__file__)), '..', '..', '008_CubeADriver', 'src')
