@@ -21,9 +21,9 @@ Partial Public Class frm_leggeFileLibretto
 
         Dim i, r As Integer
         Dim n, nCifre As Integer
-        ' Point numbers are positions in boxPoint, so it must be filled before any index is looked
-        ' up.
-        If VarGlobal.boxPoint.Count = 0 Then RiempieBoxPoint()
+        ' Point numbers are positions in boxPoint, so it is filled from this book before any index
+        ' is looked up (a book read before may have left its own points there).
+        RiempieBoxPoint()
         Dim nPunti As Single = VarGlobal.boxPoint.Count
         ' nCifre ends up one more than the number of digits in the point count. For example, 150
         ' points gives 15, then 1.5, then 0.15, so nCifre = 4 and the numbers are right-aligned in

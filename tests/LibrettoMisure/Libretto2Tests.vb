@@ -179,6 +179,7 @@ Public Class Libretto2Tests
     <Fact>
     Public Sub EsportaIDX()
         Dim file As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "esportato.idx")
+        VarGlobal.boxPoint.Add("punto di un libretto letto prima")
         Libretto("rilievo16.gsi", Su("frm_leggeFileLibretto", Sub(f) Voce(f, "ToolStripMenuItemExpIDX")), Scrive(file, False), Ok(),
                  Su("frm_leggeFileLibretto", Sub(f) Voce(f, "EsceToolStripMenuItem")), ("MessageBoxForm", Sub(m) m.DialogResult = DialogResult.Yes))
         Dim righe As List(Of String) = IO.File.ReadAllLines(file).Select(Function(r) r.Replace(vbTab, " ").Trim).ToList
