@@ -79,6 +79,8 @@ Public Class PostprocessingTests
     ' Apre il comando dell'host sul database del controller, carica rover e base (la navigazione la trova da sé),
     ' riprende i parametri predefiniti e fa lavorare il form.
     Private Shared Function Esegui(ByVal lavoro As Action(Of frm_postprocessing), Optional ByVal rover As String = "rover.obs") As CadHost.MainForm
+        ' un documento nuovo: quello di un'altra prova può nominare un geoide che non c'è più
+        CadHost.Host.Documento = New CubeDoc.CubeDocument(New CubeDoc.CubeDocument.CreateCubeDocumentOptions With {.createLayer0 = True})
         Dim host As New CadHost.MainForm, msg As Timer = ChiudiMessaggi()
         Rispondi(Of frm_postprocessing)(Sub(f)
                                             ScegliFile(rover)
