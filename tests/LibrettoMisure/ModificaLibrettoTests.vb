@@ -1,0 +1,136 @@
+Imports System.Reflection
+Imports LibrettoMisure
+
+' The field book from a data collector, its editing, views, parameters, known points, reports,
+' descriptions and the transfer of its points into the job, from the host's commands.
+Public Class ModificaLibrettoTests
+    Implements IDisposable
+
+    Private Finestra As CadHost.MainForm
+    Private Errore As Exception
+
+    Private Function Host() As CadHost.MainForm
+        CadHost.Host.Avvia()
+        CadHost.Host.Documento = New CubeDoc.CubeDocument(New CubeDoc.CubeDocument.CreateCubeDocumentOptions With {.createLayer0 = True})
+        Dim radice As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        CType(GetType(frm_leggeFileLibretto).Assembly.GetType("LibrettoMisure.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase).Reset()
+        Finestra = New CadHost.MainForm With {.CartellaTemp = Path.Combine(radice, "temp"), .CartellaLavoro = Path.Combine(radice, "lavoro") & Path.DirectorySeparatorChar}
+        Directory.CreateDirectory(Finestra.CartellaLavoro)
+        Return Finestra
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            f.Dispose()
+        Next
+        Finestra?.Dispose()
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+        If Errore IsNot Nothing Then Throw Errore
+    End Sub
+
+    ' Runs the steps one after another, each on the visible window of its type name when it is
+    ' enabled, not under another window and not at work (its DoEvents let the timer in).
+    Private Sub Passi(ByVal ParamArray passi() As (Tipo As String, Azione As Action(Of Form)))
+        Dim n As Integer = 0
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               If n >= passi.Length Then t.Stop() : Exit Sub
+                               Dim aperti = Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).ToList
+                               ' the import's message of readings out of tolerance is closed
+                               aperti.FirstOrDefault(Function(x) x.GetType.Name = "frm_messaggio")?.Close()
+                               Dim f As Form = aperti.FirstOrDefault(Function(x) x.GetType.Name = passi(n).Tipo)
+                               If f Is Nothing OrElse Not f.Enabled OrElse (aperti.Count > 1 AndAlso f Is aperti(0)) OrElse f.Cursor Is Cursors.WaitCursor Then Exit Sub
+                               Dim azione As Action(Of Form) = passi(n).Azione
+                               n += 1
+                               f.BeginInvoke(Sub()
+                                                 Try
+                                                     azione(f)
+                                                 Catch ex As Exception
+                                                     Errore = ex
+                                                     Application.OpenForms.Cast(Of Form).ToList.ForEach(Sub(x) x.Hide())
+                                                 End Try
+                                             End Sub)
+                           End Sub
+        t.Start()
+    End Sub
+
+    ' Mono's file dialog answered with a path (its folder first).
+    Private Shared Function Scrive(ByVal nome As String) As (String, Action(Of Form))
+        Return ("DialogForm", Sub(d)
+                                  Dim fd As Object = d.GetType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d)
+                                  Dim campo = Function(n As String) GetType(FileDialog).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fd)
+                                  For Each voce As String In {Path.GetDirectoryName(nome), nome}
+                                      CType(campo("fileNameComboBox"), ComboBox).Text = voce
+                                      CType(campo("openSaveButton"), Button).PerformClick()
+                                  Next
+                              End Sub)
+    End Function
+
+    Private Shared Function Su(ByVal tipo As String, ByVal azione As Action(Of Form)) As (String, Action(Of Form))
+        Return (tipo, azione)
+    End Function
+
+    Private Shared Function Risponde(ByVal risposta As DialogResult) As (String, Action(Of Form))
+        Return ("MessageBoxForm", Sub(m) m.DialogResult = risposta)
+    End Function
+
+    Private Shared Function C(Of T As Control)(ByVal f As Form, ByVal nome As String) As T
+        Return CType(f.Controls.Find(nome, True)(0), T)
+    End Function
+
+    Private Shared Sub Voce(ByVal f As Form, ByVal nome As String)
+        CType(f.GetType.GetField("_" & nome, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), ToolStripMenuItem).PerformClick()
+    End Sub
+
+    Private Shared Function Righe(ByVal f As Form) As List(Of String)
+        Return C(Of DataGridView)(f, "DataGridViewMisure").Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Take(8).Select(Function(x) CStr(If(x.Value, "")).Trim))).ToList
+    End Function
+
+    Private Shared Function Prova(ByVal nome As String) As String
+        Return Path.GetFullPath(Path.Combine(CadHost.Host.CartellaDati, "..", "tests", "LibrettoMisure", nome))
+    End Function
+
+    ' The book of a GSI file in book mode, then the steps on the book's form.
+    Private Sub Libretto(ByVal ParamArray poi() As (String, Action(Of Form)))
+        Dim h = Host()
+        Passi({Su("frm_leggeFileLibretto", Sub(f)
+                                               C(Of RadioButton)(f, "rbt_Libretto").Checked = True
+                                               Clicca(f, "btnSelFile")
+                                           End Sub), Scrive(Prova("rilievo16.gsi")), Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti"))}.Concat(poi).ToArray)
+        h.Esegui("Importa libretto")
+    End Sub
+
+    Private Shared Function Esce() As (String, Action(Of Form))()
+        Return {Su("frm_leggeFileLibretto", Sub(f) Voce(f, "EsceToolStripMenuItem")), Risponde(DialogResult.Yes)}
+    End Function
+
+    ' The SurvCE book copied from the data collector (a folder here) into the job folder and read.
+    <Fact>
+    Public Sub LibrettoDalControllore()
+        Dim h = Host()
+        Dim periferica As String = Path.Combine(Path.GetDirectoryName(Path.GetDirectoryName(h.CartellaLavoro)), "ce")
+        Directory.CreateDirectory(Path.Combine(periferica, "Storage Card", "SurvCE", "Data"))
+        File.Copy(Prova("rilievo.rw5"), Path.Combine(periferica, "Storage Card", "SurvCE", "Data", "rilievo.rw5"))
+        Environment.SetEnvironmentVariable("CARTELLA_PERIFERICA", periferica)
+        CType(GetType(USBConnection.UsbClass).Assembly.GetType("USBConnection.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase).Reset()
+        Dim scelto As String = "", griglia As List(Of String) = Nothing
+        Passi({Su("frm_leggeFileLibretto", Sub(f)
+                                               C(Of RadioButton)(f, "rbt_Libretto").Checked = True
+                                               Clicca(f, "btnUSB")
+                                           End Sub),
+               Su("frmConnetteUSB", Sub(u)
+                                        C(Of ListBox)(u, "ListBoxFilePeriferica").SelectedItem = "rilievo.rw5"
+                                        Clicca(u, "btn_copia_a_computer")
+                                    End Sub), Risponde(DialogResult.OK), Su("frmConnetteUSB", Sub(u) Clicca(u, "btnAnnulla")),
+               Su("frm_leggeFileLibretto", Sub(f)
+                                               scelto = C(Of TextBox)(f, "txt_file").Text
+                                               Clicca(f, "btnAvanti")
+                                           End Sub), Su("frm_leggeFileLibretto", Sub(f) griglia = Righe(f))}.Concat(Esce()).ToArray)
+        h.Esegui("Libretto SurvCE")
+        Environment.SetEnvironmentVariable("CARTELLA_PERIFERICA", Nothing)
+        Assert.Equal(h.CartellaLavoro & "rilievo.rw5", scelto)
+        Assert.Equal({"|100|1.500|101|1.600|50.00100|100.00000|50.002", "|100|1.500|102|1.600|120.00000|98.00000|30.020"}, griglia)
+    End Sub
+
+End Class
