@@ -92,13 +92,24 @@ Public Class ModificaLibrettoTests
     End Function
 
     ' The book of a GSI file in book mode, then the steps on the book's form.
-    Private Sub Libretto(ByVal ParamArray poi() As (String, Action(Of Form)))
+    Private Sub Libretto(ByVal file As String, ByVal ParamArray poi() As (String, Action(Of Form)))
         Dim h = Host()
         Passi({Su("frm_leggeFileLibretto", Sub(f)
                                                C(Of RadioButton)(f, "rbt_Libretto").Checked = True
                                                Clicca(f, "btnSelFile")
-                                           End Sub), Scrive(Prova("rilievo16.gsi")), Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti"))}.Concat(poi).ToArray)
+                                           End Sub), Scrive(Prova(file)), Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti"))}.Concat(poi).ToArray)
         h.Esegui("Importa libretto")
+    End Sub
+
+    ' The cells selected by a right click: rows r0 to r1, columns c0 to c1.
+    Private Shared Sub Seleziona(ByVal f As Form, ByVal r0 As Integer, ByVal r1 As Integer, ByVal c0 As Integer, ByVal c1 As Integer)
+        For Each v In {("Rmin", r0), ("Rmax", r1), ("Cmin", c0), ("Cmax", c1)}
+            f.GetType.GetField(v.Item1, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, v.Item2)
+        Next
+    End Sub
+
+    Private Shared Sub Invoca(ByVal f As Form, ByVal metodo As String, ByVal e As EventArgs)
+        f.GetType.GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, e})
     End Sub
 
     Private Shared Function Esce() As (String, Action(Of Form))()
@@ -131,6 +142,47 @@ Public Class ModificaLibrettoTests
         Environment.SetEnvironmentVariable("CARTELLA_PERIFERICA", Nothing)
         Assert.Equal(h.CartellaLavoro & "rilievo.rw5", scelto)
         Assert.Equal({"|100|1.500|101|1.600|50.00100|100.00000|50.002", "|100|1.500|102|1.600|120.00000|98.00000|30.020"}, griglia)
+    End Sub
+
+    ' On a traverse: the page of row 1 gives its target a new height; its point 2 renamed to 3 in
+    ' every observation; row 2 deleted; each step undone back to the book as read.
+    <Fact>
+    Public Sub ModificaRinominaCancellaEAnnulla()
+        Dim viste As New List(Of List(Of String)), nomi As String = ""
+        Dim guarda = Function(azione As Action(Of Form)) Su("frm_leggeFileLibretto", Sub(f)
+                                                                                        viste.Add(Righe(f))
+                                                                                        azione(f)
+                                                                                    End Sub)
+        Dim indietro = {guarda(Sub(f) Invoca(f, "PictureBoxUndo_Click", EventArgs.Empty)), Risponde(DialogResult.OK)}
+        Libretto("poligonale.gsi", {guarda(Sub(f) Invoca(f, "DataGridViewMisure_CellClick", New DataGridViewCellEventArgs(0, 0))),
+                 Su("frm_PaginaLibretto", Sub(p)
+                                              C(Of TextBox)(p, "txt_Hpalina").Text = "1.7"
+                                              Clicca(p, "btnAvanti")
+                                          End Sub),
+                 guarda(Sub(f)
+                            Seleziona(f, 0, 0, 3, 3)
+                            Voce(f, "ToolStripMenuModificaValore")
+                        End Sub), Su("frm_modificaValore", Sub(m)
+                                                               C(Of TextBox)(m, "TextBoxModifica").Text = "3"
+                                                               Clicca(m, "btnAvanti")
+                                                           End Sub),
+                 Su("frm_controllaNome", Sub(n)
+                                             C(Of CheckBox)(n, "chk_assegnatuttiosservati").Checked = True
+                                             Clicca(n, "btnAvanti")
+                                         End Sub),
+                 guarda(Sub(f)
+                            nomi = String.Join(" ", VarGlobal.FieldBook.Select(Function(z) String.Join(",", z.NomePunto)))
+                            Seleziona(f, 1, 1, 0, 0)
+                            Voce(f, "ToolStripMenuCancellaRigheSelezionate")
+                        End Sub), Risponde(DialogResult.Yes)}.Concat(indietro).Concat(indietro).Concat(indietro).Concat(indietro).
+                 Concat({guarda(Sub(f) Voce(f, "EsceToolStripMenuItem")), Risponde(DialogResult.Yes)}).ToArray)
+        Dim colonne = Function(v As List(Of String)) v.Select(Function(r) String.Join("|", r.Split("|"c).Skip(3).Take(2)))
+        Assert.Equal({"2|1.500", "2|1.700", "3|1.700"}, viste.Take(3).Select(Function(v) colonne(v)(0)))
+        Assert.Equal("3,4 1,3 3,4 3,1 4", nomi)
+        Assert.Equal({"3|1.700", "1|1.500", "3|1.500", "3|1.500"}, colonne(viste(3)).Take(4))
+        ' undone (the deletion leaves two undo steps): rows 1, 2 and 5
+        Assert.Equal({"3|1.700 4|1.500 3|1.500", "3|1.700 4|1.500 3|1.500", "2|1.700 4|1.500 2|1.500", "2|1.500 4|1.500 2|1.500"},
+                     viste.Skip(4).Select(Function(v) String.Join(" ", colonne(v).Where(Function(r, i) {0, 1, 4}.Contains(i)))))
     End Sub
 
 End Class
