@@ -237,7 +237,7 @@ Partial Public Class frm_leggeFileLibretto
         Dim deg, dec, CC As Double
         deg = Int(angolo)
         dec = angolo - deg
-        CC = Int(dec * 100)
+        CC = Int(Math.Round(dec * 100, 8))
         dec = ((dec * 100) - CC) * 100
         ' Adds degrees, minutes/60 and seconds/3600, then multiplies by 10/9 because 90 degrees
         ' equal 100 gon.

@@ -116,14 +116,15 @@ Public Class ModificaLibrettoTests
         Return {Su("frm_leggeFileLibretto", Sub(f) Voce(f, "EsceToolStripMenuItem")), Risponde(DialogResult.Yes)}
     End Function
 
-    ' The SurvCE book copied from the data collector (a folder here) into the job folder and read.
+    ' The FieldGenius book copied from the data collector (a folder here) into the job folder and
+    ' read, its zenith angles of 86°24' (86.2400) and 273°36' in gon.
     <Fact>
     Public Sub LibrettoDalControllore()
         Dim h = Host()
-        Dim periferica As String = Path.Combine(Path.GetDirectoryName(Path.GetDirectoryName(h.CartellaLavoro)), "ce")
-        Directory.CreateDirectory(Path.Combine(periferica, "Storage Card", "SurvCE", "Data"))
-        File.Copy(Prova("rilievo.rw5"), Path.Combine(periferica, "Storage Card", "SurvCE", "Data", "rilievo.rw5"))
-        Environment.SetEnvironmentVariable("CARTELLA_PERIFERICA", periferica)
+        Dim cartella As String = Path.Combine(Path.GetDirectoryName(Path.GetDirectoryName(h.CartellaLavoro)), "ce")
+        Directory.CreateDirectory(Path.Combine(cartella, "Storage Card", "FieldGenius", "FG Projects"))
+        File.WriteAllText(Path.Combine(cartella, "Storage Card", "FieldGenius", "FG Projects", "rilievo.raw"), File.ReadAllText(Prova("rilievo.raw")).Replace("ZE81.", "ZE86.24").Replace("ZE279.", "ZE273.36"))
+        Environment.SetEnvironmentVariable("CARTELLA_PERIFERICA", cartella)
         CType(GetType(USBConnection.UsbClass).Assembly.GetType("USBConnection.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase).Reset()
         Dim scelto As String = "", griglia As List(Of String) = Nothing
         Passi({Su("frm_leggeFileLibretto", Sub(f)
@@ -131,17 +132,17 @@ Public Class ModificaLibrettoTests
                                                Clicca(f, "btnUSB")
                                            End Sub),
                Su("frmConnetteUSB", Sub(u)
-                                        C(Of ListBox)(u, "ListBoxFilePeriferica").SelectedItem = "rilievo.rw5"
+                                        C(Of ListBox)(u, "ListBoxFilePeriferica").SelectedItem = "rilievo.raw"
                                         Clicca(u, "btn_copia_a_computer")
                                     End Sub), Risponde(DialogResult.OK), Su("frmConnetteUSB", Sub(u) Clicca(u, "btnAnnulla")),
                Su("frm_leggeFileLibretto", Sub(f)
                                                scelto = C(Of TextBox)(f, "txt_file").Text
                                                Clicca(f, "btnAvanti")
                                            End Sub), Su("frm_leggeFileLibretto", Sub(f) griglia = Righe(f))}.Concat(Esce()).ToArray)
-        h.Esegui("Libretto SurvCE")
+        h.Esegui("Libretto FieldGenius")
         Environment.SetEnvironmentVariable("CARTELLA_PERIFERICA", Nothing)
-        Assert.Equal(h.CartellaLavoro & "rilievo.rw5", scelto)
-        Assert.Equal({"|100|1.500|101|1.600|50.00100|100.00000|50.002", "|100|1.500|102|1.600|120.00000|98.00000|30.020"}, griglia)
+        Assert.Equal(h.CartellaLavoro & "rilievo.raw", scelto)
+        Assert.Equal({"|100|1.500|101|1.600|50.00100|100.00000|50.002", "|100|1.500|102|1.600|120.00000|96.00000|30.020"}, griglia)
     End Sub
 
     ' On a traverse: the page of row 1 gives its target a new height; its point 2 renamed to 3 in
