@@ -561,7 +561,7 @@ Partial Public Class frm_PaginaLibretto
         ' The dialog receives the station elevation before it is shown.
         parametri.QuotaStazione = QuotaStazione
 
-        parametri.ShowDialog()
+        parametri.ShowDialog() : Enabled = True
         If parametri.Annulla Then
             parametri.Close()
             parametri.Hide()

@@ -299,6 +299,7 @@ Public Class frm_ParametriLibretto
         Try
             RappresentazioneAngolare = listRappresentazioneAngolare.Text
             NomeEllissoide = ComboBoxEllissoidi.Text
+            If ComboBoxEllissoidi.SelectedIndex >= 0 Then AsseMaggiore = asse(ComboBoxEllissoidi.SelectedIndex) : Flat = Schiacciamento(ComboBoxEllissoidi.SelectedIndex)
             ' Val stops at the first character it cannot read and returns 0 for text that is not a
             ' number. Commas are turned into points first, because Val only accepts a point as the
             ' decimal separator.

@@ -32,7 +32,7 @@ Public Class ModificaLibrettoTests
     ' Runs the steps one after another, each on the visible window of its type name when it is
     ' enabled, not under another window and not at work (its DoEvents let the timer in).
     Private Sub Passi(ByVal ParamArray passi() As (Tipo As String, Azione As Action(Of Form)))
-        Dim n As Integer = 0
+        Dim n As Integer = 0, attesa As Integer = 0
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                If n >= passi.Length Then t.Stop() : Exit Sub
@@ -40,9 +40,18 @@ Public Class ModificaLibrettoTests
                                ' the import's message of readings out of tolerance is closed
                                aperti.FirstOrDefault(Function(x) x.GetType.Name = "frm_messaggio")?.Close()
                                Dim f As Form = aperti.FirstOrDefault(Function(x) x.GetType.Name = passi(n).Tipo)
-                               If f Is Nothing OrElse Not f.Enabled OrElse (aperti.Count > 1 AndAlso f Is aperti(0)) OrElse f.Cursor Is Cursors.WaitCursor Then Exit Sub
+                               If f Is Nothing OrElse Not f.Enabled OrElse (aperti.Count > 1 AndAlso f Is aperti(0)) OrElse f.Cursor Is Cursors.WaitCursor Then
+                                   attesa += 1
+                                   ' a step waited for 30 s fails the test: the dialogs are hidden
+                                   If attesa < 300 Then Exit Sub
+                                   t.Stop()
+                                   Errore = New TimeoutException("passo " & n & ": " & passi(n).Tipo)
+                                   aperti.ForEach(Sub(x) x.Hide())
+                                   Exit Sub
+                               End If
                                Dim azione As Action(Of Form) = passi(n).Azione
                                n += 1
+                               attesa = 0
                                f.BeginInvoke(Sub()
                                                  Try
                                                      azione(f)
@@ -97,7 +106,7 @@ Public Class ModificaLibrettoTests
         Passi({Su("frm_leggeFileLibretto", Sub(f)
                                                C(Of RadioButton)(f, "rbt_Libretto").Checked = True
                                                Clicca(f, "btnSelFile")
-                                           End Sub), Scrive(Prova(file)), Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti"))}.Concat(poi).ToArray)
+                                           End Sub), Scrive(If(Path.IsPathRooted(file), file, Prova(file))), Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti"))}.Concat(poi).ToArray)
         h.Esegui("Importa libretto")
     End Sub
 
@@ -184,6 +193,57 @@ Public Class ModificaLibrettoTests
         ' undone (the deletion leaves two undo steps): rows 1, 2 and 5
         Assert.Equal({"3|1.700 4|1.500 3|1.500", "3|1.700 4|1.500 3|1.500", "2|1.700 4|1.500 2|1.500", "2|1.500 4|1.500 2|1.500"},
                      viste.Skip(4).Select(Function(v) String.Join(" ", colonne(v).Where(Function(r, i) {0, 1, 4}.Contains(i)))))
+    End Sub
+
+    ' All readings and averages, the jump to a station; the page's parameters with the ellipsoids
+    ' of the reference systems; the book in degrees; averaged again within a wider distance tolerance.
+    <Fact>
+    Public Sub VisteParametriEMedie()
+        Dim viste As New List(Of List(Of String)), ellissoidi As String = "", sfera As String = "", riga As Integer = -1, fuori As Integer = -1
+        Dim guarda = Function(azione As Action(Of Form)) Su("frm_leggeFileLibretto", Sub(f)
+                                                                                        viste.Add(Righe(f))
+                                                                                        azione(f)
+                                                                                    End Sub)
+        ' point 101 observed again, 4 mm farther
+        CadHost.Host.Avvia()
+        Dim gsi As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".gsi")
+        File.WriteAllText(gsi, File.ReadAllText(Prova("rilievo16.gsi")) & "*110006+0000000000000101 21.322+0000000005000100 22.322+0000000010000000 31..00+0000000000050006 87..10+0000000000001600" & vbCrLf &
+                          "*110007+0000000000000101 21.322+0000000025000300 22.322+0000000030000000 31..00+0000000000050006 87..10+0000000000001600" & vbCrLf)
+        Libretto(gsi, Risponde(DialogResult.No), guarda(Sub(f) Voce(f, "VisualizzaTutteLeMisureToolStripMenuItem")),
+                 guarda(Sub(f)
+                            C(Of ComboBox)(f, "cmb_stazioni").SelectedIndex = 0
+                            riga = C(Of DataGridView)(f, "DataGridViewMisure").FirstDisplayedScrollingRowIndex
+                            Voce(f, "VisualizzaMisureMediateToolStripMenuItem")
+                        End Sub), guarda(Sub(f) Invoca(f, "DataGridViewMisure_CellClick", New DataGridViewCellEventArgs(0, 1))),
+                 Su("frm_PaginaLibretto", Sub(p) Invoca(p, "PictureBoxParametriLibretto_Click", EventArgs.Empty)),
+                 Su("frm_ParametriLibretto", Sub(r)
+                                                 ellissoidi = String.Join(",", C(Of ComboBox)(r, "ComboBoxEllissoidi").Items.Cast(Of String))
+                                                 C(Of ComboBox)(r, "ComboBoxEllissoidi").SelectedItem = "Bessel 1841"
+                                                 C(Of TextBox)(r, "TextBoxLatitudine").Text = "45"
+                                                 Clicca(r, "btnAvanti")
+                                                 sfera = C(Of TextBox)(r, "TextBoxSferaLocale").Text
+                                             End Sub), Su("frm_PaginaLibretto", Sub(p) Clicca(p, "btnAnnulla")),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "ParametriDiLavoroToolStripMenuItem")),
+                 Su("frm_leggeFileLibretto", Sub(f)
+                                                 C(Of ComboBox)(f, "listRappresentazioneAngolare").SelectedIndex = 1
+                                                 Clicca(f, "btnAvanti")
+                                             End Sub), guarda(Sub(f) Voce(f, "CalcolaMedieToolStripMenuItem")),
+                 Su("frm_leggeFileLibretto", Sub(f)
+                                                 C(Of TextBox)(f, "TextBoxTolleranzaDT").Text = "0.001"
+                                                 Clicca(f, "btnAvanti")
+                                             End Sub), Risponde(DialogResult.No), guarda(Sub(f)
+                                                                  fuori = CInt(f.GetType.GetField("contaFt", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+                                                                  Voce(f, "EsceToolStripMenuItem")
+                                                              End Sub), Risponde(DialogResult.Yes))
+        Assert.Equal({2, 3, 2, 2, 3}, viste.Select(Function(v) v.Count))
+        Assert.Equal("|100|1.500|101|1.600|50.00200|100.00000|50.006", viste(1)(2))
+        Assert.Equal(viste(0), viste(2))
+        Assert.Equal(0, riga)
+        Assert.Equal("Null,WGS 84,GRS 1980,International 1924,Bessel 1841", ellissoidi)
+        Assert.Equal("6356007.462", sfera)
+        Assert.Equal("|100|1.500|102|1.600|108°0'0.00""|88°12'0.00""|30.020", viste(3)(1))
+        ' out of the new tolerance, the readings of 101 are shown apart
+        Assert.Equal(2, fuori)
     End Sub
 
 End Class
