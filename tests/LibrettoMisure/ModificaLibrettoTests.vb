@@ -40,7 +40,7 @@ Public Class ModificaLibrettoTests
                                ' the import's message of readings out of tolerance is closed
                                aperti.FirstOrDefault(Function(x) x.GetType.Name = "frm_messaggio")?.Close()
                                Dim f As Form = aperti.FirstOrDefault(Function(x) x.GetType.Name = passi(n).Tipo)
-                               If f Is Nothing OrElse Not f.Enabled OrElse (aperti.Count > 1 AndAlso f Is aperti(0)) OrElse f.Cursor Is Cursors.WaitCursor Then
+                               If f Is Nothing OrElse Not f.IsHandleCreated OrElse Not f.Enabled OrElse (aperti.Count > 1 AndAlso f Is aperti(0)) OrElse f.Cursor Is Cursors.WaitCursor Then
                                    attesa += 1
                                    ' a step waited for 30 s fails the test: the dialogs are hidden
                                    If attesa < 300 Then Exit Sub
@@ -206,7 +206,7 @@ Public Class ModificaLibrettoTests
                                                                                     End Sub)
         ' point 101 observed again, 4 mm farther
         CadHost.Host.Avvia()
-        Dim gsi As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".gsi")
+        Dim gsi As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "ripetuto.gsi")
         File.WriteAllText(gsi, File.ReadAllText(Prova("rilievo16.gsi")) & "*110006+0000000000000101 21.322+0000000005000100 22.322+0000000010000000 31..00+0000000000050006 87..10+0000000000001600" & vbCrLf &
                           "*110007+0000000000000101 21.322+0000000025000300 22.322+0000000030000000 31..00+0000000000050006 87..10+0000000000001600" & vbCrLf)
         Libretto(gsi, Risponde(DialogResult.No), guarda(Sub(f) Voce(f, "VisualizzaTutteLeMisureToolStripMenuItem")),
