@@ -102,7 +102,7 @@ Public Class ModificaLibrettoTests
 
     ' The book of a GSI file in book mode, then the steps on the book's form.
     Private Sub Libretto(ByVal file As String, ByVal ParamArray poi() As (String, Action(Of Form)))
-        Dim h = Host()
+        Dim h = If(Finestra, Host())
         Passi({Su("frm_leggeFileLibretto", Sub(f)
                                                C(Of RadioButton)(f, "rbt_Libretto").Checked = True
                                                Clicca(f, "btnSelFile")
@@ -244,6 +244,32 @@ Public Class ModificaLibrettoTests
         Assert.Equal("|100|1.500|102|1.600|108°0'0.00""|88°12'0.00""|30.020", viste(3)(1))
         ' out of the new tolerance, the readings of 101 are shown apart
         Assert.Equal(2, fuori)
+    End Sub
+
+    ' Known points from a text file with semicolons (station 100 and point 101), then point 102
+    ' from the job's points.
+    <Fact>
+    Public Sub PuntiNotiDaFileEDalLavoro()
+        Dim file As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "noti.txt")
+        IO.File.WriteAllLines(file, {"100;1000;2000;100", "101;1035.36;2035.36;99.9;casa"})
+        Dim noti As New List(Of String)
+        Dim guarda = Function(azione As Action(Of Form)) Su("frm_leggeFileLibretto", Sub(f)
+                                                                                        Dim b = VarGlobal.FieldBook(0)
+                                                                                        noti.Add(String.Join(" ", b.TipoStazione, b.CoordinateStazione.x, String.Join(",", Enumerable.Range(0, 2).Select(Function(k) b.TipoPunto(k) & "/" & b.CoordinatePunto(k).y & "/" & b.InfoPunto(k)))))
+                                                                                        azione(f)
+                                                                                    End Sub)
+        Host()
+        Dim p As CubeDoc.Types.PuntoTopo = CadHost.Host.Documento.GetPuntiTopo.AddNewPoint()
+        p.Nome = "102" : p.Pos.x = 1028.5 : p.Pos.y = 1990.7 : p.Pos.z = 100.8
+        Libretto("rilievo16.gsi", Su("frm_leggeFileLibretto", Sub(f) Voce(f, "LeggeDaFileToolStripMenuItem")),
+                 Su("frmImpFileTesto", Sub(t) Clicca(t, "btnSelFile")), Scrive(file),
+                 Su("frmImpFileTesto", Sub(t)
+                                           C(Of RadioButton)(t, "op_sep2").Checked = True
+                                           Clicca(t, "btnAvanti")
+                                       End Sub), Risponde(DialogResult.OK), guarda(Sub(f) Voce(f, "LeggeDaLavoroPresenteToolStripMenuItem")), Risponde(DialogResult.OK),
+                 guarda(Sub(f) Voce(f, "EsceToolStripMenuItem")), Risponde(DialogResult.Yes))
+        ' known (type 2): the station's east, each point's north and description
+        Assert.Equal({"2 1000 2/2035.36/casa,0/0/", "2 1000 2/2035.36/casa,2/1990.7/"}, noti)
     End Sub
 
 End Class
