@@ -272,4 +272,28 @@ Public Class ModificaLibrettoTests
         Assert.Equal({"2 1000 2/2035.36/casa,0/0/", "2 1000 2/2035.36/casa,2/1990.7/"}, noti)
     End Sub
 
+    ' The book's points into the job: in the points grid point 101 renamed 101A and moved east,
+    ' point 102 (its second row) deleted; then the host adds them to its document.
+    <Fact>
+    Public Sub PuntiDelLibrettoNelLavoro()
+        Dim griglie As New List(Of List(Of String))
+        Dim punti = Function(azione As Action(Of Form)) Su("frm_leggeFileLibretto", Sub(f)
+                                                                                       griglie.Add(C(Of DataGridView)(f, "DataGridViewPunti").Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Skip(1).Take(2).Select(Function(x) CStr(x.Value).Trim))).ToList)
+                                                                                       azione(f)
+                                                                                   End Sub)
+        Libretto("rilievo16.gsi", Su("frm_leggeFileLibretto", Sub(f) Voce(f, "InserisciLibrettoNelLavoroToolStripMenuItem")), Risponde(DialogResult.Yes),
+                 punti(Sub(f) Invoca(f, "DataGridViewPunti_CellClick", New DataGridViewCellEventArgs(1, 1))),
+                 Su("frm_ModificaCoordinate", Sub(m)
+                                                  C(Of TextBox)(m, "txt_nome_punto").Text = "101A"
+                                                  C(Of TextBox)(m, "txt_coord_x").Text = "1036"
+                                                  Clicca(m, "btn_sel")
+                                              End Sub), punti(Sub(f) Invoca(f, "DataGridViewPunti_CellClick", New DataGridViewCellEventArgs(1, 2))),
+                 Su("frm_ModificaCoordinate", Sub(m) Invoca(m, "PictureBoxCancellaPunto_Click", EventArgs.Empty)), Risponde(DialogResult.Yes),
+                 punti(Sub(f) Clicca(f, "btnAvanti")))
+        Assert.Equal({"100|1000.000", "101|0.000", "102|0.000"}, griglie(0))
+        Assert.Equal({"100|1000.000", "101A|1036.000"}, griglie(2))
+        Assert.Equal({"Punto 100 codice : 1000; 2000; 100", "Punto 101A codice : 1036; 0; 99.9", "Libretto rilievo16.gsi: 2 punti nel lavoro"},
+                     Finestra.Vista.Items.Cast(Of String).Skip(Finestra.Vista.Items.Count - 3))
+    End Sub
+
 End Class
