@@ -115,6 +115,7 @@ Public Class frm_SchemaLibretto
     valori.ColoreGPS = Val(LabelGPScolore.Text)
     valori.Colorestazioneavanti = Val(lbl_colore_stazioneavanti.Text)
     valori.Colorepuntoorientamento = Val(lbl_colore_puntoorientamento.Text)
+    valori.visualizzaCollegamentiPolare = False : valori.visualizzaCollegamentiGPS = False : valori.StampaGPS = False : valori.StampaPolare = False
 
     If ckbPolare.Checked = True Then
       valori.visualizzaCollegamentiPolare = True

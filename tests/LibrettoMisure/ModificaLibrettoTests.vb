@@ -296,4 +296,18 @@ Public Class ModificaLibrettoTests
                      Finestra.Vista.Items.Cast(Of String).Skip(Finestra.Vista.Items.Count - 3))
     End Sub
 
+    ' The book's sketch options saved all on, then the polar links turned off.
+    <Fact>
+    Public Sub SchemaLibrettoTogliePolare()
+        Dim h = Host()
+        Directory.CreateDirectory(h.CartellaTemp)
+        File.WriteAllText(Path.Combine(h.CartellaTemp, "SchemaLibretto.txt"), "True;True;1;2;3;True;True")
+        Passi(Su("frm_SchemaLibretto", Sub(s)
+                                           C(Of CheckBox)(s, "ckbPolare").Checked = False
+                                           Clicca(s, "btnAvanti")
+                                       End Sub))
+        h.Esegui("Schema libretto")
+        Assert.Equal("True;False;1;2;3;True;True", File.ReadAllText(Path.Combine(h.CartellaTemp, "SchemaLibretto.txt")))
+    End Sub
+
 End Class
