@@ -310,4 +310,23 @@ Public Class ModificaLibrettoTests
         Assert.Equal("True;False;1;2;3;True;True", File.ReadAllText(Path.Combine(h.CartellaTemp, "SchemaLibretto.txt")))
     End Sub
 
+    ' The description of point 101 picked from the list of descriptions (data/geo_info.txt).
+    <Fact>
+    Public Sub DescrizioneDallaLista()
+        Dim lista As New List(Of String), griglia As List(Of String) = Nothing
+        Libretto("rilievo16.gsi", Su("frm_leggeFileLibretto", Sub(f) Invoca(f, "DataGridViewMisure_CellClick", New DataGridViewCellEventArgs(0, 0))),
+                 Su("frm_PaginaLibretto", Sub(p) Invoca(p, "pct_infoPunto_Click", EventArgs.Empty)),
+                 Su("frm_listaInformazioni", Sub(l)
+                                                 lista.AddRange(C(Of ListBox)(l, "lst_informazioni").Items.Cast(Of String))
+                                                 C(Of ListBox)(l, "lst_informazioni").SelectedIndex = 2
+                                                 Clicca(l, "btn_sel")
+                                             End Sub), Su("frm_PaginaLibretto", Sub(p) Clicca(p, "btnAvanti")),
+                 Su("frm_leggeFileLibretto", Sub(f)
+                                                 griglia = C(Of DataGridView)(f, "DataGridViewMisure").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(8).Value)).ToList
+                                                 Voce(f, "EsceToolStripMenuItem")
+                                             End Sub), Risponde(DialogResult.Yes))
+        Assert.Equal({"Albero", "Chiodo", "Ciglio strada"}, lista.Take(3))
+        Assert.Equal({"Ciglio strada", ""}, griglia.Select(Function(v) If(v, "").Trim))
+    End Sub
+
 End Class
