@@ -1,0 +1,332 @@
+Imports System.Reflection
+Imports LibrettoMisure
+
+' The field book from a data collector, its editing, views, parameters, known points, reports,
+' descriptions and the transfer of its points into the job, from the host's commands.
+Public Class ModificaLibrettoTests
+    Implements IDisposable
+
+    Private Finestra As CadHost.MainForm
+    Private Errore As Exception
+
+    Private Function Host() As CadHost.MainForm
+        CadHost.Host.Avvia()
+        CadHost.Host.Documento = New CubeDoc.CubeDocument(New CubeDoc.CubeDocument.CreateCubeDocumentOptions With {.createLayer0 = True})
+        Dim radice As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        CType(GetType(frm_leggeFileLibretto).Assembly.GetType("LibrettoMisure.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase).Reset()
+        Finestra = New CadHost.MainForm With {.CartellaTemp = Path.Combine(radice, "temp"), .CartellaLavoro = Path.Combine(radice, "lavoro") & Path.DirectorySeparatorChar}
+        Directory.CreateDirectory(Finestra.CartellaLavoro)
+        Return Finestra
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            f.Dispose()
+        Next
+        Finestra?.Dispose()
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+        If Errore IsNot Nothing Then Throw Errore
+    End Sub
+
+    ' Runs the steps one after another, each on the visible window of its type name when it is
+    ' enabled, not under another window and not at work (its DoEvents let the timer in).
+    Private Sub Passi(ByVal ParamArray passi() As (Tipo As String, Azione As Action(Of Form)))
+        Dim n As Integer = 0, attesa As Integer = 0
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               If n >= passi.Length Then t.Stop() : Exit Sub
+                               Dim aperti = Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).ToList
+                               ' the import's message of readings out of tolerance is closed
+                               aperti.FirstOrDefault(Function(x) x.GetType.Name = "frm_messaggio")?.Close()
+                               Dim f As Form = aperti.FirstOrDefault(Function(x) x.GetType.Name = passi(n).Tipo)
+                               If f Is Nothing OrElse Not f.IsHandleCreated OrElse Not f.Enabled OrElse (aperti.Count > 1 AndAlso f Is aperti(0)) OrElse f.Cursor Is Cursors.WaitCursor Then
+                                   attesa += 1
+                                   ' a step waited for 30 s fails the test: the dialogs are hidden
+                                   If attesa < 300 Then Exit Sub
+                                   t.Stop()
+                                   Errore = New TimeoutException("passo " & n & ": " & passi(n).Tipo)
+                                   aperti.ForEach(Sub(x) x.Hide())
+                                   Exit Sub
+                               End If
+                               Dim azione As Action(Of Form) = passi(n).Azione
+                               n += 1
+                               attesa = 0
+                               f.BeginInvoke(Sub()
+                                                 Try
+                                                     azione(f)
+                                                 Catch ex As Exception
+                                                     Errore = ex
+                                                     Application.OpenForms.Cast(Of Form).ToList.ForEach(Sub(x) x.Hide())
+                                                 End Try
+                                             End Sub)
+                           End Sub
+        t.Start()
+    End Sub
+
+    ' Mono's file dialog answered with a path (its folder first).
+    Private Shared Function Scrive(ByVal nome As String) As (String, Action(Of Form))
+        Return ("DialogForm", Sub(d)
+                                  Dim fd As Object = d.GetType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d)
+                                  Dim campo = Function(n As String) GetType(FileDialog).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fd)
+                                  For Each voce As String In {Path.GetDirectoryName(nome), nome}
+                                      CType(campo("fileNameComboBox"), ComboBox).Text = voce
+                                      CType(campo("openSaveButton"), Button).PerformClick()
+                                  Next
+                              End Sub)
+    End Function
+
+    Private Shared Function Su(ByVal tipo As String, ByVal azione As Action(Of Form)) As (String, Action(Of Form))
+        Return (tipo, azione)
+    End Function
+
+    Private Shared Function Risponde(ByVal risposta As DialogResult) As (String, Action(Of Form))
+        Return ("MessageBoxForm", Sub(m) m.DialogResult = risposta)
+    End Function
+
+    Private Shared Function C(Of T As Control)(ByVal f As Form, ByVal nome As String) As T
+        Return CType(f.Controls.Find(nome, True)(0), T)
+    End Function
+
+    Private Shared Sub Voce(ByVal f As Form, ByVal nome As String)
+        CType(f.GetType.GetField("_" & nome, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), ToolStripMenuItem).PerformClick()
+    End Sub
+
+    Private Shared Function Righe(ByVal f As Form) As List(Of String)
+        Return C(Of DataGridView)(f, "DataGridViewMisure").Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Take(8).Select(Function(x) CStr(If(x.Value, "")).Trim))).ToList
+    End Function
+
+    Private Shared Function Prova(ByVal nome As String) As String
+        Return Path.GetFullPath(Path.Combine(CadHost.Host.CartellaDati, "..", "tests", "LibrettoMisure", nome))
+    End Function
+
+    ' The book of a GSI file in book mode, then the steps on the book's form.
+    Private Sub Libretto(ByVal file As String, ByVal ParamArray poi() As (String, Action(Of Form)))
+        Dim h = If(Finestra, Host())
+        Passi({Su("frm_leggeFileLibretto", Sub(f)
+                                               C(Of RadioButton)(f, "rbt_Libretto").Checked = True
+                                               Clicca(f, "btnSelFile")
+                                           End Sub), Scrive(If(Path.IsPathRooted(file), file, Prova(file))), Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti"))}.Concat(poi).ToArray)
+        h.Esegui("Importa libretto")
+    End Sub
+
+    ' The cells selected by a right click: rows r0 to r1, columns c0 to c1.
+    Private Shared Sub Seleziona(ByVal f As Form, ByVal r0 As Integer, ByVal r1 As Integer, ByVal c0 As Integer, ByVal c1 As Integer)
+        For Each v In {("Rmin", r0), ("Rmax", r1), ("Cmin", c0), ("Cmax", c1)}
+            f.GetType.GetField(v.Item1, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, v.Item2)
+        Next
+    End Sub
+
+    Private Shared Sub Invoca(ByVal f As Form, ByVal metodo As String, ByVal e As EventArgs)
+        f.GetType.GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, e})
+    End Sub
+
+    Private Shared Function Esce() As (String, Action(Of Form))()
+        Return {Su("frm_leggeFileLibretto", Sub(f) Voce(f, "EsceToolStripMenuItem")), Risponde(DialogResult.Yes)}
+    End Function
+
+    ' The FieldGenius book copied from the data collector (a folder here) into the job folder and
+    ' read, its zenith angles of 86°24' (86.2400) and 273°36' in gon.
+    <Fact>
+    Public Sub LibrettoDalControllore()
+        Dim h = Host()
+        Dim cartella As String = Path.Combine(Path.GetDirectoryName(Path.GetDirectoryName(h.CartellaLavoro)), "ce")
+        Directory.CreateDirectory(Path.Combine(cartella, "Storage Card", "FieldGenius", "FG Projects"))
+        File.WriteAllText(Path.Combine(cartella, "Storage Card", "FieldGenius", "FG Projects", "rilievo.raw"), File.ReadAllText(Prova("rilievo.raw")).Replace("ZE81.", "ZE86.24").Replace("ZE279.", "ZE273.36"))
+        Environment.SetEnvironmentVariable("CARTELLA_PERIFERICA", cartella)
+        CType(GetType(USBConnection.UsbClass).Assembly.GetType("USBConnection.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase).Reset()
+        Dim scelto As String = "", griglia As List(Of String) = Nothing
+        Passi({Su("frm_leggeFileLibretto", Sub(f)
+                                               C(Of RadioButton)(f, "rbt_Libretto").Checked = True
+                                               Clicca(f, "btnUSB")
+                                           End Sub),
+               Su("frmConnetteUSB", Sub(u)
+                                        C(Of ListBox)(u, "ListBoxFilePeriferica").SelectedItem = "rilievo.raw"
+                                        Clicca(u, "btn_copia_a_computer")
+                                    End Sub), Risponde(DialogResult.OK), Su("frmConnetteUSB", Sub(u) Clicca(u, "btnAnnulla")),
+               Su("frm_leggeFileLibretto", Sub(f)
+                                               scelto = C(Of TextBox)(f, "txt_file").Text
+                                               Clicca(f, "btnAvanti")
+                                           End Sub), Su("frm_leggeFileLibretto", Sub(f) griglia = Righe(f))}.Concat(Esce()).ToArray)
+        h.Esegui("Libretto FieldGenius")
+        Environment.SetEnvironmentVariable("CARTELLA_PERIFERICA", Nothing)
+        Assert.Equal(h.CartellaLavoro & "rilievo.raw", scelto)
+        Assert.Equal({"|100|1.500|101|1.600|50.00100|100.00000|50.002", "|100|1.500|102|1.600|120.00000|96.00000|30.020"}, griglia)
+    End Sub
+
+    ' On a traverse: the page of row 1 gives its target a new height; its point 2 renamed to 3 in
+    ' every observation; row 2 deleted; each step undone back to the book as read.
+    <Fact>
+    Public Sub ModificaRinominaCancellaEAnnulla()
+        Dim viste As New List(Of List(Of String)), nomi As String = ""
+        Dim guarda = Function(azione As Action(Of Form)) Su("frm_leggeFileLibretto", Sub(f)
+                                                                                        viste.Add(Righe(f))
+                                                                                        azione(f)
+                                                                                    End Sub)
+        Dim indietro = {guarda(Sub(f) Invoca(f, "PictureBoxUndo_Click", EventArgs.Empty)), Risponde(DialogResult.OK)}
+        Libretto("poligonale.gsi", {guarda(Sub(f) Invoca(f, "DataGridViewMisure_CellClick", New DataGridViewCellEventArgs(0, 0))),
+                 Su("frm_PaginaLibretto", Sub(p)
+                                              C(Of TextBox)(p, "txt_Hpalina").Text = "1.7"
+                                              Clicca(p, "btnAvanti")
+                                          End Sub),
+                 guarda(Sub(f)
+                            Seleziona(f, 0, 0, 3, 3)
+                            Voce(f, "ToolStripMenuModificaValore")
+                        End Sub), Su("frm_modificaValore", Sub(m)
+                                                               C(Of TextBox)(m, "TextBoxModifica").Text = "3"
+                                                               Clicca(m, "btnAvanti")
+                                                           End Sub),
+                 Su("frm_controllaNome", Sub(n)
+                                             C(Of CheckBox)(n, "chk_assegnatuttiosservati").Checked = True
+                                             Clicca(n, "btnAvanti")
+                                         End Sub),
+                 guarda(Sub(f)
+                            nomi = String.Join(" ", VarGlobal.FieldBook.Select(Function(z) String.Join(",", z.NomePunto)))
+                            Seleziona(f, 1, 1, 0, 0)
+                            Voce(f, "ToolStripMenuCancellaRigheSelezionate")
+                        End Sub), Risponde(DialogResult.Yes)}.Concat(indietro).Concat(indietro).Concat(indietro).Concat(indietro).
+                 Concat({guarda(Sub(f) Voce(f, "EsceToolStripMenuItem")), Risponde(DialogResult.Yes)}).ToArray)
+        Dim colonne = Function(v As List(Of String)) v.Select(Function(r) String.Join("|", r.Split("|"c).Skip(3).Take(2)))
+        Assert.Equal({"2|1.500", "2|1.700", "3|1.700"}, viste.Take(3).Select(Function(v) colonne(v)(0)))
+        Assert.Equal("3,4 1,3 3,4 3,1 4", nomi)
+        Assert.Equal({"3|1.700", "1|1.500", "3|1.500", "3|1.500"}, colonne(viste(3)).Take(4))
+        ' undone (the deletion leaves two undo steps): rows 1, 2 and 5
+        Assert.Equal({"3|1.700 4|1.500 3|1.500", "3|1.700 4|1.500 3|1.500", "2|1.700 4|1.500 2|1.500", "2|1.500 4|1.500 2|1.500"},
+                     viste.Skip(4).Select(Function(v) String.Join(" ", colonne(v).Where(Function(r, i) {0, 1, 4}.Contains(i)))))
+    End Sub
+
+    ' All readings and averages, the jump to a station; the page's parameters with the ellipsoids
+    ' of the reference systems; the book in degrees; averaged again within a wider distance tolerance.
+    <Fact>
+    Public Sub VisteParametriEMedie()
+        Dim viste As New List(Of List(Of String)), ellissoidi As String = "", sfera As String = "", riga As Integer = -1, fuori As Integer = -1
+        Dim guarda = Function(azione As Action(Of Form)) Su("frm_leggeFileLibretto", Sub(f)
+                                                                                        viste.Add(Righe(f))
+                                                                                        azione(f)
+                                                                                    End Sub)
+        ' point 101 observed again, 4 mm farther
+        CadHost.Host.Avvia()
+        Dim gsi As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "ripetuto.gsi")
+        File.WriteAllText(gsi, File.ReadAllText(Prova("rilievo16.gsi")) & "*110006+0000000000000101 21.322+0000000005000100 22.322+0000000010000000 31..00+0000000000050006 87..10+0000000000001600" & vbCrLf &
+                          "*110007+0000000000000101 21.322+0000000025000300 22.322+0000000030000000 31..00+0000000000050006 87..10+0000000000001600" & vbCrLf)
+        Libretto(gsi, Risponde(DialogResult.No), guarda(Sub(f) Voce(f, "VisualizzaTutteLeMisureToolStripMenuItem")),
+                 guarda(Sub(f)
+                            C(Of ComboBox)(f, "cmb_stazioni").SelectedIndex = 0
+                            riga = C(Of DataGridView)(f, "DataGridViewMisure").FirstDisplayedScrollingRowIndex
+                            Voce(f, "VisualizzaMisureMediateToolStripMenuItem")
+                        End Sub), guarda(Sub(f) Invoca(f, "DataGridViewMisure_CellClick", New DataGridViewCellEventArgs(0, 1))),
+                 Su("frm_PaginaLibretto", Sub(p) Invoca(p, "PictureBoxParametriLibretto_Click", EventArgs.Empty)),
+                 Su("frm_ParametriLibretto", Sub(r)
+                                                 ellissoidi = String.Join(",", C(Of ComboBox)(r, "ComboBoxEllissoidi").Items.Cast(Of String))
+                                                 C(Of ComboBox)(r, "ComboBoxEllissoidi").SelectedItem = "Bessel 1841"
+                                                 C(Of TextBox)(r, "TextBoxLatitudine").Text = "45"
+                                                 Clicca(r, "btnAvanti")
+                                                 sfera = C(Of TextBox)(r, "TextBoxSferaLocale").Text
+                                             End Sub), Su("frm_PaginaLibretto", Sub(p) Clicca(p, "btnAnnulla")),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "ParametriDiLavoroToolStripMenuItem")),
+                 Su("frm_leggeFileLibretto", Sub(f)
+                                                 C(Of ComboBox)(f, "listRappresentazioneAngolare").SelectedIndex = 1
+                                                 Clicca(f, "btnAvanti")
+                                             End Sub), guarda(Sub(f) Voce(f, "CalcolaMedieToolStripMenuItem")),
+                 Su("frm_leggeFileLibretto", Sub(f)
+                                                 C(Of TextBox)(f, "TextBoxTolleranzaDT").Text = "0.001"
+                                                 Clicca(f, "btnAvanti")
+                                             End Sub), Risponde(DialogResult.No), guarda(Sub(f)
+                                                                  fuori = CInt(f.GetType.GetField("contaFt", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+                                                                  Voce(f, "EsceToolStripMenuItem")
+                                                              End Sub), Risponde(DialogResult.Yes))
+        Assert.Equal({2, 3, 2, 2, 3}, viste.Select(Function(v) v.Count))
+        Assert.Equal("|100|1.500|101|1.600|50.00200|100.00000|50.006", viste(1)(2))
+        Assert.Equal(viste(0), viste(2))
+        Assert.Equal(0, riga)
+        Assert.Equal("Null,WGS 84,GRS 1980,International 1924,Bessel 1841", ellissoidi)
+        Assert.Equal("6356007.462", sfera)
+        Assert.Equal("|100|1.500|102|1.600|108°0'0.00""|88°12'0.00""|30.020", viste(3)(1))
+        ' out of the new tolerance, the readings of 101 are shown apart
+        Assert.Equal(2, fuori)
+    End Sub
+
+    ' Known points from a text file with semicolons (station 100 and point 101), then point 102
+    ' from the job's points.
+    <Fact>
+    Public Sub PuntiNotiDaFileEDalLavoro()
+        Dim file As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "noti.txt")
+        IO.File.WriteAllLines(file, {"100;1000;2000;100", "101;1035.36;2035.36;99.9;casa"})
+        Dim noti As New List(Of String)
+        Dim guarda = Function(azione As Action(Of Form)) Su("frm_leggeFileLibretto", Sub(f)
+                                                                                        Dim b = VarGlobal.FieldBook(0)
+                                                                                        noti.Add(String.Join(" ", b.TipoStazione, b.CoordinateStazione.x, String.Join(",", Enumerable.Range(0, 2).Select(Function(k) b.TipoPunto(k) & "/" & b.CoordinatePunto(k).y & "/" & b.InfoPunto(k)))))
+                                                                                        azione(f)
+                                                                                    End Sub)
+        Host()
+        Dim p As CubeDoc.Types.PuntoTopo = CadHost.Host.Documento.GetPuntiTopo.AddNewPoint()
+        p.Nome = "102" : p.Pos.x = 1028.5 : p.Pos.y = 1990.7 : p.Pos.z = 100.8
+        Libretto("rilievo16.gsi", Su("frm_leggeFileLibretto", Sub(f) Voce(f, "LeggeDaFileToolStripMenuItem")),
+                 Su("frmImpFileTesto", Sub(t) Clicca(t, "btnSelFile")), Scrive(file),
+                 Su("frmImpFileTesto", Sub(t)
+                                           C(Of RadioButton)(t, "op_sep2").Checked = True
+                                           Clicca(t, "btnAvanti")
+                                       End Sub), Risponde(DialogResult.OK), guarda(Sub(f) Voce(f, "LeggeDaLavoroPresenteToolStripMenuItem")), Risponde(DialogResult.OK),
+                 guarda(Sub(f) Voce(f, "EsceToolStripMenuItem")), Risponde(DialogResult.Yes))
+        ' known (type 2): the station's east, each point's north and description
+        Assert.Equal({"2 1000 2/2035.36/casa,0/0/", "2 1000 2/2035.36/casa,2/1990.7/"}, noti)
+    End Sub
+
+    ' The book's points into the job: in the points grid point 101 renamed 101A and moved east,
+    ' point 102 (its second row) deleted; then the host adds them to its document.
+    <Fact>
+    Public Sub PuntiDelLibrettoNelLavoro()
+        Dim griglie As New List(Of List(Of String))
+        Dim punti = Function(azione As Action(Of Form)) Su("frm_leggeFileLibretto", Sub(f)
+                                                                                       griglie.Add(C(Of DataGridView)(f, "DataGridViewPunti").Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Skip(1).Take(2).Select(Function(x) CStr(x.Value).Trim))).ToList)
+                                                                                       azione(f)
+                                                                                   End Sub)
+        Libretto("rilievo16.gsi", Su("frm_leggeFileLibretto", Sub(f) Voce(f, "InserisciLibrettoNelLavoroToolStripMenuItem")), Risponde(DialogResult.Yes),
+                 punti(Sub(f) Invoca(f, "DataGridViewPunti_CellClick", New DataGridViewCellEventArgs(1, 1))),
+                 Su("frm_ModificaCoordinate", Sub(m)
+                                                  C(Of TextBox)(m, "txt_nome_punto").Text = "101A"
+                                                  C(Of TextBox)(m, "txt_coord_x").Text = "1036"
+                                                  Clicca(m, "btn_sel")
+                                              End Sub), punti(Sub(f) Invoca(f, "DataGridViewPunti_CellClick", New DataGridViewCellEventArgs(1, 2))),
+                 Su("frm_ModificaCoordinate", Sub(m) Invoca(m, "PictureBoxCancellaPunto_Click", EventArgs.Empty)), Risponde(DialogResult.Yes),
+                 punti(Sub(f) Clicca(f, "btnAvanti")))
+        Assert.Equal({"100|1000.000", "101|0.000", "102|0.000"}, griglie(0))
+        Assert.Equal({"100|1000.000", "101A|1036.000"}, griglie(2))
+        Assert.Equal({"Punto 100 codice : 1000; 2000; 100", "Punto 101A codice : 1036; 0; 99.9", "Libretto rilievo16.gsi: 2 punti nel lavoro"},
+                     Finestra.Vista.Items.Cast(Of String).Skip(Finestra.Vista.Items.Count - 3))
+    End Sub
+
+    ' The book's sketch options saved all on, then the polar links turned off.
+    <Fact>
+    Public Sub SchemaLibrettoTogliePolare()
+        Dim h = Host()
+        Directory.CreateDirectory(h.CartellaTemp)
+        File.WriteAllText(Path.Combine(h.CartellaTemp, "SchemaLibretto.txt"), "True;True;1;2;3;True;True")
+        Passi(Su("frm_SchemaLibretto", Sub(s)
+                                           C(Of CheckBox)(s, "ckbPolare").Checked = False
+                                           Clicca(s, "btnAvanti")
+                                       End Sub))
+        h.Esegui("Schema libretto")
+        Assert.Equal("True;False;1;2;3;True;True", File.ReadAllText(Path.Combine(h.CartellaTemp, "SchemaLibretto.txt")))
+    End Sub
+
+    ' The description of point 101 picked from the list of descriptions (data/geo_info.txt).
+    <Fact>
+    Public Sub DescrizioneDallaLista()
+        Dim lista As New List(Of String), griglia As List(Of String) = Nothing
+        Libretto("rilievo16.gsi", Su("frm_leggeFileLibretto", Sub(f) Invoca(f, "DataGridViewMisure_CellClick", New DataGridViewCellEventArgs(0, 0))),
+                 Su("frm_PaginaLibretto", Sub(p) Invoca(p, "pct_infoPunto_Click", EventArgs.Empty)),
+                 Su("frm_listaInformazioni", Sub(l)
+                                                 lista.AddRange(C(Of ListBox)(l, "lst_informazioni").Items.Cast(Of String))
+                                                 C(Of ListBox)(l, "lst_informazioni").SelectedIndex = 2
+                                                 Clicca(l, "btn_sel")
+                                             End Sub), Su("frm_PaginaLibretto", Sub(p) Clicca(p, "btnAvanti")),
+                 Su("frm_leggeFileLibretto", Sub(f)
+                                                 griglia = C(Of DataGridView)(f, "DataGridViewMisure").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(8).Value)).ToList
+                                                 Voce(f, "EsceToolStripMenuItem")
+                                             End Sub), Risponde(DialogResult.Yes))
+        Assert.Equal({"Albero", "Chiodo", "Ciglio strada"}, lista.Take(3))
+        Assert.Equal({"Ciglio strada", ""}, griglia.Select(Function(v) If(v, "").Trim))
+    End Sub
+
+End Class
