@@ -125,6 +125,15 @@ Public Class ModificaLibrettoTests
         Return {Su("frm_leggeFileLibretto", Sub(f) Voce(f, "EsceToolStripMenuItem")), Risponde(DialogResult.Yes)}
     End Function
 
+    ' The book of rilievo16.gsi with point 101 observed again, 4 mm farther (so it has averages).
+    Private Shared Function Ripetuto() As String
+        CadHost.Host.Avvia()
+        Dim gsi As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "ripetuto.gsi")
+        File.WriteAllText(gsi, File.ReadAllText(Prova("rilievo16.gsi")) & "*110006+0000000000000101 21.322+0000000005000100 22.322+0000000010000000 31..00+0000000000050006 87..10+0000000000001600" & vbCrLf &
+                          "*110007+0000000000000101 21.322+0000000025000300 22.322+0000000030000000 31..00+0000000000050006 87..10+0000000000001600" & vbCrLf)
+        Return gsi
+    End Function
+
     ' The FieldGenius book copied from the data collector (a folder here) into the job folder and
     ' read, its zenith angles of 86°24' (86.2400) and 273°36' in gon.
     <Fact>
@@ -204,12 +213,7 @@ Public Class ModificaLibrettoTests
                                                                                         viste.Add(Righe(f))
                                                                                         azione(f)
                                                                                     End Sub)
-        ' point 101 observed again, 4 mm farther
-        CadHost.Host.Avvia()
-        Dim gsi As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "ripetuto.gsi")
-        File.WriteAllText(gsi, File.ReadAllText(Prova("rilievo16.gsi")) & "*110006+0000000000000101 21.322+0000000005000100 22.322+0000000010000000 31..00+0000000000050006 87..10+0000000000001600" & vbCrLf &
-                          "*110007+0000000000000101 21.322+0000000025000300 22.322+0000000030000000 31..00+0000000000050006 87..10+0000000000001600" & vbCrLf)
-        Libretto(gsi, Risponde(DialogResult.No), guarda(Sub(f) Voce(f, "VisualizzaTutteLeMisureToolStripMenuItem")),
+        Libretto(Ripetuto(), Risponde(DialogResult.No), guarda(Sub(f) Voce(f, "VisualizzaTutteLeMisureToolStripMenuItem")),
                  guarda(Sub(f)
                             C(Of ComboBox)(f, "cmb_stazioni").SelectedIndex = 0
                             riga = C(Of DataGridView)(f, "DataGridViewMisure").FirstDisplayedScrollingRowIndex
@@ -308,6 +312,34 @@ Public Class ModificaLibrettoTests
                                        End Sub))
         h.Esegui("Schema libretto")
         Assert.Equal("True;False;1;2;3;True;True", File.ReadAllText(Path.Combine(h.CartellaTemp, "SchemaLibretto.txt")))
+    End Sub
+
+    ' The import's report in 001's viewer, saved in the folder of the book's file (one outside the
+    ' temporary folder, whose reports the book does not list); the book's list of reports opens it.
+    <Fact>
+    Public Sub ReportDelLibrettoSalvatoERiaperto()
+        Dim h = Host(), testi As New List(Of String), elenco As New List(Of String), tipi As New List(Of Short)
+        h.CartellaLavoro = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "Lavori", Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(h.CartellaLavoro)
+        File.Copy(Ripetuto(), h.CartellaLavoro & "ripetuto.gsi")
+        Dim vedi = Function(azione As Action(Of ThEditor.frmEditor)) Su("frmEditor", Sub(e)
+                                                                                         Dim ed = CType(e, ThEditor.frmEditor)
+                                                                                         tipi.Add(ed.TypeFile)
+                                                                                         testi.AddRange(ed.Pagine.SelectMany(Function(pg) pg).Select(Function(x) x.Testo))
+                                                                                         azione(ed)
+                                                                                         e.Close()
+                                                                                     End Sub)
+        Libretto(h.CartellaLavoro & "ripetuto.gsi", {Risponde(DialogResult.Yes), vedi(Sub(e) e.SalvaReport(h.CartellaLavoro & "relazione.prt")),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "VisualizzaReprortToolStripMenuItem")),
+                 Su("frm_selezionaReport", Sub(s)
+                                               elenco.AddRange(C(Of ListBox)(s, "ListBoxReport").Items.Cast(Of String))
+                                               Clicca(s, "btnAvanti")
+                                           End Sub), vedi(Sub(e) Return)}.Concat(Esce()).ToArray)
+        Assert.Equal({"relazione.prt"}, elenco)
+        Assert.Equal({2S, 6S}, tipi)
+        Assert.Equal(testi.Count \ 2, testi.IndexOf(testi(0), 1))
+        Assert.Contains("101", testi)
+        Directory.Delete(h.CartellaLavoro, True)
     End Sub
 
     ' The description of point 101 picked from the list of descriptions (data/geo_info.txt).
