@@ -41,7 +41,7 @@ Public Class Libretto2Tests
                                aperti.FirstOrDefault(Function(x) x.GetType.Name = "frm_messaggio")?.Close()
                                Dim f As Form = aperti.FirstOrDefault(Function(x) x.GetType.Name = passi(n).Tipo)
                                ' a window still at work (its DoEvents let the timer in) is waited for
-                               If f Is Nothing OrElse (aperti.Count > 1 AndAlso f Is aperti(0)) OrElse f.Cursor Is Cursors.WaitCursor Then Exit Sub
+                               If f Is Nothing OrElse Not f.IsHandleCreated OrElse Not f.Enabled OrElse (aperti.Count > 1 AndAlso f Is aperti(0)) OrElse f.Cursor Is Cursors.WaitCursor Then Exit Sub
                                Dim azione As Action(Of Form) = passi(n).Azione
                                n += 1
                                f.BeginInvoke(Sub()
