@@ -18,6 +18,21 @@ Public Module Dialoghi
         timer.Start()
     End Sub
 
+    ''' <summary>
+    ''' Closes every message box that opens until the timer it gives back is stopped (a question
+    ''' closed counts as "not No").
+    ''' </summary>
+    Public Function ChiudiMessaggi() As Timer
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each m In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.Name = "MessageBoxForm").ToList
+                                   m.Close()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
     Public Sub Clicca(ByVal f As Form, ByVal nome As String)
         DirectCast(f.Controls.Find(nome, True)(0), Button).PerformClick()
     End Sub

@@ -4,107 +4,15 @@ Imports LibrettoMisure
 ' The field book's editing handlers, its GSI and IDX exports and its calculations, from the host's
 ' commands on a book imported from a GSI file.
 Public Class Libretto2Tests
-    Implements IDisposable
-
-    Private Finestra As CadHost.MainForm
-    Private Errore As Exception
-
-    Private Function Host() As CadHost.MainForm
-        Finestra?.Dispose()
-        CadHost.Host.Avvia()
-        CadHost.Host.Documento = New CubeDoc.CubeDocument(New CubeDoc.CubeDocument.CreateCubeDocumentOptions With {.createLayer0 = True})
-        Dim radice As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
-        CType(GetType(frm_leggeFileLibretto).Assembly.GetType("LibrettoMisure.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase).Reset()
-        Finestra = New CadHost.MainForm With {.CartellaTemp = Path.Combine(radice, "temp"), .CartellaLavoro = Path.Combine(radice, "lavoro") & Path.DirectorySeparatorChar}
-        Directory.CreateDirectory(Finestra.CartellaLavoro)
-        Return Finestra
-    End Function
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-            f.Dispose()
-        Next
-        Finestra?.Dispose()
-        GC.Collect()
-        GC.WaitForPendingFinalizers()
-        If Errore IsNot Nothing Then Throw Errore
-    End Sub
-
-    ' Runs the steps one after another, each on the topmost visible window of its type name.
-    Private Sub Passi(ByVal ParamArray passi() As (Tipo As String, Azione As Action(Of Form)))
-        Dim n As Integer = 0
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               If n >= passi.Length Then t.Stop() : Exit Sub
-                               Dim aperti = Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).ToList
-                               ' the import's message of readings out of tolerance is closed
-                               aperti.FirstOrDefault(Function(x) x.GetType.Name = "frm_messaggio")?.Close()
-                               Dim f As Form = aperti.FirstOrDefault(Function(x) x.GetType.Name = passi(n).Tipo)
-                               ' a window still at work (its DoEvents let the timer in) is waited for
-                               If f Is Nothing OrElse Not f.IsHandleCreated OrElse Not f.Enabled OrElse (aperti.Count > 1 AndAlso f Is aperti(0)) OrElse f.Cursor Is Cursors.WaitCursor Then Exit Sub
-                               Dim azione As Action(Of Form) = passi(n).Azione
-                               n += 1
-                               f.BeginInvoke(Sub()
-                                                 Try
-                                                     azione(f)
-                                                 Catch ex As Exception
-                                                     Errore = ex
-                                                     Application.OpenForms.Cast(Of Form).ToList.ForEach(Sub(x) x.Hide())
-                                                 End Try
-                                             End Sub)
-                           End Sub
-        t.Start()
-    End Sub
-
-    ' Mono's file dialog answered with a path (its folder first).
-    Private Shared Function Scrive(ByVal nome As String, Optional ByVal cartella As Boolean = True) As (String, Action(Of Form))
-        Return ("DialogForm", Sub(d)
-                                  Dim fd As Object = d.GetType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d)
-                                  Dim campo = Function(n As String) GetType(FileDialog).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fd)
-                                  For Each voce As String In If(cartella, {Path.GetDirectoryName(nome), nome}, {nome})
-                                      CType(campo("fileNameComboBox"), ComboBox).Text = voce
-                                      CType(campo("openSaveButton"), Button).PerformClick()
-                                  Next
-                              End Sub)
-    End Function
-
-    Private Shared Function Su(ByVal tipo As String, ByVal azione As Action(Of Form)) As (String, Action(Of Form))
-        Return (tipo, azione)
-    End Function
+    Inherits ProvaLibretto
 
     Private Shared Function Ok() As (String, Action(Of Form))
         Return ("MessageBoxForm", Sub(m) m.DialogResult = DialogResult.OK)
     End Function
 
-    Private Shared Function C(Of T As Control)(ByVal f As Form, ByVal nome As String) As T
-        Return CType(f.Controls.Find(nome, True)(0), T)
-    End Function
-
-    Private Shared Sub Voce(ByVal f As Form, ByVal nome As String)
-        CType(f.GetType.GetField("_" & nome, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), ToolStripMenuItem).PerformClick()
-    End Sub
-
     Private Shared Sub Indietro(ByVal f As Form)
         f.GetType.GetMethod("PictureBoxUndo_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
     End Sub
-
-    Private Shared Function Righe(ByVal f As Form) As List(Of String)
-        Return C(Of DataGridView)(f, "DataGridViewMisure").Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Take(8).Select(Function(x) CStr(If(x.Value, "")).Trim))).ToList
-    End Function
-
-    ' The book of a GSI file in book mode, then the steps on the book's form; Esci leaves it.
-    Private Sub Libretto(ByVal file As String, ByVal ParamArray poi() As (String, Action(Of Form)))
-        Dim h = Host()
-        Passi({Su("frm_leggeFileLibretto", Sub(f)
-                                               C(Of RadioButton)(f, "rbt_Libretto").Checked = True
-                                               Clicca(f, "btnSelFile")
-                                           End Sub), Scrive(If(Path.IsPathRooted(file), file, Prova(file))), Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti"))}.Concat(poi).ToArray)
-        h.Esegui("Importa libretto")
-    End Sub
-
-    Private Shared Function Prova(ByVal nome As String) As String
-        Return Path.GetFullPath(Path.Combine(CadHost.Host.CartellaDati, "..", "tests", "LibrettoMisure", nome))
-    End Function
 
     Private Shared Function Campo(ByVal f As Form, ByVal nome As String) As Object
         Return f.GetType.GetField(nome, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)

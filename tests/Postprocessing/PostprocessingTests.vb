@@ -64,18 +64,6 @@ Public Class PostprocessingTests
         DirectCast(f.GetType.GetProperty("PopMenuProcessamento", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), ContextMenuStrip).Items(nome).PerformClick()
     End Sub
 
-    ' Chiude i messaggi che si aprono (una domanda chiusa vale come "non No").
-    Private Shared Function ChiudiMessaggi() As Timer
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each m In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.Name = "MessageBoxForm").ToList
-                                   m.Close()
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
     ' Apre il comando dell'host sul database del controller, carica rover e base (la navigazione la trova da sé),
     ' riprende i parametri predefiniti e fa lavorare il form.
     Private Shared Function Esegui(ByVal lavoro As Action(Of frm_postprocessing), Optional ByVal rover As String = "rover.obs") As CadHost.MainForm

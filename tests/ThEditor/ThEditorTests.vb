@@ -9,18 +9,6 @@ Public Class ThEditorTests
         GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(riga, {New KeyEventArgs(Keys.Enter)})
     End Sub
 
-    ' risponde OK ai messaggi che si aprono
-    Private Shared Function ChiudiMessaggi() As Timer
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each m In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType.Name = "MessageBoxForm").ToList
-                                   m.Close()
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
     ' sul disegno pulito due linee, la seconda annullata, salvato come nuovo elemento del catalogo
     Private Shared Sub Disegna(ByVal f As Form, ByVal p1 As String, ByVal p2 As String, ByVal nome As String)
         Comando(f, AppShared.MsgLoader.GetMsg(11130))
