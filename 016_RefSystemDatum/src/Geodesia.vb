@@ -660,10 +660,10 @@ Public Class Geodesia
                                                                        , ProiezioneRL.Az, ProiezioneRL.RectG _
                                                                        , ProiezioneR.Est0, ProiezioneR.Nord0, aParall _
                                                                        , DifferenzaMeridianoCentrale, Nord, Est, RosenmundObliqueMercator)
-                ' These codes, and any code not listed, leave Est and Nord as the caller passed
-                ' them.
                 Case 9822
                     Geo.AlbersEqualArea_From_Geographic_To_Cartesian(DatumR.AsseA, DatumR.Ecc, ProiezioneRL.Lat0, ProiezioneRL.Long0, ProiezioneR.Est0, ProiezioneR.Nord0, aParall, DifferenzaMeridianoCentrale, Nord, Est, AlbersEqualArea)
+                ' These codes, and any code not listed, leave Est and Nord as the caller passed
+                ' them.
                 Case 9803, 9810, 9811, 9816, 9821, 9823, 9824, 9825, 9827, 9830
 
             End Select

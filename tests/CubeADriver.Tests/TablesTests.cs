@@ -79,7 +79,11 @@ public class TablesTests
         using (var db = Open(Table_CADEntityVertices.TableCreateSQL))
         {
             foreach (int o in new[] { 2, 0, 1 })
-                new SQLiteCommand("INSERT INTO CADEntityVertices (ParentEntID, Ordering) VALUES (7, " + o + ");", db).ExecuteNonQuery();
+            {
+                var c = new SQLiteCommand("INSERT INTO CADEntityVertices (ParentEntID, Ordering) VALUES (7, @o);", db);
+                c.Parameters.AddWithValue("@o", o);
+                c.ExecuteNonQuery();
+            }
             var v = new Table_CADEntityVertices().LoadAllCADVerticesForEntity(true, 7, db);
             Assert.Equal(new[] { 0, 1, 2 }, v.Select(x => x.Ordering));
         }

@@ -3,21 +3,20 @@ Imports TriVinc
 Public Class TriVincTests
 
     ''' <summary>
-    ''' A 5x5 grid from (10,10): with and without the outer boundary, a hole around (12,12) and a
-    ''' break line (10,12)-(11,14) that crosses grid cells.
+    ''' A 5x5 grid from (10,10) without the outer boundary (the host command's test has one): a hole
+    ''' around (12,12) and a break line (10,12)-(11,14) that crosses grid cells.
     ''' </summary>
-    <Theory, InlineData(17), InlineData(0)>
-    Public Sub ContornoForoELineaDiRottura(ByVal contorno As Integer)
+    <Fact>
+    Public Sub ForoELineaDiRotturaSenzaContorno()
         CadHost.Host.Avvia()
         Dim x(25), y(25), z(25) As Double
         For i As Integer = 1 To 25
             x(i) = 10 + (i - 1) Mod 5 : y(i) = 10 + (i - 1) \ 5 : z(i) = x(i) + y(i)
         Next
-        Dim indici() As Integer = {0, 1, 2, 3, 4, 5, 10, 15, 20, 25, 24, 23, 22, 21, 16, 11, 6, 1, 7, 8, 9, 14, 19, 18, 17, 12, 7, 11, 22}
-        If contorno = 0 Then indici = indici.Skip(17).ToArray
+        Dim indici() As Integer = {0, 7, 8, 9, 14, 19, 18, 17, 12, 7, 11, 22}
         Dim xt(), yt(), zt() As Double
         Dim tri As New ClassTri With {.FileLog = Path.GetTempFileName}
-        Assert.True(tri.TriangolaPunti(x, y, z, indici, contorno, {0, 9}, {0, 2}, xt, yt, zt))
+        Assert.True(tri.TriangolaPunti(x, y, z, indici, 0, {0, 9}, {0, 2}, xt, yt, zt))
         Dim rottura As Boolean = False
         For n As Integer = 1 To xt.GetUpperBound(0) \ 3
             Dim cx As Double = (xt(n * 3 - 2) + xt(n * 3 - 1) + xt(n * 3)) / 3
