@@ -15,6 +15,9 @@ Partial Public Class Frm_refDatum
     Public Sub New(ByVal ioParams As RefDatumDlgParams)
         mParams = ioParams
         InitializeComponent()
+        ' Mono closes a modal form as soon as a button with a DialogResult is clicked, before its
+        ' handler runs (CancelButton gives btnAnnulla Cancel), so BtnAnnulla_Click decides alone.
+        btnAnnulla.DialogResult = System.Windows.Forms.DialogResult.None
     End Sub
 
     ''' <summary>

@@ -77,7 +77,7 @@ Public Class RefDatumDialogoTests
                                       sola = C(Of TextBox)(f, "txt_lonOrigine").Text & C(Of TextBox)(f, "txt_lonOrigine").ReadOnly
                                       Clicca(f, "btnAnnulla")
                                       pannello = C(Of Panel)(f, "PanelCont").Visible
-                                      Clicca(f, "btnAnnulla")
+                                      Rispondi(Of Frm_refDatum)(Sub(g) If g Is f Then Clicca(g, "btnAnnulla"))
                                   End Sub)
         host.SistemaDiRiferimento()
         Assert.Equal("10000000", est)
@@ -127,6 +127,7 @@ Public Class RefDatumDialogoTests
                                                          C(Of ComboBox)(f, "ComboBoxNomi").SelectedItem = "Grigliati IGM"
                                                          C(Of ListBox)(f, "listaGrigliati").SelectedItem = "prova.gk1"
                                                          righe = C(Of ListBox)(f, "ListBoxMinMax").Items.Cast(Of String).ToArray
+                                                         C(Of ComboBox)(f, "ComboBoxProiezione").SelectedItem = "UTM Zone 33N/ED50"
                                                          Clicca(f, "btnAvanti")
                                                      End Sub)
                            host.SistemaDiRiferimento()
@@ -134,6 +135,8 @@ Public Class RefDatumDialogoTests
                            Assert.Equal({vbTab & "41°25'0.0000""N", vbTab & "12°37'30.0000""E"}, righe.Skip(4).Take(2))
                            Assert.Equal(vbTab & "41°21'0.0000""N", righe(righe.Length - 2))
                            Assert.Equal(d & "Grids\Italy\prova.gk1", host.SistemaRiferimento.GrigliatoPaese)
+                           Assert.Equal({"Sistema: Italy - UTM zone 33N / ED50 - International 1924", "Proiezione 9807: k 0.9996 E0 500000 N0 0 lon0 15 lat0 0",
+                                         "Datum: a 6378388 1/f 297 T 87 98 121 R 0 0 0 s 0"}, host.Vista.Items.Cast(Of String).Where(Function(r) Not r.StartsWith("Geoide")).Reverse.Take(3).Reverse)
                        End Sub)
     End Sub
 
