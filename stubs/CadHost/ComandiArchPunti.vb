@@ -49,11 +49,11 @@ Partial Public Class MainForm
                 If f.Tipo = 0 Then
                     Dim p As CubeDoc.Types.PuntoTopo = Host.Documento.GetPuntiTopo.AddNewPoint()
                     p.Nome = f.NomiP(i) : p.Descrizione = f.Descr(i) : p.Code = f.CodeP(i)
-                    p.Pos.x = f.Cx(i) : p.Pos.y = f.Cy(i) : p.Pos.z = f.Cz(i)
+                    p.Pos.x = f.Cx(i) : p.Pos.y = f.Cy(i) : p.Pos.z = f.Cz(i) : p.Layer = 1
                 Else
                     Dim d As CubeDoc.Types.Disegno = Host.Documento.GetEntDisPianta.AddNewEntityOfType(1)
                     ReDim d.Vertex(1)
-                    d.Vertex(1).x = f.Cx(i) : d.Vertex(1).y = f.Cy(i) : d.Vertex(1).z = f.Cz(i)
+                    d.Vertex(1).x = f.Cx(i) : d.Vertex(1).y = f.Cy(i) : d.Vertex(1).z = f.Cz(i) : d.Layer = 1
                 End If
             Next
             Mostra(If(f.Tipo = 0, "Punti topografici importati: ", "Punti CAD importati: ") & f.NomiP.GetUpperBound(0))

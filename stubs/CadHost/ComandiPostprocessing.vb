@@ -40,9 +40,9 @@ Partial Public Class MainForm
             f.PostProcessPoint(i) = pp
             f.DataGridViewPunti.Rows.Add(True, libretto, p.Name, pp.Hp.ToString, p.StartTime, (fine - inizio).TotalSeconds.ToString, pp.Stato)
         Next
-        f.WeekMin = f.PostProcessPoint.Min(Function(q) q.StartWeek)
-        f.SecMin = f.PostProcessPoint.Min(Function(q) q.StartSeconds + (q.StartWeek - f.WeekMin) * 604800.0)
-        f.SecMax = f.PostProcessPoint.Max(Function(q) q.EndSeconds + (q.EndWeek - f.WeekMin) * 604800.0)
+        f.WeekMin = f.PostProcessPoint.DefaultIfEmpty.Min(Function(q) q.StartWeek)
+        f.SecMin = f.PostProcessPoint.DefaultIfEmpty.Min(Function(q) q.StartSeconds + (q.StartWeek - f.WeekMin) * 604800.0)
+        f.SecMax = f.PostProcessPoint.DefaultIfEmpty.Max(Function(q) q.EndSeconds + (q.EndWeek - f.WeekMin) * 604800.0)
         Dim cartella As String = Environment.CurrentDirectory
         Environment.CurrentDirectory = Host.CartellaDati
         f.ShowDialog(Me)

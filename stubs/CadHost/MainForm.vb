@@ -13,7 +13,7 @@ Public Class MainForm
         Text = "CadHost"
         Size = New Size(900, 600)
         Comandi.Add("Colori", AddressOf Colori)
-        Comandi.Add("DTM SRTM3", Sub() DtmSrtm3("45", "11"))
+        Comandi.Add("DTM SRTM3", Sub() Chiedi({"Latitudine della tessera", "Longitudine della tessera"}, {"45", "11"}, Sub(v) DtmSrtm3(v(0), v(1))))
         Comandi.Add("Attivazione", AddressOf Attivazione)
         Comandi.Add("Editor simboli", AddressOf EditorSimboli)
         Comandi.Add("Editor tipi linea", AddressOf EditorTipiLinea)
@@ -33,8 +33,8 @@ Public Class MainForm
         Comandi.Add("Importa grigliato IGM", Sub() ImportaUtilita("gridigm"))
         Comandi.Add("Pregeo", AddressOf Pregeo)
         Comandi.Add("Importa lavoro Pregeo", AddressOf ImportaLavoroPregeo)
-        Comandi.Add("Dati libretto Pregeo", Sub() DatiLibrettoPregeo(1))
-        Comandi.Add("Monografia PF", Sub() MonografiaPF("PF01/0010/H501"))
+        Comandi.Add("Dati libretto Pregeo", Sub() Chiedi({"Libretto Pregeo"}, {"1"}, Sub(v) DatiLibrettoPregeo(CInt(Val(v(0))))))
+        Comandi.Add("Monografia PF", Sub() Chiedi({"Punto fiduciale"}, {"PF01/0010/H501"}, Sub(v) MonografiaPF(v(0))))
         Comandi.Add("Misurate", AddressOf Misurate)
         Comandi.Add("Sister", AddressOf Sister)
         Comandi.Add("Firma digitale", AddressOf FirmaDigitale)
@@ -73,6 +73,16 @@ Public Class MainForm
         Enabled = False
         Enabled = True
         AggiornaVista()
+    End Sub
+
+    ' The values the real host took from the drawing: the user is asked each one, the present value
+    ' as default; Cancel or an empty answer ends the command.
+    Private Sub Chiedi(ByVal domande() As String, ByVal valori() As String, ByVal lavoro As Action(Of String()))
+        For i As Integer = 0 To domande.Length - 1
+            valori(i) = InputBox(domande(i), Text, valori(i))
+            If valori(i) = "" Then Exit Sub
+        Next
+        lavoro(valori)
     End Sub
 
     ''' <summary>

@@ -220,7 +220,41 @@ Public Class ArchPuntiTests
                   {"CoordinataXToolStripMenuItem", "CoordinataYToolStripMenuItem", "CoordinataZToolStripMenuItem"})
         Dim v As CubeDoc.Types.co3d = CadHost.Host.Documento.GetEntDisPianta.EntDisPiantaByIndex(2).Vertex(1)
         Assert.Equal({150.0, 210.0, 11.0}, {v.x, v.y, v.z})
+        Assert.Equal("LAYER_DEFAULT", CadHost.Host.Documento.GetLayers.LayerByIndex(CadHost.Host.Documento.GetEntDisPianta.EntDisPiantaByIndex(2).Layer).Nome)
         Assert.Equal("Punti CAD importati: 2", Host.Vista.Items(Host.Vista.Items.Count - 1))
+    End Sub
+
+    ''' <summary>
+    ''' The selected topo point (P2) is looked up by name in the archive: its plane coordinates, then
+    ''' its latitude, longitude and height.
+    ''' </summary>
+    <Fact>
+    Public Sub CoordinateELatLongDaArchivio()
+        For Each n As String In {"P1", "P2"}
+            Dim p As CubeDoc.Types.PuntoTopo = CadHost.Host.Documento.GetPuntiTopo.AddNewPoint()
+            p.Nome = n : p.Sel = (n = "P2")
+        Next
+        Rispondi(Of frm_arch)(Sub(f)
+                                  f.Controls.Find("TxtNomeArch", True)(0).Text = "PF"
+                                  Clicca(f, "BtnAggTable")
+                                  For Each r As String() In {New String() {"P1", "1000", "41.5410"}, New String() {"P2", "1100.5", "41.5420"}}
+                                      Clicca(f, "BtnAggRecord")
+                                      Dim i As Integer = Griglia(f).RowCount - 1
+                                      Scrivi(f, "nome", i, r(0)) : Scrivi(f, "cx", i, r(1)) : Scrivi(f, "cy", i, "2000.25") : Scrivi(f, "cz", i, "12.5")
+                                      Scrivi(f, "lat", i, r(2)) : Scrivi(f, "longi", i, "12.2947") : Scrivi(f, "qt", i, "101")
+                                  Next
+                                  Clicca(f, "BtnClose")
+                              End Sub)
+        Host.ArchivioPunti(1)
+        For Each comando As String In {"Coordinate da archivio", "Lat. Long. da archivio"}
+            Rispondi(Of frm_arch)(Sub(f)
+                                      Clicca(f, "BtnFindPto")
+                                      Clicca(f, "BtnEspCoord")
+                                  End Sub)
+            Host.Esegui(comando)
+        Next
+        Assert.Equal("Coordinate: 1100.5; 2000.25; 12.5", Host.Vista.Items(Host.Vista.Items.Count - 2))
+        Assert.Matches("^Lat\. 41\.90555[0-9]*°, long\. 12\.49638[0-9]*°, quota 101$", Host.Vista.Items(Host.Vista.Items.Count - 1))
     End Sub
 
     <Fact>

@@ -115,6 +115,28 @@ Public Class PostprocessingTests
         Assert.Equal("15", elev)
     End Sub
 
+    ' Un database del controller senza punti GPS: l'host resta su e il form, vuoto, dà il suo avviso al calcolo.
+    <Fact>
+    Public Sub DatabaseSenzaPuntiGps()
+        Dim vuoto As String = Path.Combine(Dati, "vuoto.db"), punti As Integer = -1
+        File.Copy(Path.Combine(Dati, "controller.db"), vuoto, True)
+        Using db As New System.Data.SQLite.SQLiteConnection("Data Source=" & vuoto), c = db.CreateCommand()
+            db.Open() : c.CommandText = "DELETE FROM Point" : c.ExecuteNonQuery()
+        End Using
+        Dim host As New CadHost.MainForm
+        Using avvisi As New Avvisi
+            Rispondi(Of frm_postprocessing)(Sub(f)
+                                                punti = f.PostProcessPoint.Length
+                                                Premi(f, "btn_calcolo")
+                                                Clicca(f, "btnAnnulla")
+                                            End Sub)
+            host.PostprocessingGPS(vuoto)
+            Assert.Equal(AppShared.MsgLoader.GetMsg(63006), avvisi.Testi(0))
+        End Using
+        Assert.Equal(0, punti)
+        Assert.Equal("Postprocessing annullato", host.Vista.Items(host.Vista.Items.Count - 1))
+    End Sub
+
     <Theory, InlineData("rover.ubx", "Ublox"), InlineData("rover.log", "NovAtel")>
     Public Sub IlLogGrezzoDelRoverPassaPerConvbin(ByVal log As String, ByVal scheda As String)
         Dim riga As String = ""
