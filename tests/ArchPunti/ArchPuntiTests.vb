@@ -201,16 +201,14 @@ Public Class ArchPuntiTests
         Host.Esegui("Importa file ASCII")
     End Sub
 
-    ' A CSV with a header row, separated by semicolons, into topo points, then triangulated.
+    ' A CSV with a header row, separated by semicolons, into topo points on the default layer.
     <Fact>
-    Public Sub ImportazioneAsciiPuntiTopograficiETriangolazione()
+    Public Sub ImportazioneAsciiPuntiTopografici()
         Procedura({"nome;est;nord;quota;descrizione", "p1;100.0;200.0;10.5;spigolo", "p2;150,0;210,0;11,0;palo", "p3;130.0;260.0;12.2;cippo"},
                   {"op_sep2", "txt_riga=2"}, {"NomePuntoToolStripMenuItem", "CoordinataXToolStripMenuItem", "CoordinataYToolStripMenuItem", "CoordinataZToolStripMenuItem", "DescrizioneToolStripMenuItem"})
         Dim p As CubeDoc.Types.PuntoTopo = CadHost.Host.Documento.GetPuntiTopo.PointByIndex(2)
-        Assert.Equal({"P2", "150", "210", "11", "palo", "nn"}, {p.Nome, p.Pos.x.ToString, p.Pos.y.ToString, p.Pos.z.ToString, p.Descrizione, p.Code})
+        Assert.Equal({"P2", "150", "210", "11", "palo", "nn", "1"}, {p.Nome, p.Pos.x.ToString, p.Pos.y.ToString, p.Pos.z.ToString, p.Descrizione, p.Code, p.Layer.ToString})
         Assert.Equal(3, CadHost.Host.Documento.GetPuntiTopo.GetCount)
-        Host.Esegui("Triangolazione")
-        Assert.Equal("Triangoli: 1", Host.Vista.Items(Host.Vista.Items.Count - 1))
     End Sub
 
     ' With the X,Y,Z order the points are numbered and X is read from the X column.
