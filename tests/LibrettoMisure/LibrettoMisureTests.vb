@@ -172,28 +172,35 @@ Public Class LibrettoMisureTests
         Assert.Equal({"100 Point", "101 Point", "102 Point", "102 Point"}, Punti())
     End Sub
 
-    ' The book saved from the menu (Memorizza libretto) under the name given in the dialog.
+    ' The book saved from the menu (Memorizza libretto) under the name given in the dialog; letto
+    ' acts on the book with its header shown.
     Private Shared Function Memorizza(ByVal file As String, ByVal letto As Action(Of frm_leggeFileLibretto)) As (String, Action(Of Form))()
         Return {Su(Sub(f)
-                       letto(f)
                        Menu(f, "MemorizzaLibrettoToolStripMenuItem").PerformClick()
+                       letto(f)
                    End Sub), Su(Sub(f) Clicca(f, "btnAvanti")), Scrive(file), Risponde(DialogResult.OK),
                 Su(Sub(f) Clicca(f, "btnAnnulla")), Risponde(DialogResult.Yes)}
     End Function
 
-    ' A book read from an instrument and saved, opened again and saved again: the same grid, the
-    ' same book (but the date of its header).
+    ' A book read from an instrument and saved with a place and a note, opened again and saved
+    ' again: the same grid, the same book (but the date of its header).
     <Fact>
     Public Sub MemorizzaEApreLibretto()
         Dim h = Host()
         Dim primo As String = Path.Combine(Radice, "primo.cubefbk"), secondo As String = Path.Combine(Radice, "secondo.cubefbk")
         Dim letta As List(Of String) = Nothing, aperta As List(Of String) = Nothing
-        Importa(h, "Importa libretto", "rilievo8.gsi", True, New(String, Action(Of Form))() {("frm_messaggio", Sub(m) m.Close())}.Concat(Memorizza(primo, Sub(f) letta = Righe(f, "DataGridViewMisure"))).ToArray)
+        Dim intestazione = Sub(f As frm_leggeFileLibretto)
+                               letta = Righe(f, "DataGridViewMisure")
+                               C(Of TextBox)(f, "txt_località").Text = "VeronaRossi"
+                               C(Of TextBox)(f, "txt_nota7").Text = "nota"
+                           End Sub
+        Importa(h, "Importa libretto", "rilievo8.gsi", True, New(String, Action(Of Form))() {("frm_messaggio", Sub(m) m.Close())}.Concat(Memorizza(primo, intestazione)).ToArray)
         Passi({Scrive(primo), ("frm_messaggio", Sub(m) m.Close())}.Concat(Memorizza(secondo, Sub(f) aperta = Righe(f, "DataGridViewMisure"))).ToArray)
         h.Esegui("Apri libretto")
         Assert.Equal(letta, aperta)
         Assert.Equal(File.ReadAllLines(primo).Skip(2), File.ReadAllLines(secondo).Skip(2))
         Assert.Equal(File.ReadAllLines(primo)(1).Split(Chr(1)).Skip(2), File.ReadAllLines(secondo)(1).Split(Chr(1)).Skip(2))
+        Assert.Equal({"VeronaRossi", "nota"}, File.ReadAllLines(secondo)(1).Split(Chr(1)).Where(Function(v, i) i = 2 Or i = 13))
         Assert.Contains(MsgLoader.GetMsg(40090), Visti(0))
     End Sub
 
