@@ -57,8 +57,8 @@ Partial Public Class frm_CalcoliTopografici
                 ' Azimuth is counted in gon clockwise from north, so sin gives the east offset and
                 ' cos the north offset. At 100 gon and distance 20 the point lies 20 east and 0
                 ' north of the station.
-                EstPunto = EstStaz + FieldBook(ii - 1).DTcalcolo(ilm - 1) * Math.Sin(AZRif * Math.PI / 200)
-                NordPunto = NordStaz + FieldBook(ii - 1).DTcalcolo(ilm - 1) * Math.Cos(AZRif * Math.PI / 200)
+                EstPunto = EstStaz + FieldBook(ii - 1).DTorizzontale(ilm - 1) * Math.Sin(AZRif * Math.PI / 200)
+                NordPunto = NordStaz + FieldBook(ii - 1).DTorizzontale(ilm - 1) * Math.Cos(AZRif * Math.PI / 200)
                 QuotaPunto = 0
                 ' With heights off every point gets height 0, not the station height plus the
                 ' height difference.

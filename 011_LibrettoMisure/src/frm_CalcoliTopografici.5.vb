@@ -160,7 +160,7 @@ Partial Public Class frm_CalcoliTopografici
             ' station are used instead.
             If varb = 0 Then
                 varb = ListaStazioniPoliginale(ii).DTIndietro
-                varc = ListaStazioniPoliginale(ii).DislivelloIndietro
+                varc = -ListaStazioniPoliginale(ii).DislivelloIndietro
             End If
             ' When both distances exist, they are averaged. Example: 100.02 and 99.98 give 100.00,
             ' and d1 is 0.02, half the discrepancy.
@@ -170,8 +170,8 @@ Partial Public Class frm_CalcoliTopografici
                 Dim d1 = Math.Abs(varb - (ListaStazioniPoliginale(ii - 1).DTAvanti)) 'ValoreCentrale
                 If d1 <= TolleranzaDT Then
                 End If
-                ' Both height differences are added as stored, with no change of sign.
-                varc = (ListaStazioniPoliginale(ii - 1).DislivelloAvanti + ListaStazioniPoliginale(ii).DislivelloIndietro) / 2
+                ' The back height difference, measured from the next station, changes sign.
+                varc = (ListaStazioniPoliginale(ii - 1).DislivelloAvanti - ListaStazioniPoliginale(ii).DislivelloIndietro) / 2
                 Dim q1 As Double = Math.Abs(varc - (ListaStazioniPoliginale(ii - 1).DislivelloAvanti))
                 If q1 <= TolleranzaQt Then
                 End If

@@ -261,11 +261,12 @@ Partial Public Class frm_leggeFileLibretto
         p = 0
 
         ' Stations go in first, with IndP 0. IndS is the position among kept stations counted from
-        ' 1, not the FieldBook index.
+        ' 1, not the FieldBook index. After a calculation only computed or known stations (type
+        ' above 0) are listed.
         For s = 1 To N_Stazioni
-            If FieldBook(s - 1).NomeStazione <> "" And FieldBook(s - 1).AttivoStazione > -10 Then
+            If FieldBook(s - 1).NomeStazione <> "" And FieldBook(s - 1).AttivoStazione > -10 Then p += 1
+            If FieldBook(s - 1).NomeStazione <> "" And FieldBook(s - 1).AttivoStazione > -10 And (FieldBook(s - 1).TipoStazione > 0 Or Not CalcoloEseguito) Then
                 ContaPunti += 1
-                p += 1
                 ReDim Preserve CoordP(ContaPunti - 1)
                 CoordP(ContaPunti - 1).Nome = FieldBook(s - 1).NomeStazione
                 CoordP(ContaPunti - 1).Cx = FieldBook(s - 1).CoordinateStazione.x
@@ -297,8 +298,9 @@ Partial Public Class frm_leggeFileLibretto
 
                 For m = 1 To N_PuntiStazione
                     ' A point is listed only if it has a name, an AttivoPunto above -10 and a
-                    ' nonzero DTdiritta. Shots with DTdiritta 0 are left out.
-                    If FieldBook(s - 1).NomePunto(m - 1) <> "" And FieldBook(s - 1).AttivoPunto(m - 1) > -10 And FieldBook(s - 1).DTdiritta(m - 1) <> 0 Then
+                    ' nonzero DTdiritta, and after a calculation only if computed or known (type
+                    ' above 0). Shots with DTdiritta 0 are left out.
+                    If FieldBook(s - 1).NomePunto(m - 1) <> "" And FieldBook(s - 1).AttivoPunto(m - 1) > -10 And FieldBook(s - 1).DTdiritta(m - 1) <> 0 And (FieldBook(s - 1).TipoPunto(m - 1) > 0 Or Not CalcoloEseguito) Then
                         ContaPunti += 1
                         n += 1
                         ReDim Preserve CoordP(ContaPunti - 1)

@@ -100,7 +100,7 @@ Public Class Libretto2Tests
     End Sub
 
     ' Detail points of the book from the starting orientation: the report through the viewer, the
-    ' computed points into the job.
+    ' computed points into the job (102, at zenith 98 gon, from its horizontal distance).
     <Fact>
     Public Sub CalcoloDettaglio()
         Dim vertici As List(Of String) = Nothing, report As String = Nothing, visto As String = Nothing
@@ -123,16 +123,23 @@ Public Class Libretto2Tests
         Assert.Contains("101", report)
         Assert.EndsWith("reportDetail.prt", visto)
         Assert.Contains("Punto 101 codice : 1035.357", String.Join(vbLf, Finestra.Vista.Items.Cast(Of String)))
+        Assert.Contains("Punto 102 codice : 1028.536", String.Join(vbLf, Finestra.Vista.Items.Cast(Of String)))
     End Sub
 
     ' A traverse on a made-up square loop of 100 m whose last side is 1 cm long: closed on its
-    ' starting station (the misclosure in the report) or open on the first three stations.
+    ' starting station (the misclosure in the report) or open on the first three stations. Station
+    ' 2 is set up 15 cm low (0 forward, -0.15 back); point 201, seen from the last setup, is not
+    ' computed: only the computed stations go into the job, each once, 1 with its own coordinates.
     <Theory>
-    <InlineData(5, "Punto 4", "1100;2000", "0.010")>
-    <InlineData(3, "Punto 3", "1100;2100", Nothing)>
-    Public Sub CalcoloPoligonale(ByVal vertici As Integer, ByVal punto As String, ByVal coordinate As String, ByVal chiusura As String)
+    <InlineData(5, "Punto 4", "1100;2000", "0.010", "1 2 3 4")>
+    <InlineData(3, "Punto 3", "1100;2100", Nothing, "1 2 3")>
+    Public Sub CalcoloPoligonale(ByVal vertici As Integer, ByVal punto As String, ByVal coordinate As String, ByVal chiusura As String, ByVal nomi As String)
         Dim report As String() = Nothing
-        Libretto("poligonale.gsi", Su("frm_leggeFileLibretto", Sub(f) Voce(f, "PoligonaleToolStripMenuItem")),
+        Host()
+        Dim gsi As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "poligonale.gsi")
+        File.WriteAllText(gsi, System.Text.RegularExpressions.Regex.Replace(File.ReadAllText(Prova("poligonale.gsi")), "(110006.*)1500", "${1}1350") &
+                          "*110024+0000000000000201 21.322+0000000005000000 22.322+0000000010000000 31..00+0000000000010000 87..10+0000000000001500" & vbLf)
+        Libretto(gsi, Su("frm_leggeFileLibretto", Sub(f) Voce(f, "PoligonaleToolStripMenuItem")),
                  Su("frm_CalcoliTopografici", Sub(k)
                                                   For i As Integer = 0 To vertici - 1
                                                       C(Of ListBox)(k, "lst_stazioni").SelectedIndex = i
@@ -148,6 +155,10 @@ Public Class Libretto2Tests
         ' the first line of the point is its station, computed
         Dim valori = Finestra.Vista.Items.Cast(Of String).First(Function(r) r.StartsWith(punto & " codice : ")).Split(":"c)(1).Split(";"c)
         Assert.Equal(coordinate, String.Join(";", valori.Take(2).Select(Function(v) Math.Round(Val(v), 3))))
+        Dim punti = Finestra.Vista.Items.Cast(Of String).Where(Function(r) r.StartsWith("Punto ")).ToList
+        Assert.Equal(nomi, String.Join(" ", punti.Select(Function(r) r.Split(" "c)(1))))
+        Assert.Contains("Punto 1 codice : 1000; 2000; 100", punti)
+        Assert.Equal(100.075, Math.Round(Val(punti.First(Function(r) r.StartsWith("Punto 2 ")).Split(";"c)(2)), 3))
     End Sub
 
 End Class
