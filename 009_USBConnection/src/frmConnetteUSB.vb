@@ -512,17 +512,16 @@ Public Class frmConnetteUSB
                             End If
                         End If
                         EsteVis = "\*.bmp"
-                    ' The .shx and .dbf companions are derived from lowercased paths, so matching
-                    ' ignores case and the local copies get lowercase paths. A missing companion
-                    ' on the device is skipped.
+                    ' The .shx and .dbf companions take the paths with only the extension swapped.
+                    ' A missing companion on the device is skipped.
                     Case "shp"
                         RAPICopyCEFileToPC(FilePalm, FileLocale)
                         'copia file
                         Try
                             Dim FilePalmP As String
                             Dim FileLocaleP As String
-                            FilePalmP = Replace(FilePalm.ToLower, ".shp", ".shx")
-                            FileLocaleP = Replace(FileLocale.ToLower, ".shp", ".shx")
+                            FilePalmP = IO.Path.ChangeExtension(FilePalm, ".shx")
+                            FileLocaleP = IO.Path.ChangeExtension(FileLocale, ".shx")
                             fp = RapiOpenFile(FilePalmP, 1, False, 128)
                             If fp <> -1 Then
                                 Dim X As Long = CeCloseHandle(fp)
@@ -539,8 +538,8 @@ Public Class frmConnetteUSB
                         Try
                             Dim FilePalmP As String
                             Dim FileLocaleP As String
-                            FilePalmP = Replace(FilePalm.ToLower, ".shp", ".dbf")
-                            FileLocaleP = Replace(FileLocale.ToLower, ".shp", ".dbf")
+                            FilePalmP = IO.Path.ChangeExtension(FilePalm, ".dbf")
+                            FileLocaleP = IO.Path.ChangeExtension(FileLocale, ".dbf")
                             fp = RapiOpenFile(FilePalmP, 1, False, 128)
                             If fp <> -1 Then
                                 Dim X As Long = CeCloseHandle(fp)
@@ -569,8 +568,8 @@ Public Class frmConnetteUSB
                 EsteVis = "\*.rw5"
                 Dim FilePalmP As String
                 Dim FileLocaleP As String
-                FilePalmP = Replace(FilePalm.ToLower, ".rw5", ".crd")
-                FileLocaleP = Replace(FileLocale.ToLower, ".rw5", ".crd")
+                FilePalmP = IO.Path.ChangeExtension(FilePalm, ".crd")
+                FileLocaleP = IO.Path.ChangeExtension(FileLocale, ".crd")
                 fp = RapiOpenFile(FilePalmP, 1, False, 128)
                 If fp = -1 Then Exit Select
                 Dim X As Long = CeCloseHandle(fp)
@@ -1065,8 +1064,8 @@ Public Class frmConnetteUSB
                         Try
                             Dim FileLocaleP As String
                             Dim FilePalmP As String
-                            FileLocaleP = Replace(FileLocale.ToLower, ".shp", ".shx")
-                            FilePalmP = Replace(FilePalm.ToLower, ".shp", ".shx")
+                            FileLocaleP = IO.Path.ChangeExtension(FileLocale, ".shx")
+                            FilePalmP = IO.Path.ChangeExtension(FilePalm, ".shx")
                             ' Shapefile companions are sent only if they exist on the PC. Each one
                             ' replaces any device copy.
                             If System.IO.File.Exists(FileLocaleP) = True Then
@@ -1082,8 +1081,8 @@ Public Class frmConnetteUSB
                         Try
                             Dim FileLocaleP As String
                             Dim FilePalmP As String
-                            FileLocaleP = Replace(FileLocale.ToLower, ".shp", ".dbf")
-                            FilePalmP = Replace(FilePalm.ToLower, ".shp", ".dbf")
+                            FileLocaleP = IO.Path.ChangeExtension(FileLocale, ".dbf")
+                            FilePalmP = IO.Path.ChangeExtension(FilePalm, ".dbf")
                             If System.IO.File.Exists(FileLocaleP) = True Then
                                 fp = RapiOpenFile(FilePalmP, 1, False, 128)
                                 If fp <> -1 Then

@@ -330,7 +330,7 @@ Public Class frm_colori
     End Sub
 
     Private Sub PicColor_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PicColor.Paint
-        MakeColorTable()
+        If PicColor.Image Is Nothing Then MakeColorTable()
     End Sub
 
 #End Region

@@ -13,7 +13,7 @@ Public Class USBConnectionTests
         CadHost.Host.Avvia()
         Dim radice As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
         Periferica = Path.Combine(radice, "ce")
-        Computer = Path.Combine(radice, "pc") & Path.DirectorySeparatorChar
+        Computer = Path.Combine(radice, "Lavori") & Path.DirectorySeparatorChar
         Directory.CreateDirectory(Computer)
         For Each f As String In fileCe
             Dim p As String = Path.Combine(Periferica, f.Replace("\"c, Path.DirectorySeparatorChar))
@@ -104,7 +104,7 @@ Public Class USBConnectionTests
                                                  End Sub)
         Assert.Null(lavoro)
         Assert.Equal({"Orto.jpg", "Strade.shp", "Pianta.dxf", "Punti.csv", "Punti.csv"}, elenchi)
-        For Each coppia As String In {"Orto.jpg", "Orto.tfw=Orto.jgw", "Strade.shp", "strade.shx=Strade.SHX", "strade.dbf=Strade.dbf", "Pianta.dxf", "Punti.csv"}
+        For Each coppia As String In {"Orto.jpg", "Orto.tfw=Orto.jgw", "Strade.shp", "Strade.shx=Strade.SHX", "Strade.dbf", "Pianta.dxf", "Punti.csv"}
             Assert.Equal("Program Files\GeoGis\Maps\" & coppia.Split("="c).Last, File.ReadAllText(Computer & coppia.Split("="c)(0)))
         Next
     End Sub
@@ -120,7 +120,7 @@ Public Class USBConnectionTests
                                               End Sub)
         Assert.Equal(Computer & "Lavoro.rw5", lavoro)
         Assert.Equal("Program Files\SurvCE\Data\Lavoro.rw5", File.ReadAllText(lavoro))
-        Assert.Equal("Program Files\SurvCE\Data\Lavoro.crd", File.ReadAllText(Computer & "lavoro.crd"))
+        Assert.Equal("Program Files\SurvCE\Data\Lavoro.crd", File.ReadAllText(Computer & "Lavoro.crd"))
         Assert.Equal(grande, SulCe("Program Files\SurvCE\Data\Nuovo.rw5"))
     End Sub
 
@@ -149,7 +149,7 @@ Public Class USBConnectionTests
         Dim grande As String = String.Concat(Enumerable.Range(0, 1500).Select(Function(i) i & ","))
         File.WriteAllText(Computer & "Nuovo.gps", grande)
         For Each ext As String In {".shp", ".shx", ".dbf"}
-            File.WriteAllText(Computer & "strade" & ext, ext)
+            File.WriteAllText(Computer & "Strade" & ext, ext)
         Next
         Dim messaggi As List(Of String) = Nothing
         Using avvisi As New Avvisi
@@ -158,13 +158,13 @@ Public Class USBConnectionTests
                                   Clicca(f, "btn_copia_a_palmare")
                                   Copia(f, "ListBoxFileComputer", "Nuovo.gps", "btn_copia_a_palmare")
                                   DirectCast(f.Controls.Find("ComboBoxTipoFile", True)(0), ComboBox).SelectedItem = "shp"
-                                  Copia(f, "ListBoxFileComputer", "strade.shp", "btn_copia_a_palmare")
+                                  Copia(f, "ListBoxFileComputer", "Strade.shp", "btn_copia_a_palmare")
                               End Sub)
         End Using
         Assert.Equal(MsgLoader.GetMsg(15415), messaggi.First())
         Assert.Equal(grande, SulCe("Program Files\GeoGis\Jobs\Nuovo.gps"))
         For Each ext As String In {".shp", ".shx", ".dbf"}
-            Assert.Equal(ext, SulCe("Program Files\GeoGis\Maps\strade" & ext))
+            Assert.Equal(ext, SulCe("Program Files\GeoGis\Maps\Strade" & ext))
         Next
     End Sub
 
