@@ -22,7 +22,8 @@ WITH RECURSIVE z(n) AS (SELECT 1 UNION ALL SELECT n + 1 FROM z WHERE n < 120)
 INSERT INTO World SELECT n, 'Transverse Mercator', 'UTM zone ' || ((n - 1) % 60 + 1) || CASE WHEN n <= 60 THEN 'N' ELSE 'S' END
   , 'WGS 84', 'WGS 84', 'Greenwich', 9807, 0.9996, 500000, CASE WHEN n <= 60 THEN 0 ELSE 10000000 END, ((n - 1) % 60) * 6 - 177
   , 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 6378137, 298.257223563, 9001, 0, 0 FROM z;
--- Italy 5-6 (Cancel 1: off the main list) are the grids page's two ED50 zones, reached by their place in its list;
+-- Italy 5-6 are the ED50 zones of the main list (a stored ED50 system is found there by name); 7-8 (Cancel 1: off the
+-- main list) are the same zones for the grids page's two hand-typed ED50 entries, reached by their place in its list;
 -- ED50 to WGS 84 (1), EPSG:1133 (DMA TR8350.2, area of use includes Italy): -87, -98, -121 m.
 INSERT INTO Italy VALUES
  (1,'Transverse Mercator','Gauss-Boaga Fuso Ovest','Roma 40','International 1924','Greenwich',9807,0.9996,1500000,0,9,0,0,0,0,0,0
@@ -34,8 +35,12 @@ INSERT INTO Italy VALUES
 ,(4,'Transverse Mercator','UTM zone 33N','ETRS89','GRS 1980','Greenwich',9807,0.9996,500000,0,15,0,0,0,0,0,0
   ,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,6378137,298.257222101,9001,0,0)
 ,(5,'Transverse Mercator','UTM zone 32N','ED50','International 1924','Greenwich',9807,0.9996,500000,0,9,0,0,0,0,0,0
-  ,0,87,98,121,0,0,0,0,0,0,0,0,0,0,0,6378388,297,9001,0,1)
+  ,0,87,98,121,0,0,0,0,0,0,0,0,0,0,0,6378388,297,9001,0,0)
 ,(6,'Transverse Mercator','UTM zone 33N','ED50','International 1924','Greenwich',9807,0.9996,500000,0,15,0,0,0,0,0,0
+  ,0,87,98,121,0,0,0,0,0,0,0,0,0,0,0,6378388,297,9001,0,0)
+,(7,'Transverse Mercator','UTM zone 32N','ED50','International 1924','Greenwich',9807,0.9996,500000,0,9,0,0,0,0,0,0
   ,0,87,98,121,0,0,0,0,0,0,0,0,0,0,0,6378388,297,9001,0,1)
-,(7,'Grigliati IGM','','','International 1924','Greenwich',0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,6378388,297,9001,0,0)
-,(8,'Catasto','','','Bessel 1841','Greenwich',0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,6377397.155,299.1528128,9001,0,0);
+,(8,'Transverse Mercator','UTM zone 33N','ED50','International 1924','Greenwich',9807,0.9996,500000,0,15,0,0,0,0,0,0
+  ,0,87,98,121,0,0,0,0,0,0,0,0,0,0,0,6378388,297,9001,0,1)
+,(9,'Grigliati IGM','','','International 1924','Greenwich',0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,6378388,297,9001,0,0)
+,(10,'Catasto','','','Bessel 1841','Greenwich',0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,0,6377397.155,299.1528128,9001,0,0);

@@ -290,6 +290,8 @@ Partial Public Class Frm_refDatum
 
     End Sub
     Public Sub CercaOrigine(nome As String)
+        ' Selecting the origin raises ListBoxOrigini_SelectedIndexChanged, which fills the text boxes.
+        ListBoxOrigini.SelectedItem = nome
     End Sub
 
     Private Sub ButtonConferma_Click(sender As Object, e As EventArgs) Handles ButtonConferma.Click

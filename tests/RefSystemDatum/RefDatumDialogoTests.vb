@@ -90,6 +90,7 @@ Public Class RefDatumDialogoTests
     Public Sub OriginiCatastaliAggiuntaModificaCancellazione()
         ConDatiInCopia(Sub(d)
                            Dim host As New CadHost.MainForm
+                           Dim nome As String = ""
                            Rispondi(Of Frm_refDatum)(Sub(f)
                                                          C(Of ComboBox)(f, "ComboBoxCoumtry").SelectedItem = "Italy"
                                                          C(Of ComboBox)(f, "ComboBoxNomi").SelectedItem = "Catasto"
@@ -106,10 +107,11 @@ Public Class RefDatumDialogoTests
                                                          C(Of ListBox)(f, "ListBoxOrigini").SelectedItem = "Roma Monte Mario"
                                                          RispondiMessaggio(DialogResult.Yes)
                                                          GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(C(Of PictureBox)(f, "PictureBoxCancella"), {EventArgs.Empty})
-                                                         C(Of ListBox)(f, "ListBoxOrigini").SelectedItem = "Prova"
+                                                         nome = C(Of TextBox)(f, "TextBoxNome").Text & " " & C(Of TextBox)(f, "TextBoxNord").Text
                                                          Clicca(f, "btnAvanti")
                                                      End Sub)
                            host.SistemaDiRiferimento()
+                           Assert.Equal("Prova 300.000", nome)
                            Assert.Equal("Prova", host.SistemaRiferimento.ProiezioneCatastoItaliano)
                            Assert.Equal({"Prova", "41°50'10.0000""", "3°0'5.0000""", "0", "100.000,300.000"}, File.ReadAllLines(d & "ListaOriginiBessel.fg1"))
                            Assert.Equal(41 + 50 / 60 + 10 / 3600, Geodesia.CatastoItaliano(2).Latitudine, 9)
@@ -137,6 +139,25 @@ Public Class RefDatumDialogoTests
                            Assert.Equal(d & "Grids\Italy\prova.gk1", host.SistemaRiferimento.GrigliatoPaese)
                            Assert.Equal({"Sistema: Italy - UTM zone 33N / ED50 - International 1924", "Proiezione 9807: k 0.9996 E0 500000 N0 0 lon0 15 lat0 0",
                                          "Datum: a 6378388 1/f 297 T 87 98 121 R 0 0 0 s 0"}, host.Vista.Items.Cast(Of String).Where(Function(r) Not r.StartsWith("Geoide")).Reverse.Take(3).Reverse)
+                           ' Reopened on that document, the dialog finds its system and Procede keeps it.
+                           ' (Procede is pressed once a look finds no warning open and none new since the last look, so not
+                           ' from within a warning of the form's Load.)
+                           Using avvisi As New Avvisi
+                               Dim visti As Integer = -1
+                               Dim procede As Action(Of Frm_refDatum) = Nothing
+                               procede = Sub(f)
+                                             If visti = avvisi.Testi.Count AndAlso Not Application.OpenForms.OfType(Of Form).Any(Function(m) m.GetType.Name = "MessageBoxForm") Then
+                                                 Clicca(f, "btnAvanti")
+                                             Else
+                                                 visti = avvisi.Testi.Count
+                                                 Rispondi(procede)
+                                             End If
+                                         End Sub
+                               Rispondi(procede)
+                               host.SistemaDiRiferimento()
+                               Assert.Empty(avvisi.Testi)
+                           End Using
+                           Assert.Equal({"UTM zone 33N", "ED50"}, {host.SistemaRiferimento.Proiezione, host.SistemaRiferimento.Datum})
                        End Sub)
     End Sub
 
