@@ -70,16 +70,16 @@ if(CheckIfTableExists(db, "Covariance"))
         /// </summary>
         public static string DateTimeToSQLiteString(DateTime dt)
         {
-            // Uses the current culture's calendar and separators; colons come from the format
-            // string only where the culture's time separator is a colon.
-            return dt.ToString("yyyy-MM-dd HH:mm:ss");
+            // Uses the invariant culture's calendar and separators, so the text always matches
+            // the format string literally.
+            return dt.ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture);
         }
         /// <summary>
         /// Converts a DateTime to a sqlite-style TIME-only Text string.
         /// </summary>
         public static string TimeToSQLiteString(DateTime dt)
         {
-            return dt.ToString("HH:mm:ss");
+            return dt.ToString("HH:mm:ss", CultureInfo.InvariantCulture);
         }
 
         /// <summary>
