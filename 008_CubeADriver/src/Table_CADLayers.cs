@@ -99,9 +99,8 @@ namespace CubeADriver
                 command.CommandText = query;
                 command.CommandType = CommandType.Text;
 
-                // The reader is not closed here, so the command is disposed while it is still
-                // open.
-                SQLiteDataReader r = command.ExecuteReader();
+                // The reader is disposed before the command is disposed.
+                using (SQLiteDataReader r = command.ExecuteReader())
                 if (r != null)
                 {
                     if (r.HasRows)
