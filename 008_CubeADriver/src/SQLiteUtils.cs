@@ -181,6 +181,16 @@ if(CheckIfTableExists(db, "Covariance"))
             return TimeToSQLiteString(DateTime.Now);  // error, return NOW
         }
         /// <summary>
+        /// Reads a DATETIME field holding a date and returns it as a sqlite-style date string.
+        /// </summary>
+        public static string ReadDateText(SQLiteDataReader r, int field)
+        {
+            object o = r.GetValue(field);
+            if (o is DateTime)
+                return ((DateTime)o).ToString("yyyy-MM-dd", CultureInfo.InvariantCulture);
+            return o.ToString();
+        }
+        /// <summary>
         /// Runs one statement inside its own transaction and returns the new row's ID only when
         /// exactly one row changed; zero or several rows roll back and return -1, as does any
         /// exception.

@@ -392,11 +392,11 @@ namespace CubeADriver
             v.Pos_State = r.GetValue(this.iPos_State).ToString();
             v.Pos_Type = r.GetInt32(this.iPos_Type);
             v.Pos_Delay = r.GetInt32(this.iPos_Delay);
-            v.LocalDate = r.GetValue(this.iLocalDate).ToString();
-            // Time columns use the SafeGetTime helper instead of a plain read, unlike the date
-            // columns beside them, which are taken as raw text through ToString.
+            v.LocalDate = SQLiteUtils.ReadDateText(r, this.iLocalDate);
+            // Time columns use the SafeGetTime helper instead of a plain read, and the date
+            // columns beside them are read as ISO date text through SQLiteUtils.ReadDateText.
             v.LocalTime = SQLiteUtils.SafeGetTime(r, iLocalTime);
-            v.UTCDate = r.GetValue(this.iUTCDate).ToString();
+            v.UTCDate = SQLiteUtils.ReadDateText(r, this.iUTCDate);
             v.UTCTime = SQLiteUtils.SafeGetTime(r, iUTCTime);
             v.Velocity = r.GetDouble(this.iVelocity);
             v.Direction = r.GetDouble(this.iDirection);
