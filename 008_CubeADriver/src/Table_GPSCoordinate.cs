@@ -404,26 +404,29 @@ namespace CubeADriver
                 query = "SELECT GPSCoordinate.* FROM GPSCoordinate INNER JOIN Point ON (Point.GPSID = GPSCoordinate.ID) AND (Point.DeleteSign = 0);";
             }
 
-            SQLiteCommand command = sqlDB.CreateCommand();
-            command.CommandText = query;
-            command.CommandType = System.Data.CommandType.Text;
-            SQLiteDataReader reader = command.ExecuteReader();                
-
-            if ( reader != null && reader.HasRows == true)
+            using (SQLiteCommand command = sqlDB.CreateCommand())
             {
-                this.InitFieldIndicesFromQuery(reader);
-
-                while(reader.Read())
+                command.CommandText = query;
+                command.CommandType = System.Data.CommandType.Text;
+                using (SQLiteDataReader reader = command.ExecuteReader())
                 {
-                    ContentValues iter = GetValuesFromDB(reader);
+                    if ( reader != null && reader.HasRows == true)
+                    {
+                        this.InitFieldIndicesFromQuery(reader);
 
-                    if (results.ContainsKey(iter.ID) == true)
-                    {
-                        results[iter.ID] = iter;
-                    }
-                    else
-                    {
-                        results.Add(iter.ID, iter);
+                        while(reader.Read())
+                        {
+                            ContentValues iter = GetValuesFromDB(reader);
+
+                            if (results.ContainsKey(iter.ID) == true)
+                            {
+                                results[iter.ID] = iter;
+                            }
+                            else
+                            {
+                                results.Add(iter.ID, iter);
+                            }
+                        }
                     }
                 }
             }
