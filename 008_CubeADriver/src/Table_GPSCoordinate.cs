@@ -348,9 +348,9 @@ namespace CubeADriver
             cv.Pos_State = r.GetValue(this.iPos_State).ToString();
             cv.Pos_Type = r.GetInt32(this.iPos_Type);
             cv.Pos_Delay = r.GetInt32(this.iPos_Delay);
-            cv.LocalDate = r.GetValue(this.iLocalDate).ToString();
+            cv.LocalDate = SQLiteUtils.ReadDateText(r, this.iLocalDate);
             cv.LocalTime = SQLiteUtils.SafeGetTime(r, this.iLocalTime);
-            cv.UTCDate = r.GetValue(this.iUTCDate).ToString();
+            cv.UTCDate = SQLiteUtils.ReadDateText(r, this.iUTCDate);
             cv.UTCTime = SQLiteUtils.SafeGetTime(r, this.iUTCTime);
             cv.Velocity = r.GetDouble(this.iVelocity);
             cv.Direction = r.GetDouble(this.iDirection);
