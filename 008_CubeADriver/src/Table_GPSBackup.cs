@@ -465,10 +465,9 @@ namespace CubeADriver
                 // A null setId is sent as an empty string, so the query matches rows whose ID is
                 // empty rather than failing on a null parameter.
                 c1.Parameters.AddWithValue("@setId", setId ?? "");
-                SQLiteDataReader dr1 = c1.ExecuteReader();
-                // When no row matches, the reader is left unclosed here and the returned
-                // dictionary is empty; callers must treat an empty result as "no backup for this
-                // set".
+                // When no row matches, the returned dictionary is empty; callers must treat an
+                // empty result as "no backup for this set".
+                using (SQLiteDataReader dr1 = c1.ExecuteReader())
                 if (dr1 != null && dr1.HasRows)
                 {
                     // Should only have to do this once...
@@ -487,10 +486,9 @@ namespace CubeADriver
                         // before the failing one are lost with the dictionary.
                         v.Add(tag, cVal);
                     }
-                    dr1.Close();
                 }
                 // The command is disposed on the normal path only; an exception in the loop skips
-                // both Close and Dispose.
+                // its Dispose.
                 c1.Dispose();
             }
             else
@@ -505,7 +503,7 @@ namespace CubeADriver
                 c2.CommandText = q2;
                 c2.CommandType = CommandType.Text;
                 c2.Parameters.AddWithValue("@setId", setId ?? "");
-                SQLiteDataReader dr2 = c2.ExecuteReader();
+                using (SQLiteDataReader dr2 = c2.ExecuteReader())
                 if (dr2 != null && dr2.HasRows)
                 {
                     // Set of indices into incoming set can be cached on first query.
@@ -521,7 +519,6 @@ namespace CubeADriver
                         // share the minimum or maximum Sub_Index, all of them are returned.
                         v.Add(tag, cVal);
                     }
-                    dr2.Close();
                 }
 
                 c2.Dispose();
