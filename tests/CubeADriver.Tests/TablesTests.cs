@@ -1,5 +1,8 @@
+using System;
 using System.Data.SQLite;
+using System.Globalization;
 using System.Linq;
+using System.Threading;
 using CubeADriver;
 using Xunit;
 
@@ -52,11 +55,13 @@ public class TablesTests
             Assert.Equal(45.5, gps.WGS84Latitude);
             Assert.Equal("FIXED", gps.Pos_State);
             Assert.Equal("10:20:30", gps.UTCTime);
+            Assert.Equal("2018-01-01", gps.LocalDate);
             var tb = new Table_GPSBackup();
             Table_GPSBackup.ContentValues v1, v2;
             Assert.True(tb.ExtractFirstAndLastFromGPSBackupDictionary(tb.LoadAllGPSBackups("G1", db, true), out v1, out v2));
             Assert.Equal(0.01, v1.HRMS);
             Assert.Equal(0.03, v2.HRMS);
+            Assert.Equal("2018-01-01", v2.UTCDate);
         }
     }
 
@@ -70,6 +75,19 @@ public class TablesTests
             p.StartTime = "2024-05-06 07:08:09";
             Table_Point.AddPoint(p, db);
             Assert.Equal("2024-05-06 07:08:09", new Table_Point().LoadAllPoints(false, db)[0].StartTime);
+        }
+        // Under a culture with another calendar the start time keeps the stored Gregorian format.
+        var culture = Thread.CurrentThread.CurrentCulture;
+        Thread.CurrentThread.CurrentCulture = new CultureInfo("th-TH");
+        try
+        {
+            var p = new Table_Point.ContentValues();
+            p.LoadDefaults(0);
+            Assert.Matches("^" + DateTime.Now.Year + @"-\d\d-\d\d \d\d:\d\d:\d\d$", p.StartTime);
+        }
+        finally
+        {
+            Thread.CurrentThread.CurrentCulture = culture;
         }
     }
 
