@@ -348,9 +348,9 @@ namespace CubeADriver
             cv.Pos_State = r.GetValue(this.iPos_State).ToString();
             cv.Pos_Type = r.GetInt32(this.iPos_Type);
             cv.Pos_Delay = r.GetInt32(this.iPos_Delay);
-            cv.LocalDate = r.GetValue(this.iLocalDate).ToString();
+            cv.LocalDate = SQLiteUtils.ReadDateText(r, this.iLocalDate);
             cv.LocalTime = SQLiteUtils.SafeGetTime(r, this.iLocalTime);
-            cv.UTCDate = r.GetValue(this.iUTCDate).ToString();
+            cv.UTCDate = SQLiteUtils.ReadDateText(r, this.iUTCDate);
             cv.UTCTime = SQLiteUtils.SafeGetTime(r, this.iUTCTime);
             cv.Velocity = r.GetDouble(this.iVelocity);
             cv.Direction = r.GetDouble(this.iDirection);
@@ -404,26 +404,29 @@ namespace CubeADriver
                 query = "SELECT GPSCoordinate.* FROM GPSCoordinate INNER JOIN Point ON (Point.GPSID = GPSCoordinate.ID) AND (Point.DeleteSign = 0);";
             }
 
-            SQLiteCommand command = sqlDB.CreateCommand();
-            command.CommandText = query;
-            command.CommandType = System.Data.CommandType.Text;
-            SQLiteDataReader reader = command.ExecuteReader();                
-
-            if ( reader != null && reader.HasRows == true)
+            using (SQLiteCommand command = sqlDB.CreateCommand())
             {
-                this.InitFieldIndicesFromQuery(reader);
-
-                while(reader.Read())
+                command.CommandText = query;
+                command.CommandType = System.Data.CommandType.Text;
+                using (SQLiteDataReader reader = command.ExecuteReader())
                 {
-                    ContentValues iter = GetValuesFromDB(reader);
+                    if ( reader != null && reader.HasRows == true)
+                    {
+                        this.InitFieldIndicesFromQuery(reader);
 
-                    if (results.ContainsKey(iter.ID) == true)
-                    {
-                        results[iter.ID] = iter;
-                    }
-                    else
-                    {
-                        results.Add(iter.ID, iter);
+                        while(reader.Read())
+                        {
+                            ContentValues iter = GetValuesFromDB(reader);
+
+                            if (results.ContainsKey(iter.ID) == true)
+                            {
+                                results[iter.ID] = iter;
+                            }
+                            else
+                            {
+                                results.Add(iter.ID, iter);
+                            }
+                        }
                     }
                 }
             }
