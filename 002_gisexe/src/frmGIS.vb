@@ -107,21 +107,21 @@ Public Class frmGIS
         Sfonda.EsportaRasterGIS(FileRas, FileEsp)
     End Sub
     ''' <summary>
-    ''' The field file layout is: the upper bound of NomeCampo, then names 1 to n; IdxCampo and
-    ''' Nprimitive; then, for each array in turn, its upper bound and every element. The reader must
+    ''' The entity file layout is: the upper bound of NomeLayer, then names 1 to n; NumEnt and
+    ''' NumPoint; then, for each array in turn, its upper bound and every element. The reader must
     ''' follow the same order and types.
     ''' </summary>
     Private Function ImportaFileShape(ByVal FileEnt As String) As Boolean
         Dim Sfonda As New LoadGIS()
-        Dim IdxCampo As Integer, Nprimitive As Integer, i As Integer
-        Dim LarghezzaCampo(0) As Int16
-        Dim NumCaratteri(0) As Int32
-        Dim EstMinX(0) As Double
-        Dim EstMinY(0) As Double
-        Dim EstMaxX(0) As Double
-        Dim TipoCampo(0) As Int32
-        Dim NomeCampo(0) As String
-        If Sfonda.ImportaShape(IdxCampo, Nprimitive, LarghezzaCampo, NumCaratteri, EstMinX, EstMinY, EstMaxX, TipoCampo, NomeCampo) = True Then
+        Dim NumEnt As Integer, NumPoint As Integer, i As Integer
+        Dim TypeEnt(0) As Int16
+        Dim NumPointsEnt(0) As Int32
+        Dim ArrayPointX(0) As Double
+        Dim ArrayPointY(0) As Double
+        Dim ArrayPointZ(0) As Double
+        Dim ArrayLayer(0) As Int32
+        Dim NomeLayer(0) As String
+        If Sfonda.ImportaShape(NumEnt, NumPoint, TypeEnt, NumPointsEnt, ArrayPointX, ArrayPointY, ArrayPointZ, ArrayLayer, NomeLayer) = True Then
             ' The file is replaced only after the import succeeds.
             If System.IO.File.Exists(FileEnt) Then
                 System.IO.File.Delete(FileEnt)
@@ -129,53 +129,53 @@ Public Class frmGIS
             Using bw = New BinaryWriter(File.Open(FileEnt, FileMode.Create))
                 Dim lung As Integer
                 ' Index 0 is not written. An upper bound of 3 writes 3 and then names 1 to 3.
-                lung = NomeCampo.GetUpperBound(0) '1 based array
+                lung = NomeLayer.GetUpperBound(0) '1 based array
                 bw.Write(lung)
                 For i = 1 To lung
-                    bw.Write(NomeCampo(i))
+                    bw.Write(NomeLayer(i))
                 Next
-                bw.Write(IdxCampo)
-                bw.Write(Nprimitive)
+                bw.Write(NumEnt)
+                bw.Write(NumPoint)
                 ' The upper bound is written, not the count. A bound of 2 is followed by 3 Int16
                 ' values.
-                lung = LarghezzaCampo.GetUpperBound(0) '0 based array
+                lung = TypeEnt.GetUpperBound(0) '0 based array
                 bw.Write(lung)
                 For i = 0 To lung
-                    bw.Write(LarghezzaCampo(i))
+                    bw.Write(TypeEnt(i))
                 Next
-                lung = NumCaratteri.GetUpperBound(0) '0 based array
+                lung = NumPointsEnt.GetUpperBound(0) '0 based array
                 bw.Write(lung)
                 For i = 0 To lung
-                    bw.Write(NumCaratteri(i))
+                    bw.Write(NumPointsEnt(i))
                 Next
-                lung = TipoCampo.GetUpperBound(0) '0 based array
+                lung = ArrayLayer.GetUpperBound(0) '0 based array
                 bw.Write(lung)
                 For i = 0 To lung
-                    bw.Write(TipoCampo(i))
+                    bw.Write(ArrayLayer(i))
                 Next
-                lung = EstMinX.GetUpperBound(0) '0 based array
+                lung = ArrayPointX.GetUpperBound(0) '0 based array
                 bw.Write(lung)
                 For i = 0 To lung
-                    bw.Write(EstMinX(i))
+                    bw.Write(ArrayPointX(i))
                 Next
-                lung = EstMinY.GetUpperBound(0) '0 based array
+                lung = ArrayPointY.GetUpperBound(0) '0 based array
                 bw.Write(lung)
                 For i = 0 To lung
-                    bw.Write(EstMinY(i))
+                    bw.Write(ArrayPointY(i))
                 Next
-                lung = EstMaxX.GetUpperBound(0) '0 based array
+                lung = ArrayPointZ.GetUpperBound(0) '0 based array
                 bw.Write(lung)
                 For i = 0 To lung
-                    bw.Write(EstMaxX(i))
+                    bw.Write(ArrayPointZ(i))
                 Next
             End Using
-            EstMinX = Nothing
-            EstMinY = Nothing
-            EstMaxX = Nothing
-            NumCaratteri = Nothing
-            LarghezzaCampo = Nothing
-            TipoCampo = Nothing
-            NomeCampo = Nothing
+            ArrayPointX = Nothing
+            ArrayPointY = Nothing
+            ArrayPointZ = Nothing
+            NumPointsEnt = Nothing
+            TypeEnt = Nothing
+            ArrayLayer = Nothing
+            NomeLayer = Nothing
             Sfonda = Nothing
             ImportaFileShape = True
         Else
