@@ -22,8 +22,7 @@ Public Class LoadGIS
 
         fImpPoint.FileRas = FileRaster
         fImpPoint.FileEsp = FileEsp
-        Dim LIndRis As Integer = 15796
-        fImpPoint.Text = MsgLoader.GetMsg(LIndRis)
+        fImpPoint.Text = MsgLoader.GetMsg(15796)
         ' With import and open disabled, the dialog can only export the given raster.
         fImpPoint.BtnImpRas.Enabled = False
         fImpPoint.BtnOpen.Enabled = False

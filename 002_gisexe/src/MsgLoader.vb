@@ -62,7 +62,6 @@ Module MsgLoader
         End Function
 
         Public Function LoadMessages(ByVal path As String) As Boolean
-            Dim RResult As Boolean
             Dim ln As String
             Dim id As Int32
 
@@ -104,10 +103,9 @@ Module MsgLoader
                 Return False
             End Try
 
-            RResult = True
 
 
-            Return RResult
+            Return True
         End Function
 
         Private Sub Clear()
