@@ -3,13 +3,13 @@ Imports System.Windows.Forms
 Public Class LoadGIS
 
     Public Function ImportaRaster(ByRef FileRaster As String) As Boolean
-        Dim fImpPoint As New frmRasIn
-        fImpPoint.FileRas = FileRaster
-        fImpPoint.Azione = 0
-        fImpPoint.ShowDialog()
+        Dim fRasIn As New frmRasIn
+        fRasIn.FileRas = FileRaster
+        fRasIn.Azione = 0
+        fRasIn.ShowDialog()
         ' The caller sees the chosen path through ByRef even when False is returned.
-        FileRaster = fImpPoint.FileRas
-        fImpPoint.Dispose()
+        FileRaster = fRasIn.FileRas
+        fRasIn.Dispose()
         ' Success depends only on the file existing, not on how the dialog closed, so a cancelled
         ' dialog still returns True when the incoming path already existed.
         If System.IO.File.Exists(FileRaster) Then Return True
@@ -18,16 +18,16 @@ Public Class LoadGIS
 
     Public Sub EsportaRasterGIS(ByVal FileRaster As String, ByVal FileEsp As String)
 
-        Dim fImpPoint As New frmRasIn
+        Dim fRasIn As New frmRasIn
 
-        fImpPoint.FileRas = FileRaster
-        fImpPoint.FileEsp = FileEsp
-        fImpPoint.Text = MsgLoader.GetMsg(15796)
+        fRasIn.FileRas = FileRaster
+        fRasIn.FileEsp = FileEsp
+        fRasIn.Text = MsgLoader.GetMsg(15796)
         ' With import and open disabled, the dialog can only export the given raster.
-        fImpPoint.BtnImpRas.Enabled = False
-        fImpPoint.BtnOpen.Enabled = False
-        fImpPoint.Azione = 1
-        fImpPoint.ShowDialog()
+        fRasIn.BtnImpRas.Enabled = False
+        fRasIn.BtnOpen.Enabled = False
+        fRasIn.Azione = 1
+        fRasIn.ShowDialog()
 
     End Sub
 
