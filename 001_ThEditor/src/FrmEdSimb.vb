@@ -1094,7 +1094,7 @@ Public Class FrmEdSimb
         'Verifico esistenza file utente
         If File.Exists(ThpResDir & "\simbpto.user") Then File.Delete(ThpResDir & "\simbpto.user")
 
-        Using sr As New StreamWriter(ThpResDir & "\simbpto.user", False, System.Text.Encoding.Default)
+        Using sw As New StreamWriter(ThpResDir & "\simbpto.user", False, System.Text.Encoding.Default)
             For i = 1 To EntSimb.GetUpperBound(0)
                 ' Blank-named entries are deleted symbols and are not written, so deletions become
                 ' permanent on save.
@@ -1106,7 +1106,7 @@ Public Class FrmEdSimb
                     For a = 1 To EntSimb(i).NumL * 2
                         myStr = myStr & EntSimb(i).Vert(a).X.ToString.Trim.Replace(",", ".") & DefSepell & EntSimb(i).Vert(a).Y.ToString.Trim.Replace(",", ".") & DefSepell
                     Next a
-                    sr.WriteLine(myStr)
+                    sw.WriteLine(myStr)
                 End If
             Next i
         End Using
