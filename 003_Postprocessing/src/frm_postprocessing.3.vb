@@ -349,14 +349,14 @@ Partial Public Class frm_postprocessing
                         Dim StartOut As Boolean = False
                         Dim EndOut As Boolean = False
                         Dim SchedaGPS As String = ""
-                        Dim seed1, seed2 As Double
-                        Dim PDOP, TDOP, HDOP, VDOP As Double
-                        Dim SatInfoVal As Integer
-                        Dim VelocitaMedia As Double
-                        Dim PuntiAcquisiti As Integer
-                        Dim DistanzaPercorsa As Double
+                        Dim GxBase, GyBase As Double
+                        Dim GzBase, dNBase, dHBase, dEBase As Double
+                        Dim EndWeek As Integer
+                        Dim EndSeconds As Double
+                        Dim StartWeek As Integer
+                        Dim StartSeconds As Double
                         If ElaboraObs Then
-                            LeggeTestaRinex(ListaLog(w - 1), StartTime, EndTime, NomeBase, PuntiAcquisiti, DistanzaPercorsa, SatInfoVal, VelocitaMedia, seed1, seed2, PDOP, HDOP, VDOP, TDOP)
+                            LeggeTestaRinex(ListaLog(w - 1), StartTime, EndTime, NomeBase, StartWeek, StartSeconds, EndWeek, EndSeconds, GxBase, GyBase, GzBase, dHBase, dEBase, dNBase)
                             SchedaGPS = "Rinex"
                         Else
                             LeggeFileLog(ListaLog(w - 1), StartTime, EndTime, StartOut, EndOut, SchedaGPS)
