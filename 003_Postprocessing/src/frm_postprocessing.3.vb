@@ -274,9 +274,9 @@ Partial Public Class frm_postprocessing
                 Case "NovAtel"
                     CommandFile = "nov"
             End Select
-            Dim GGLog As Integer = NumLog
-            Dim MMLog As String = SchedaGps
-            Dim YYLog As String = ""
+            Dim NumeroRicevitore As Integer = NumLog
+            Dim TipoRicevitore As String = SchedaGps
+            Dim VersioneRicevitore As String = ""
             CtRinex += 1
             ReDim Preserve RinexOutput(CtRinex - 1)
             RinexOutput(CtRinex - 1) &= Path.Combine(ThpTempDir, "RinexOut_" & NumLog.ToString & ".obs")
@@ -286,7 +286,7 @@ Partial Public Class frm_postprocessing
 
             ' Shell waits for convbin to exit. The output name depends on NumLog, the file's
             ' 1-based position in the current selection.
-            Shell("convbin """ & NomeLog & """ -r " & CommandFile & " -hr " & GGLog.ToString & "/" & MMLog & "/" & YYLog & " -ha " & GGLog & "/" & MMLog & " -hp 0/0/0 -hd 0/0/0 -v 3.02 -od -os -ol -o """ & RinexOutput(CtRinex - 1) & """", AppWinStyle.Hide, True)
+            Shell("convbin """ & NomeLog & """ -r " & CommandFile & " -hr " & NumeroRicevitore.ToString & "/" & TipoRicevitore & "/" & VersioneRicevitore & " -ha " & NumeroRicevitore & "/" & TipoRicevitore & " -hp 0/0/0 -hd 0/0/0 -v 3.02 -od -os -ol -o """ & RinexOutput(CtRinex - 1) & """", AppWinStyle.Hide, True)
             ' A missing output makes the caller drop the file's grid row.
             If Not File.Exists(RinexOutput(CtRinex - 1)) Then
                 MessageBox.Show(MsgLoader.GetMsg(63006) & " " & NomeLog, MsgLoader.GetMsg(452), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
