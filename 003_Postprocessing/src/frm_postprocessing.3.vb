@@ -127,27 +127,27 @@ Partial Public Class frm_postprocessing
 
 
     Public Sub LeggeBloccoUblox(ByRef StartTime As String, ByRef EndTime As String, ByRef StartOut As Boolean, ByRef EndOut As Boolean)
-        Dim Leng As Byte = binary_r.ReadByte
+        Dim ClasseMsg As Byte = binary_r.ReadByte
         Dim rg1 As Integer
-        Dim rg2 As Boolean
-        Dim rg3 As Byte = binary_r.ReadByte
-        Dim rg4 As Short = binary_r.ReadUInt16
+        Dim BloccoLetto As Boolean
+        Dim IdMsg As Byte = binary_r.ReadByte
+        Dim LungPayload As Short = binary_r.ReadUInt16
         Dim Y, M, D, H, M2 As Integer
         Dim S As Double
         Const SecSett As Integer = 604800
-        rg2 = False
-        If Leng = 2 And rg3 = 21 Then
+        BloccoLetto = False
+        If ClasseMsg = 2 And IdMsg = 21 Then
             Try
                 Dim Sec As Double = binary_r.ReadDouble
-                Dim rg5 As Short = binary_r.ReadUInt16
-                CalcolaData(Integer.Parse(rg5), Sec, Y, M, D, H, M2, S)
+                Dim Settimana As Short = binary_r.ReadUInt16
+                CalcolaData(Integer.Parse(Settimana), Sec, Y, M, D, H, M2, S)
                 ' Seconds are padded to 10 characters so the field keeps a fixed width, e.g. 7.5
                 ' gives "07.5000000".
                 EndTime = D.ToString.PadLeft(2, "0") & "-" & M.ToString.PadLeft(2, "0") & "-" & Y.ToString & "/" & H.ToString.PadLeft(2, "0") & ":" & M2.ToString.PadLeft(2, "0") & ":" & MyOutFormat(S, "0.0000000", 0).PadLeft(10, "0")
                 ' Seconds are counted from the start of week WeekMin so epochs in different weeks
                 ' compare on one scale; for week WeekMin+1 and Sec 3600, DbSec = 3600 + 604800 =
                 ' 608400.
-                Dim DbSec As Double = Sec + SecSett * (rg5 - WeekMin)
+                Dim DbSec As Double = Sec + SecSett * (Settimana - WeekMin)
                 ' Only the first timed block fixes StartTime, while EndTime is overwritten by
                 ' every block, so it ends as the last epoch found. EndOut is decided only here,
                 ' from the first epoch against SecMax.
@@ -159,18 +159,18 @@ Partial Public Class frm_postprocessing
                 ' cleared once one passes it.
                 If DbSec < SecMin Then StartOut = True
                 If DbSec > SecMin Then StartOut = False
-                ' The time fields just read take 10 bytes (8 for seconds, 2 for week), so rg4 - 10
-                ' payload bytes remain; with rg4 = 16, six bytes are skipped.
-                Dim rg6 As Integer = rg4 - 10
-                For i As Integer = 1 To rg6
+                ' The time fields just read take 10 bytes (8 for seconds, 2 for week), so LungPayload - 10
+                ' payload bytes remain; with LungPayload = 16, six bytes are skipped.
+                Dim ByteRestanti As Integer = LungPayload - 10
+                For i As Integer = 1 To ByteRestanti
                     Dim xx As Byte = binary_r.ReadByte
                 Next
-                rg2 = True
+                BloccoLetto = True
             Catch ex As Exception
             End Try
         End If
-        If rg2 = False Then
-            For i As Integer = 1 To rg4
+        If BloccoLetto = False Then
+            For i As Integer = 1 To LungPayload
                 Dim xx As Byte = binary_r.ReadByte
             Next
         End If
@@ -184,25 +184,25 @@ Partial Public Class frm_postprocessing
         Const SecSett As Integer = 604800
         Dim Sync3 As Byte = binary_r.ReadByte
         Dim HeaderLeng As Byte = binary_r.ReadByte
-        Dim rg1 As Short = binary_r.ReadUInt16 'Tipo di Messaggio Rilevato
-        Dim rg3 As Byte = binary_r.ReadByte
+        Dim IdMsg As Short = binary_r.ReadUInt16 'Tipo di Messaggio Rilevato
+        Dim TipoMsg As Byte = binary_r.ReadByte
         Dim PortAddress As Byte = binary_r.ReadByte
-        Dim rg2 As Short = binary_r.ReadUInt16 'Message Leght
+        Dim LungMsg As Short = binary_r.ReadUInt16 'Message Leght
         Dim Sequenza As Short = binary_r.ReadUInt16
-        Dim rg3h As Byte = binary_r.ReadByte
-        Dim rg4h As Byte = binary_r.ReadByte
-        Dim Rg5 As Short = binary_r.ReadUInt16
+        Dim TempoIdle As Byte = binary_r.ReadByte
+        Dim StatoTempo As Byte = binary_r.ReadByte
+        Dim Settimana As Short = binary_r.ReadUInt16
         ' The field is in milliseconds; 345600500 becomes 345600.5 seconds.
         Dim Sec As Double = binary_r.ReadInt32 / 1000
-        Dim rg6 As Integer = binary_r.ReadInt32
-        Dim rg7 As Short = binary_r.ReadInt16
-        Dim rg8 As Short = binary_r.ReadInt16
+        Dim StatoRicevitore As Integer = binary_r.ReadInt32
+        Dim Riservato As Short = binary_r.ReadInt16
+        Dim VersioneSw As Short = binary_r.ReadInt16
         ' Only the listed message ids update the time span; the body of any other block is skipped
         ' unread.
-        If rg1 = 140 Or rg1 = 1273 Or rg1 = 43 Then
-            CalcolaData(Integer.Parse(Rg5), Sec, Y, M, D, H, M2, S)
+        If IdMsg = 140 Or IdMsg = 1273 Or IdMsg = 43 Then
+            CalcolaData(Integer.Parse(Settimana), Sec, Y, M, D, H, M2, S)
             EndTime = D.ToString.PadLeft(2, "0") & "-" & M.ToString.PadLeft(2, "0") & "-" & Y.ToString & "/" & H.ToString.PadLeft(2, "0") & ":" & M2.ToString.PadLeft(2, "0") & ":" & MyOutFormat(S, "0.0000000", 0).PadLeft(10, "0")
-            Dim DbSec As Double = Sec + SecSett * (Rg5 - WeekMin)
+            Dim DbSec As Double = Sec + SecSett * (Settimana - WeekMin)
             If StartTime = "" Then
                 StartTime = EndTime
                 If DbSec > SecMax Then EndOut = True
@@ -210,9 +210,9 @@ Partial Public Class frm_postprocessing
             If DbSec < SecMin Then StartOut = True
             If DbSec > SecMin Then StartOut = False
         End If
-        ' The fixed reads above take 28 bytes counting the three sync bytes, and the body of rg2
+        ' The fixed reads above take 28 bytes counting the three sync bytes, and the body of LungMsg
         ' bytes is skipped from there; HeaderLeng is not used to position the stream.
-        For i As Integer = 1 To rg2
+        For i As Integer = 1 To LungMsg
             Dim xx As Byte = binary_r.ReadByte
         Next
         ' Four trailing bytes are read only to reach the next block; the value is not checked.
