@@ -249,14 +249,14 @@ Partial Public Class frm_postprocessing
     Private Sub btnselfilerinexbase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnselfilerinexbase.Click
         Dim Risultato As String
         Dim StrNum As String
-        Dim ai As Integer
-        Dim tsi As Double
+        Dim SettInizio As Integer
+        Dim SecInizio As Double
         Dim sps As String
         Dim GeoLatBase As Double
         Dim GeoLonBase As Double
         Dim AltBase As Double
-        Dim ai2 As Integer
-        Dim tsi2 As Double
+        Dim SettFine As Integer
+        Dim SecFine As Double
         Dim StartT, EndT As String
 
         Dim OBSfd As New OpenFileDialog
@@ -275,8 +275,8 @@ Partial Public Class frm_postprocessing
             ' Legge l'orario di inizio e fine campagna sulla base '
             StartT = ""
             EndT = ""
-            ' The week and seconds outputs land in ai, tsi (start) and ai2, tsi2 (end).
-            LeggeTestaRinex(txt_filerinexbase.Text, StartT, EndT, NomeBase, ai, tsi, ai2, tsi2,
+            ' The week and seconds outputs land in SettInizio, SecInizio (start) and SettFine, SecFine (end).
+            LeggeTestaRinex(txt_filerinexbase.Text, StartT, EndT, NomeBase, SettInizio, SecInizio, SettFine, SecFine,
                             BGeocentricaX, BGeocentricaY, BGeocentricaZ, DhB, DeB, DnB)
             ' The conversion returns radians, which are turned into degrees below.
             Da_Geocentriche_a_Geografiche(BGeocentricaX, BGeocentricaY, BGeocentricaZ, _
@@ -287,12 +287,12 @@ Partial Public Class frm_postprocessing
             BGeoAlt = AltBase
 
             Dim secoB As Double
-            secoB = tsi
+            secoB = SecInizio
             Dim secoBF As Double
-            ' ai and ai2 hold the start and end GPS weeks, so the end seconds are moved onto the
+            ' SettInizio and SettFine hold the start and end GPS weeks, so the end seconds are moved onto the
             ' start week's scale by adding 604800 seconds per week. For example, start week 2300
             ' and end week 2301 at 10000 s give secoBF = 614800.
-            secoBF = tsi2 + (ai2 - ai) * 7 * 24 * 3600
+            secoBF = SecFine + (SettFine - SettInizio) * 7 * 24 * 3600
             DataGridViewBase.Rows.Item(0).Cells(0).Value = ""
             DataGridViewBase.Rows.Item(0).Cells(2).Value = NomeBase
             DataGridViewBase.Rows.Item(0).Cells(3).Value = StartT
@@ -398,21 +398,21 @@ Partial Public Class frm_postprocessing
         Dim anne As Integer
         Dim appo As DateTime
         appo = Now
-        Dim mesi As Integer
+        Dim anno As Integer
         anne = appo.Year
-        mesi = Val(anne.ToString)
+        anno = Val(anne.ToString)
         ' The navigation extension uses the current year's last two digits. For example, 2024
         ' gives ".24", so the filters become .24n, .24g, .24l and .24*.
-        If mesi > 2000 Then
-            mesi = mesi - 2000
-            If mesi > 0 Then
-                Estensione = Estensione + mesi.ToString.Trim
+        If anno > 2000 Then
+            anno = anno - 2000
+            If anno > 0 Then
+                Estensione = Estensione + anno.ToString.Trim
             Else
                 Estensione = Estensione + "00"
             End If
         Else
-            mesi = mesi - 1900
-            Estensione = Estensione + mesi.ToString.Trim
+            anno = anno - 1900
+            Estensione = Estensione + anno.ToString.Trim
         End If
         NFD.FileName = ""
         Dim est1 As String
