@@ -660,7 +660,7 @@ Partial Public Class frm_postprocessing
 
                             Dim objReader5 As StreamReader = Nothing
                             Dim RigaStd As String = ""
-                            Dim Conta20 As Integer = 0
+                            Dim ContaRigheKin As Integer = 0
                             Dim ValTestPerf As Double
                             Dim ContaRigheStd As Integer = 0
 
@@ -710,7 +710,7 @@ Partial Public Class frm_postprocessing
                                                             ContaS = ContaS + 1
                                                             If ContaS = 3 Then
                                                                 CoordLatR = CoordLatR + Val(StrEstr(K - 1).Replace(",", "."))
-                                                                Conta20 = Conta20 + 1
+                                                                ContaRigheKin = ContaRigheKin + 1
                                                             End If
                                                             If ContaS = 4 Then
                                                                 CoordLonR = CoordLonR + Val(StrEstr(K - 1).Replace(",", "."))
@@ -796,21 +796,21 @@ Partial Public Class frm_postprocessing
 
                                 Case "Kinematic"
                                     ' In Kinematic mode all rows are averaged, but the quality is
-                                    ' taken from the last row. Conta20 counts rows that reached
+                                    ' taken from the last row. ContaRigheKin counts rows that reached
                                     ' field 3, and with no rows there is no result.
-                                    If Conta20 > 0 Then
-                                        CoordLatR = CoordLatR / Conta20
-                                        CoordLonR = CoordLonR / Conta20
-                                        CoordAltR = CoordAltR / Conta20
+                                    If ContaRigheKin > 0 Then
+                                        CoordLatR = CoordLatR / ContaRigheKin
+                                        CoordLonR = CoordLonR / ContaRigheKin
+                                        CoordAltR = CoordAltR / ContaRigheKin
                                         ' Assigning the mean to an Integer rounds it, so 23
                                         ' satellites over 3 rows gives 7.67, stored as 8.
-                                        NumeroSatRis = NumeroSatRis / Conta20
-                                        StdDevQRis = StdDevQRis / Conta20
-                                        StdDevNRis = StdDevNRis / Conta20
-                                        StdDevERis = StdDevERis / Conta20
-                                        StdDevNERis = StdDevNERis / Conta20
-                                        StdDevEQRis = StdDevEQRis / Conta20
-                                        StdDevNQRis = StdDevNQRis / Conta20
+                                        NumeroSatRis = NumeroSatRis / ContaRigheKin
+                                        StdDevQRis = StdDevQRis / ContaRigheKin
+                                        StdDevNRis = StdDevNRis / ContaRigheKin
+                                        StdDevERis = StdDevERis / ContaRigheKin
+                                        StdDevNERis = StdDevNERis / ContaRigheKin
+                                        StdDevEQRis = StdDevEQRis / ContaRigheKin
+                                        StdDevNQRis = StdDevNQRis / ContaRigheKin
                                     Else
                                         [Global] = False
                                     End If
