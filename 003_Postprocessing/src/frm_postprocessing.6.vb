@@ -562,7 +562,7 @@ Partial Public Class frm_postprocessing
 
                         End If
 
-                        Dim [Global] As Boolean = False
+                        Dim SoluzioneValida As Boolean = False
                         Dim StrCord As String
                         Dim StrCoordLat As String, StrCoordLon As String
                         Dim ContaConf As Integer = 0
@@ -624,7 +624,7 @@ Partial Public Class frm_postprocessing
 
                             ' Each pass starts as successful and is set to False by any of the
                             ' checks that follow.
-                            [Global] = True
+                            SoluzioneValida = True
                             ' The old output file is deleted first, so the existence check after
                             ' the solver reflects only this run.
                             Dim StringaOutput As String = Path.Combine(ThpTempDir, "Result_" & Punto & ".txt")
@@ -640,7 +640,7 @@ Partial Public Class frm_postprocessing
                             ' A missing output file means no solution. Opening it below would also
                             ' throw, and the Catch treats that the same way.
                             If Not File.Exists(StringaOutput) Then
-                                [Global] = False
+                                SoluzioneValida = False
                             End If
 
                             StatoRis = ""
@@ -772,7 +772,7 @@ Partial Public Class frm_postprocessing
 
                             Catch ex As Exception
                                 ' Any read or parse error marks the point as having no solution.
-                                [Global] = False
+                                SoluzioneValida = False
                             End Try
                             If objReader5 IsNot Nothing Then
                                 objReader5.Close()
@@ -784,13 +784,13 @@ Partial Public Class frm_postprocessing
                                     ' If the last line is a "%" line, there were no solution rows
                                     ' after it, and the point gets no result.
                                     If Mid(RigaStd, 1, 1) = "%" Then
-                                        [Global] = False
+                                        SoluzioneValida = False
                                     Else
                                         ' With more than one row and TipoSoluzione 0, a mean of
                                         ' exactly 1 rejects the result. For example, 4 rows each
                                         ' rounding to 1 give 4 / 4 = 1.
                                         If ContaRigheStd > 1 AndAlso TipoSoluzione = 0 AndAlso ValTestPerf / ContaRigheStd = 1 Then
-                                            [Global] = False
+                                            SoluzioneValida = False
                                         End If
                                     End If
 
@@ -812,11 +812,11 @@ Partial Public Class frm_postprocessing
                                         StdDevEQRis = StdDevEQRis / ContaRigheKin
                                         StdDevNQRis = StdDevNQRis / ContaRigheKin
                                     Else
-                                        [Global] = False
+                                        SoluzioneValida = False
                                     End If
                             End Select
 
-                            If [Global] = True Then
+                            If SoluzioneValida = True Then
                                 Select Case TipoCalcolo
                                     Case "Stop&Go", "Static"
                                         ' The last quality-1 row is preferred. Without one, the
@@ -890,7 +890,7 @@ Partial Public Class frm_postprocessing
                             ' runs again. Starting from MinRatio 3.0, the passes run at 3.0, 2.9,
                             ' 2.8 and so on until the threshold drops to about 1. Kinematic runs once:
                             ' its configuration takes no ratio.
-                            If Not [Global] = True OrElse TestPerfomance = 1 OrElse MinimoRapporto <= 1 OrElse TipoCalcolo = "Kinematic" Then
+                            If Not SoluzioneValida = True OrElse TestPerfomance = 1 OrElse MinimoRapporto <= 1 OrElse TipoCalcolo = "Kinematic" Then
                                 Exit Do
                             End If
 
@@ -951,7 +951,7 @@ Partial Public Class frm_postprocessing
 
                         Loop
 
-                        If [Global] = True Then
+                        If SoluzioneValida = True Then
 
                             PostProcessPoint(NumeroPunto - 1).Corrected.Lat = CoordLatR
                             PostProcessPoint(NumeroPunto - 1).Corrected.Lon = CoordLonR
