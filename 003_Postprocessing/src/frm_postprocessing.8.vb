@@ -29,7 +29,7 @@ Partial Public Class frm_postprocessing
         ' emitted below must be counted here first, so adding or removing a row block means
         ' changing both places.
         Dim cont As Integer = 0
-        Dim NomeLibretto As String
+        Dim NomePunto As String
         ' ContaPunti stays 1, so the third ADDTABLE value is always 11.
         Dim ContaPunti As Short = 1
         ' The default cursor is restored on the early exit for an unmatched point and after the
@@ -446,14 +446,14 @@ Partial Public Class frm_postprocessing
 
                 ' Cell 0 holds the point name. It is used both to find the point and to build the
                 ' Result file name.
-                NomeLibretto = Me.DataGridViewRisultati.Rows(i - 1).Cells(0).Value
+                NomePunto = Me.DataGridViewRisultati.Rows(i - 1).Cells(0).Value
                 ' determina numero punto del libretto
                 Dim ContaPunto As Integer = 0
                 Dim j As Integer = 0
                 ' Linear search for the first point with this name. ContaPunto is 1-based, so 0
                 ' means no match; with duplicate names the first one wins.
                 For j = 1 To Me.PostProcessPoint.Length
-                    If Me.PostProcessPoint(j - 1).Nome = NomeLibretto Then
+                    If Me.PostProcessPoint(j - 1).Nome = NomePunto Then
                         ContaPunto = j
                         Exit For
                     End If
@@ -471,7 +471,7 @@ Partial Public Class frm_postprocessing
 
 
                 'lettura file result per trovare
-                Dim fileNameResult As String = ThpTempDir & "\Result_" & NomeLibretto & ".txt"
+                Dim fileNameResult As String = ThpTempDir & "\Result_" & NomePunto & ".txt"
                 Dim objFileReader As New StreamReader(fileNameResult)
 
 
