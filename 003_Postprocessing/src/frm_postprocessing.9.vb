@@ -128,9 +128,9 @@ Partial Public Class frm_postprocessing
                                 End If
                             End If
 
-                            Dim NumLib As Integer = i
-                            Dim NomeLib As String = TipoLog
-                            Dim NomeStaz As String = ""
+                            Dim NumeroRicevitore As Integer = i
+                            Dim TipoRicevitore As String = TipoLog
+                            Dim VersioneRicevitore As String = ""
                             CtRinex += 1
                             ReDim Preserve RinexOutput(CtRinex - 1)
                             ' The output name uses the grid row number i, not CtRinex, so row 3
@@ -146,8 +146,8 @@ Partial Public Class frm_postprocessing
                             ' Shell is called with Wait set to True, so this line blocks until
                             ' convbin exits and the output check below sees the finished file. For
                             ' grid row 3 of type Ublox the header options read -hr 3/Ublox/ -ha
-                            ' 3/Ublox, with an empty station part because NomeStaz is empty.
-                            Shell("convbin " & """" & NomeFileDaConvertire & """" & " " & "-r " & HeaderSpecifico & " " & "-hr " & NumLib.ToString & "/" & NomeLib & "/" & NomeStaz & " " & "-ha " & NumLib & "/" & NomeLib & " " & "-hp 0/0/0 -hd 0/0/0" & " -v 3.02 -od -os -ol " & "-o " & """" & RinexOutput(CtRinex - 1) & """", AppWinStyle.Hide, True)
+                            ' 3/Ublox, with an empty version part because VersioneRicevitore is empty.
+                            Shell("convbin " & """" & NomeFileDaConvertire & """" & " " & "-r " & HeaderSpecifico & " " & "-hr " & NumeroRicevitore.ToString & "/" & TipoRicevitore & "/" & VersioneRicevitore & " " & "-ha " & NumeroRicevitore & "/" & TipoRicevitore & " " & "-hp 0/0/0 -hd 0/0/0" & " -v 3.02 -od -os -ol " & "-o " & """" & RinexOutput(CtRinex - 1) & """", AppWinStyle.Hide, True)
 
                             If File.Exists(RinexOutput(CtRinex - 1)) = False Then
                                 MessageBox.Show(MsgLoader.GetMsg(63006) + " " + NomeFileDaConvertire, MsgLoader.GetMsg(452), MessageBoxButtons.OK, MessageBoxIcon.Warning)
