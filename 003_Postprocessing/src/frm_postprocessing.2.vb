@@ -66,8 +66,7 @@ Partial Public Class frm_postprocessing
 
         End Try
 
-        Dim Actually As Date = Now
-        Dim anno As Integer = CInt(Val(Actually.Year.ToString))
+        Dim anno As Integer = Now.Year
 
         ' The year past 2000 plus "o" is appended, so 2024 gives ".24o".
         If anno > 2000 Then

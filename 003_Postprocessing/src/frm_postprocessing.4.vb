@@ -125,7 +125,7 @@ Partial Public Class frm_postprocessing
                                 ' gives 2015 and 98 gives 1998.
                                 If ai < 100 Then
                                     ai = ai + 2000
-                                    If ai > Val(Now.Year.ToString) Then
+                                    If ai > Now.Year Then
                                         ai = ai - 100
                                     End If
                                 End If
@@ -163,7 +163,7 @@ Partial Public Class frm_postprocessing
 
                                 If ai2 < 100 Then
                                     ai2 = ai2 + 2000
-                                    If ai2 > Val(Now.Year.ToString) Then
+                                    If ai2 > Now.Year Then
                                         ai2 = ai2 - 100
                                     End If
                                 End If
@@ -400,7 +400,7 @@ Partial Public Class frm_postprocessing
         appo = Now
         Dim anno As Integer
         anne = appo.Year
-        anno = Val(anne.ToString)
+        anno = anne
         ' The navigation extension uses the current year's last two digits. For example, 2024
         ' gives ".24", so the filters become .24n, .24g, .24l and .24*.
         If anno > 2000 Then
