@@ -468,21 +468,21 @@ Public Class frm_caratteristichePuntiGPS
         Dim f As New AppShared.frm_colori
         ' A result of -10 leaves the label unchanged. A result of -1 shows white with a message
         ' text instead of a number.
-        Dim istam As Short = f.IndexColorSel(-1)
+        Dim indiceColore As Short = f.IndexColorSel(-1)
 
-        If istam <> -10 Then
-            If istam = -1 Then
+        If indiceColore <> -10 Then
+            If indiceColore = -1 Then
                 lbl_colore.BackColor = System.Drawing.Color.White
                 lbl_colore.Text = MsgLoader.GetMsg(10327)
 
             Else
 
                 ' BackColor is set before checkBackgroundColor receives the label.
-                lbl_colore.BackColor = AppShared.GlobalColorTable.GlobalColorTable.ColorTable(istam)
+                lbl_colore.BackColor = AppShared.GlobalColorTable.GlobalColorTable.ColorTable(indiceColore)
 
-                f.checkBackgroundColor(istam, lbl_colore)
+                f.checkBackgroundColor(indiceColore, lbl_colore)
 
-                lbl_colore.Text = istam.ToString.Trim
+                lbl_colore.Text = indiceColore.ToString.Trim
             End If
         End If
 
