@@ -78,30 +78,30 @@ Partial Public Class frm_postprocessing
     Private Sub btnAvanti_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAvanti.Click
         ' Moving on needs a finished solution with at least one result row.
         If ProceduraTerminata = True And DataGridViewRisultati.Rows.Count > 0 Then
-            Dim FormFiletti As New frm_prosegue
+            Dim FormProsegue As New frm_prosegue
             Try
                 ' If NomiLibretti is Nothing, Length throws and the empty Catch lets the dialog
                 ' open with no names.
                 For i As Integer = 1 To NomiLibretti.Length
-                    ReDim Preserve FormFiletti.NomiLibretti(i - 1)
-                    FormFiletti.NomiLibretti(i - 1) = NomiLibretti(i - 1)
+                    ReDim Preserve FormProsegue.NomiLibretti(i - 1)
+                    FormProsegue.NomiLibretti(i - 1) = NomiLibretti(i - 1)
                 Next
             Catch ex As Exception
             End Try
-            FormFiletti.ShowDialog()
+            FormProsegue.ShowDialog()
             ' On cancel the user goes back to the first tab and this form stays open.
-            If FormFiletti.Annulla = True Then
+            If FormProsegue.Annulla = True Then
                 TabProcessing.TabIndex = 0
                 TabProcessing.SelectTab(0)
-                FormFiletti.Close()
-                FormFiletti.Dispose()
+                FormProsegue.Close()
+                FormProsegue.Dispose()
                 Exit Sub
             End If
-            SostituirePuntiGPS = FormFiletti.SostituirepuntiGPS
-            NuovoLibrettoGPS = FormFiletti.NuovoLibrettoGPS
-            EstensioneNomi = FormFiletti.EstensioneNomi
-            FormFiletti.Close()
-            FormFiletti.Dispose()
+            SostituirePuntiGPS = FormProsegue.SostituirepuntiGPS
+            NuovoLibrettoGPS = FormProsegue.NuovoLibrettoGPS
+            EstensioneNomi = FormProsegue.EstensioneNomi
+            FormProsegue.Close()
+            FormProsegue.Dispose()
             ' The form is hidden, not closed, so its public fields stay readable after the dialog
             ' returns.
             Me.Hide()
