@@ -562,7 +562,7 @@ Partial Public Class frm_postprocessing
 
                         End If
 
-                        Dim [Global] As Boolean = False
+                        Dim SoluzioneValida As Boolean = False
                         Dim StrCord As String
                         Dim StrCoordLat As String, StrCoordLon As String
                         Dim ContaConf As Integer = 0
@@ -624,7 +624,7 @@ Partial Public Class frm_postprocessing
 
                             ' Each pass starts as successful and is set to False by any of the
                             ' checks that follow.
-                            [Global] = True
+                            SoluzioneValida = True
                             ' The old output file is deleted first, so the existence check after
                             ' the solver reflects only this run.
                             Dim StringaOutput As String = Path.Combine(ThpTempDir, "Result_" & Punto & ".txt")
@@ -640,7 +640,7 @@ Partial Public Class frm_postprocessing
                             ' A missing output file means no solution. Opening it below would also
                             ' throw, and the Catch treats that the same way.
                             If Not File.Exists(StringaOutput) Then
-                                [Global] = False
+                                SoluzioneValida = False
                             End If
 
                             StatoRis = ""
@@ -660,7 +660,7 @@ Partial Public Class frm_postprocessing
 
                             Dim objReader5 As StreamReader = Nothing
                             Dim RigaStd As String = ""
-                            Dim Conta20 As Integer = 0
+                            Dim ContaRigheKin As Integer = 0
                             Dim ValTestPerf As Double
                             Dim ContaRigheStd As Integer = 0
 
@@ -710,7 +710,7 @@ Partial Public Class frm_postprocessing
                                                             ContaS = ContaS + 1
                                                             If ContaS = 3 Then
                                                                 CoordLatR = CoordLatR + Val(StrEstr(K - 1).Replace(",", "."))
-                                                                Conta20 = Conta20 + 1
+                                                                ContaRigheKin = ContaRigheKin + 1
                                                             End If
                                                             If ContaS = 4 Then
                                                                 CoordLonR = CoordLonR + Val(StrEstr(K - 1).Replace(",", "."))
@@ -772,7 +772,7 @@ Partial Public Class frm_postprocessing
 
                             Catch ex As Exception
                                 ' Any read or parse error marks the point as having no solution.
-                                [Global] = False
+                                SoluzioneValida = False
                             End Try
                             If objReader5 IsNot Nothing Then
                                 objReader5.Close()
@@ -784,39 +784,39 @@ Partial Public Class frm_postprocessing
                                     ' If the last line is a "%" line, there were no solution rows
                                     ' after it, and the point gets no result.
                                     If Mid(RigaStd, 1, 1) = "%" Then
-                                        [Global] = False
+                                        SoluzioneValida = False
                                     Else
                                         ' With more than one row and TipoSoluzione 0, a mean of
                                         ' exactly 1 rejects the result. For example, 4 rows each
                                         ' rounding to 1 give 4 / 4 = 1.
                                         If ContaRigheStd > 1 AndAlso TipoSoluzione = 0 AndAlso ValTestPerf / ContaRigheStd = 1 Then
-                                            [Global] = False
+                                            SoluzioneValida = False
                                         End If
                                     End If
 
                                 Case "Kinematic"
                                     ' In Kinematic mode all rows are averaged, but the quality is
-                                    ' taken from the last row. Conta20 counts rows that reached
+                                    ' taken from the last row. ContaRigheKin counts rows that reached
                                     ' field 3, and with no rows there is no result.
-                                    If Conta20 > 0 Then
-                                        CoordLatR = CoordLatR / Conta20
-                                        CoordLonR = CoordLonR / Conta20
-                                        CoordAltR = CoordAltR / Conta20
+                                    If ContaRigheKin > 0 Then
+                                        CoordLatR = CoordLatR / ContaRigheKin
+                                        CoordLonR = CoordLonR / ContaRigheKin
+                                        CoordAltR = CoordAltR / ContaRigheKin
                                         ' Assigning the mean to an Integer rounds it, so 23
                                         ' satellites over 3 rows gives 7.67, stored as 8.
-                                        NumeroSatRis = NumeroSatRis / Conta20
-                                        StdDevQRis = StdDevQRis / Conta20
-                                        StdDevNRis = StdDevNRis / Conta20
-                                        StdDevERis = StdDevERis / Conta20
-                                        StdDevNERis = StdDevNERis / Conta20
-                                        StdDevEQRis = StdDevEQRis / Conta20
-                                        StdDevNQRis = StdDevNQRis / Conta20
+                                        NumeroSatRis = NumeroSatRis / ContaRigheKin
+                                        StdDevQRis = StdDevQRis / ContaRigheKin
+                                        StdDevNRis = StdDevNRis / ContaRigheKin
+                                        StdDevERis = StdDevERis / ContaRigheKin
+                                        StdDevNERis = StdDevNERis / ContaRigheKin
+                                        StdDevEQRis = StdDevEQRis / ContaRigheKin
+                                        StdDevNQRis = StdDevNQRis / ContaRigheKin
                                     Else
-                                        [Global] = False
+                                        SoluzioneValida = False
                                     End If
                             End Select
 
-                            If [Global] = True Then
+                            If SoluzioneValida = True Then
                                 Select Case TipoCalcolo
                                     Case "Stop&Go", "Static"
                                         ' The last quality-1 row is preferred. Without one, the
@@ -890,7 +890,7 @@ Partial Public Class frm_postprocessing
                             ' runs again. Starting from MinRatio 3.0, the passes run at 3.0, 2.9,
                             ' 2.8 and so on until the threshold drops to about 1. Kinematic runs once:
                             ' its configuration takes no ratio.
-                            If Not [Global] = True OrElse TestPerfomance = 1 OrElse MinimoRapporto <= 1 OrElse TipoCalcolo = "Kinematic" Then
+                            If Not SoluzioneValida = True OrElse TestPerfomance = 1 OrElse MinimoRapporto <= 1 OrElse TipoCalcolo = "Kinematic" Then
                                 Exit Do
                             End If
 
@@ -951,7 +951,7 @@ Partial Public Class frm_postprocessing
 
                         Loop
 
-                        If [Global] = True Then
+                        If SoluzioneValida = True Then
 
                             PostProcessPoint(NumeroPunto - 1).Corrected.Lat = CoordLatR
                             PostProcessPoint(NumeroPunto - 1).Corrected.Lon = CoordLonR
