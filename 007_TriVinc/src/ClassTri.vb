@@ -489,7 +489,7 @@ Public Class ClassTri
 
         Dim tt, ttm As Integer
         Dim sap As co3d
-        Dim temp1 As Short
+        Dim p_bar As Short
         Dim pappai As Integer
 
         ' SiDoppi defaults to 0, which runs this check; any nonzero value skips it and keeps
@@ -507,8 +507,8 @@ Public Class ClassTri
                 Next
 
                 ' This loop runs only when ip_tr is at least 2, so the divisor is never zero.
-                temp1 = Convert.ToInt16((tt / (ip_tr - 1)) * 100)
-                RaiseEvent ProgBar(temp1)
+                p_bar = Convert.ToInt16((tt / (ip_tr - 1)) * 100)
+                RaiseEvent ProgBar(p_bar)
 
             Next
 
@@ -542,8 +542,8 @@ Public Class ClassTri
                 End If
             Next
 
-            temp1 = Convert.ToInt16((tt / (ip_tr - 1)) * 100)
-            RaiseEvent ProgBar(temp1)
+            p_bar = Convert.ToInt16((tt / (ip_tr - 1)) * 100)
+            RaiseEvent ProgBar(p_bar)
 
         Next
 
@@ -574,10 +574,10 @@ Public Class ClassTri
         Dim ltr() As Boolean
         Dim c As EDGE()
         Dim i1, itrig, istr, maxt, mint As Integer
-        Dim x1, y1, xmin, ymin, xmax, ymax, xc, yc As Double
+        Dim x1, y1, xmax, ymax, dx, dy, xc, yc As Double
 
         Dim x1p, y1p, x2p, y2p, xcp, ycp, rp, dlt, dt As Double  '< Coordinate dei vertici del triangolo in esame
-        Dim xmp, yp1 As Double
+        Dim x3p, y3p As Double
         Dim k, maxv, ptri As Int16
         Dim p_bar As Short
 
@@ -588,30 +588,30 @@ Public Class ClassTri
         Dim max_lati As Integer = 1000
         Dim max_tri As Integer = 1000
 
-        ' x1/y1 become the minimum and xmin/ymin the maximum of X and Y. xmax/ymax then hold the
+        ' x1/y1 become the minimum and xmax/ymax the maximum of X and Y. dx/dy then hold the
         ' extents and rp the larger of them.
         x1 = pxyz(1).X
         y1 = pxyz(1).Y
-        xmin = x1
-        ymin = y1
+        xmax = x1
+        ymax = y1
         For i1 = 2 To nv   '< Individuazione dei lati del 1° rettangolo
             If pxyz(i1).X < x1 Then x1 = pxyz(i1).X
-            If pxyz(i1).X > xmin Then xmin = pxyz(i1).X 'xmax
+            If pxyz(i1).X > xmax Then xmax = pxyz(i1).X 'xmax
 
             If pxyz(i1).Y < y1 Then y1 = pxyz(i1).Y
-            If pxyz(i1).Y > ymin Then ymin = pxyz(i1).Y 'ymax
+            If pxyz(i1).Y > ymax Then ymax = pxyz(i1).Y 'ymax
         Next
-        xmax = xmin - x1
-        ymax = ymin - y1
+        dx = xmax - x1
+        dy = ymax - y1
 
-        If xmax > ymax Then
-            rp = xmax
+        If dx > dy Then
+            rp = dx
         Else
-            rp = ymax
+            rp = dy
         End If
 
-        xc = (xmin + x1) / 2
-        yc = (ymin + y1) / 2
+        xc = (xmax + x1) / 2
+        yc = (ymax + y1) / 2
 
         ' pxyz is passed by reference from TriangolaPunti, so this enlarges the caller's punti as
         ' well.
@@ -666,12 +666,12 @@ Public Class ClassTri
                     y1p = pxyz(v(istr).p1).Y 'y
                     x2p = pxyz(v(istr).p2).X
                     y2p = pxyz(v(istr).p2).Y
-                    xmp = pxyz(v(istr).p3).X 'xp
-                    yp1 = pxyz(v(istr).p3).Y 'yp
+                    x3p = pxyz(v(istr).p3).X 'xp
+                    y3p = pxyz(v(istr).p3).Y 'yp
 
                     ' rp is reused here as the circumradius; the extent stored in it earlier is no
                     ' longer needed.
-                    calc_elem_cerch(x1p, y1p, x2p, y2p, xmp, yp1, xcp, ycp, rp)
+                    calc_elem_cerch(x1p, y1p, x2p, y2p, x3p, y3p, xcp, ycp, rp)
 
                     'verifico se e' gia' verificato il criterio di selezione
                     'ed elimino il triangolo dalla lista triangoli attivi
@@ -680,13 +680,13 @@ Public Class ClassTri
 
                     'prendo in esame solo triangoli con punto più a sinistra
                     'che non sia il primo
-                    xmax = xcp - x1
-                    ymax = ycp - y1
+                    dx = xcp - x1
+                    dy = ycp - y1
 
                     '< Se il punto appartiene al cerchio circoscritto verifica la condizione di 
                     '< appartenenza al cerchio circoscritto del punto in esame
                     '< Se e' verificata il tr è smontato
-                    If Math.Sqrt(xmax * xmax + ymax * ymax) < rp Then
+                    If Math.Sqrt(dx * dx + dy * dy) < rp Then
                         '< se necessario aumento le dimensioni degli array
                         ' che memorizzano i dati dei lati e ne inserisco 
                         'quelli che individuano il triangolo smontato 
@@ -833,17 +833,17 @@ Public Class ClassTri
 
         Dim t(500) As Integer
         Dim vertici(500 * 3) As Integer
-        Dim maxtri As EDGE()
+        Dim lati As EDGE()
         Dim tri As Integer
         Dim npv, itri_vin, nlati, idp31, ipd As Short
         Dim xi1, xi2, vs As Double
         Dim test As Boolean
-        Dim npunti As Short
+        Dim ind_v1 As Short
         Dim m5(), m6() As Short
         Dim nppos1, nppos2, k As Short
         Dim k2 As co2d()
         Dim n6() As Short
-        Dim n10 As Int16
+        Dim ind_v2 As Int16
 
         '< Inizializzazione valori
         itri_vin = 0
@@ -851,7 +851,7 @@ Public Class ClassTri
         Dim xmp As Double '< Variabile di appoggio
 
         '< Dichiarazione Array
-        ReDim maxtri(1500)
+        ReDim lati(1500)
 
         '< Creazione vettore normale
         If (v2.X - v1.X) = 0 Then
@@ -870,23 +870,23 @@ Public Class ClassTri
         For tri = 1 To ntri_i       '< Per tutti i tr
             If itri_vin >= max_tri Then
                 max_tri += 500
-                ReDim Preserve t(max_tri), vertici(max_tri * 3), maxtri(max_tri * 3)
+                ReDim Preserve t(max_tri), vertici(max_tri * 3), lati(max_tri * 3)
             End If
 
-            intersezioneEsatta(tri, v, punti(v(tri).p1).X, punti(v(tri).p1).Y, punti(v(tri).p2).X, punti(v(tri).p2).Y, v1, v2, t, vertici, maxtri, npv, itri_vin, nlati)
+            intersezioneEsatta(tri, v, punti(v(tri).p1).X, punti(v(tri).p1).Y, punti(v(tri).p2).X, punti(v(tri).p2).Y, v1, v2, t, vertici, lati, npv, itri_vin, nlati)
             If itri_vin >= max_tri Then
                 max_tri += 500
-                ReDim Preserve t(max_tri), vertici(max_tri * 3), maxtri(max_tri * 3)
+                ReDim Preserve t(max_tri), vertici(max_tri * 3), lati(max_tri * 3)
             End If
 
-            intersezioneEsatta(tri, v, punti(v(tri).p2).X, punti(v(tri).p2).Y, punti(v(tri).p3).X, punti(v(tri).p3).Y, v1, v2, t, vertici, maxtri, npv, itri_vin, nlati)
+            intersezioneEsatta(tri, v, punti(v(tri).p2).X, punti(v(tri).p2).Y, punti(v(tri).p3).X, punti(v(tri).p3).Y, v1, v2, t, vertici, lati, npv, itri_vin, nlati)
 
             If itri_vin >= max_tri Then
                 max_tri += 500
-                ReDim Preserve t(max_tri), vertici(max_tri * 3), maxtri(max_tri * 3)
+                ReDim Preserve t(max_tri), vertici(max_tri * 3), lati(max_tri * 3)
             End If
 
-            intersezioneEsatta(tri, v, punti(v(tri).p3).X, punti(v(tri).p3).Y, punti(v(tri).p1).X, punti(v(tri).p1).Y, v1, v2, t, vertici, maxtri, npv, itri_vin, nlati)
+            intersezioneEsatta(tri, v, punti(v(tri).p3).X, punti(v(tri).p3).Y, punti(v(tri).p1).X, punti(v(tri).p1).Y, v1, v2, t, vertici, lati, npv, itri_vin, nlati)
 
         Next
 
@@ -899,7 +899,7 @@ Public Class ClassTri
             '< esso intersecano il vincolo
             '< Riduco i sottovettori
 
-            ReDim Preserve t(itri_vin), vertici(itri_vin * 3), maxtri(itri_vin * 3)
+            ReDim Preserve t(itri_vin), vertici(itri_vin * 3), lati(itri_vin * 3)
 
             '< Elimino eventuali punti che interessano più triangoli 
 Loop1:      For tri = 1 To npv - 1
@@ -925,11 +925,11 @@ Loop2:      For tri = 1 To itri_vin - 1
             '< Individuazione dei punti della coppia come punti della spezzata
             For tri = 1 To npv
                 ' The vertices at the constraint's ends are taken out of the list and kept in
-                ' npunti and n10. Both sub-polygons start with them.
+                ' ind_v1 and ind_v2. Both sub-polygons start with them.
                 If Math.Abs(punti(vertici(tri)).X - v1.X) < 0.000001F And Math.Abs(punti(vertici(tri)).Y - v1.Y) < 0.000001F _
-                Then npunti = vertici(tri) : vertici(tri) = 0
+                Then ind_v1 = vertici(tri) : vertici(tri) = 0
                 If Math.Abs(punti(vertici(tri)).X - v2.X) < 0.000001F And Math.Abs(punti(vertici(tri)).Y - v2.Y) < 0.000001F _
-                Then n10 = vertici(tri) : vertici(tri) = 0
+                Then ind_v2 = vertici(tri) : vertici(tri) = 0
             Next
             '< Elimino dal vettore vertici i punti che messo in ordine non individuano 
             ' la linea spezzata, anche se questi sono estremi; elimino quindi gli 
@@ -950,11 +950,11 @@ Loop3:      For tri = 1 To npv
             '< creo due nuove spezzate per dividere il gruppo di vertici in due parti
             nppos1 = 2
             nppos2 = 2
-            m5(1) = npunti
-            m5(2) = n10
+            m5(1) = ind_v1
+            m5(2) = ind_v2
 
-            m6(1) = npunti
-            m6(2) = n10
+            m6(1) = ind_v1
+            m6(2) = ind_v2
 
             ' xmp is the Y of the constraint line at the vertex's X. Example: v1 (0,0), v2 (10,5),
             ' slope 0.5; vertex (4,3) gives xmp 2, so it goes to m6, above the line. A vertex
@@ -981,16 +981,16 @@ Loop3:      For tri = 1 To npv
 
             For tri = 1 To nlati     '< per tutte le intersezioni
 
-                test = real_intersection(punti(maxtri(tri).p1).X, _
-                            punti(maxtri(tri).p1).Y, punti(maxtri(tri).p2).X, punti(maxtri(tri).p2).Y, _
+                test = real_intersection(punti(lati(tri).p1).X, _
+                            punti(lati(tri).p1).Y, punti(lati(tri).p2).X, punti(lati(tri).p2).Y, _
                             v1.X, v1.Y, v2.X, v2.Y, xi1, xi2)
 
                 If test = True Then
                     If Math.Abs(xi1 - v1.X) < teta And Math.Abs(xi2 - v1.Y) < teta Or _
                     Math.Abs(xi1 - v2.X) < teta And Math.Abs(xi2 - v2.Y) < teta Then
                     Else
-                        maxtri(tri).p1 = 0
-                        maxtri(tri).p2 = 0
+                        lati(tri).p1 = 0
+                        lati(tri).p2 = 0
                     End If
 
                 End If
@@ -1000,12 +1000,12 @@ Loop3:      For tri = 1 To npv
             ' Only the later copy of a repeated edge is cleared, so a shared edge is kept once.
             For tri = 1 To nlati - 1
                 For ipd = tri + 1 To nlati
-                    If maxtri(tri).p1 = maxtri(ipd).p1 And _
-                     maxtri(tri).p2 = maxtri(ipd).p2 Or _
-                     maxtri(tri).p1 = maxtri(ipd).p2 And _
-                     maxtri(tri).p2 = maxtri(ipd).p1 Then
-                        maxtri(ipd).p1 = 0
-                        maxtri(ipd).p2 = 0
+                    If lati(tri).p1 = lati(ipd).p1 And _
+                     lati(tri).p2 = lati(ipd).p2 Or _
+                     lati(tri).p1 = lati(ipd).p2 And _
+                     lati(tri).p2 = lati(ipd).p1 Then
+                        lati(ipd).p1 = 0
+                        lati(ipd).p2 = 0
 
                     End If
                 Next
@@ -1016,11 +1016,11 @@ Loop3:      For tri = 1 To npv
             ReDim n6(1000)
             k = 2
             For tri = 1 To nlati
-                If maxtri(tri).p1 <> 0 And maxtri(tri).p2 <> 0 Then
-                    n6(1) = maxtri(tri).p1
-                    n6(2) = maxtri(tri).p2
-                    maxtri(tri).p1 = 0
-                    maxtri(tri).p2 = 0
+                If lati(tri).p1 <> 0 And lati(tri).p2 <> 0 Then
+                    n6(1) = lati(tri).p1
+                    n6(2) = lati(tri).p2
+                    lati(tri).p1 = 0
+                    lati(tri).p2 = 0
                     Exit For
                 End If
             Next
@@ -1030,26 +1030,26 @@ Loop3:      For tri = 1 To npv
             Do
 
                 For tri = 1 To nlati
-                    If n6(k) = maxtri(tri).p1 And maxtri(tri).p1 <> 0 Then
+                    If n6(k) = lati(tri).p1 And lati(tri).p1 <> 0 Then
                         k += 1
                         If k > max_tri Then
                             max_tri += 1000
                             ReDim Preserve n6(max_tri)
                         End If
-                        n6(k) = maxtri(tri).p2
-                        maxtri(tri).p1 = 0
-                        maxtri(tri).p2 = 0
+                        n6(k) = lati(tri).p2
+                        lati(tri).p1 = 0
+                        lati(tri).p2 = 0
                         GoTo Loop5
                     End If
-                    If n6(k) = maxtri(tri).p2 And maxtri(tri).p2 <> 0 Then
+                    If n6(k) = lati(tri).p2 And lati(tri).p2 <> 0 Then
                         k += 1
                         If k > max_tri Then
                             max_tri += 1000
                             ReDim Preserve n6(max_tri)
                         End If
-                        n6(k) = maxtri(tri).p1
-                        maxtri(tri).p1 = 0
-                        maxtri(tri).p2 = 0
+                        n6(k) = lati(tri).p1
+                        lati(tri).p1 = 0
+                        lati(tri).p2 = 0
                         GoTo Loop5
                     End If
                 Next
@@ -1121,24 +1121,24 @@ Loop7:
         '< punti -> insieme delle coordinate dei vertici	          */
         '< v1,v2 i due estremi del vincolo da verificare           */
         '< v -> insieme dei triangoli                     */
-        '< npunti -> indici per il nuovo vettore punti (inclusi i vincoli) */
+        '< ind_v1 -> indici per il nuovo vettore punti (inclusi i vincoli) */
         '< NB. OK! itrig rimane l' indice dell' ultimo triangolo inserito    */
         '          lavora considerando i vincoli come corrette interpolazioni     */
         '          (ovvero non esistono numeri negativi validi come coordinate)   */
 
         Dim t(500) As Integer
         Dim vertici(500 * 3) As Integer
-        Dim maxtri As EDGE()
+        Dim lati As EDGE()
         Dim tri As Integer
         Dim npv, itri_vin, nlati, idp31, ipd As Short
         Dim xi1, xi2, vs As Double
         Dim test As Boolean
-        Dim npunti As Short
+        Dim ind_v1 As Short
         Dim m5(), m6() As Short
         Dim nppos1, nppos2, k As Short
         Dim k2 As co2d()
         Dim n6() As Short
-        Dim n10 As Int16
+        Dim ind_v2 As Int16
 
         '< Inizializzazione valori
         itri_vin = 0
@@ -1146,7 +1146,7 @@ Loop7:
         Dim xmp As Double '< Variabile di appoggio
 
         '< Dichiarazione Array
-        ReDim maxtri(1500)
+        ReDim lati(1500)
 
         '< Creazione vettore normale
         If (v2.Y - v1.Y) = 0 Then
@@ -1162,23 +1162,23 @@ Loop7:
         For tri = 1 To ntri_i       '< Per tutti i tr
             If itri_vin >= max_tri Then
                 max_tri += 500
-                ReDim Preserve t(max_tri), vertici(max_tri * 3), maxtri(max_tri * 3)
+                ReDim Preserve t(max_tri), vertici(max_tri * 3), lati(max_tri * 3)
             End If
 
-            intersezioneEsatta(tri, v, punti(v(tri).p1).X, punti(v(tri).p1).Y, punti(v(tri).p2).X, punti(v(tri).p2).Y, v1, v2, t, vertici, maxtri, npv, itri_vin, nlati)
+            intersezioneEsatta(tri, v, punti(v(tri).p1).X, punti(v(tri).p1).Y, punti(v(tri).p2).X, punti(v(tri).p2).Y, v1, v2, t, vertici, lati, npv, itri_vin, nlati)
             If itri_vin >= max_tri Then
                 max_tri += 500
-                ReDim Preserve t(max_tri), vertici(max_tri * 3), maxtri(max_tri * 3)
+                ReDim Preserve t(max_tri), vertici(max_tri * 3), lati(max_tri * 3)
             End If
 
-            intersezioneEsatta(tri, v, punti(v(tri).p2).X, punti(v(tri).p2).Y, punti(v(tri).p3).X, punti(v(tri).p3).Y, v1, v2, t, vertici, maxtri, npv, itri_vin, nlati)
+            intersezioneEsatta(tri, v, punti(v(tri).p2).X, punti(v(tri).p2).Y, punti(v(tri).p3).X, punti(v(tri).p3).Y, v1, v2, t, vertici, lati, npv, itri_vin, nlati)
 
             If itri_vin >= max_tri Then
                 max_tri += 500
-                ReDim Preserve t(max_tri), vertici(max_tri * 3), maxtri(max_tri * 3)
+                ReDim Preserve t(max_tri), vertici(max_tri * 3), lati(max_tri * 3)
             End If
 
-            intersezioneEsatta(tri, v, punti(v(tri).p3).X, punti(v(tri).p3).Y, punti(v(tri).p1).X, punti(v(tri).p1).Y, v1, v2, t, vertici, maxtri, npv, itri_vin, nlati)
+            intersezioneEsatta(tri, v, punti(v(tri).p3).X, punti(v(tri).p3).Y, punti(v(tri).p1).X, punti(v(tri).p1).Y, v1, v2, t, vertici, lati, npv, itri_vin, nlati)
 
         Next
 
@@ -1189,7 +1189,7 @@ Loop7:
             '< esso intersecano il vincolo
             '< Riduco i sottovettori
 
-            ReDim Preserve t(itri_vin), vertici(itri_vin * 3), maxtri(itri_vin * 3)
+            ReDim Preserve t(itri_vin), vertici(itri_vin * 3), lati(itri_vin * 3)
 
             '< Elimino eventuali punti che interessano più triangoli 
 Loop1:      For tri = 1 To npv - 1
@@ -1215,9 +1215,9 @@ Loop2:      For tri = 1 To itri_vin - 1
             '< Individuazione dei punti della coppia come punti della spezzata
             For tri = 1 To npv
                 If Math.Abs(punti(vertici(tri)).X - v1.X) < 0.000001F And Math.Abs(punti(vertici(tri)).Y - v1.Y) < 0.000001F _
-                Then npunti = vertici(tri) : vertici(tri) = 0
+                Then ind_v1 = vertici(tri) : vertici(tri) = 0
                 If Math.Abs(punti(vertici(tri)).X - v2.X) < 0.000001F And Math.Abs(punti(vertici(tri)).Y - v2.Y) < 0.000001F _
-                Then n10 = vertici(tri) : vertici(tri) = 0
+                Then ind_v2 = vertici(tri) : vertici(tri) = 0
             Next
             '< Elimino dal vettore vertici i punti che messo in ordine non individuano 
             ' la linea spezzata, anche se questi sono estremi; elimino quindi gli 
@@ -1236,11 +1236,11 @@ Loop3:      For tri = 1 To npv
             '< creo due nuove spezzate per dividere il gruppo di vertici in due parti
             nppos1 = 2
             nppos2 = 2
-            m5(1) = npunti
-            m5(2) = n10
+            m5(1) = ind_v1
+            m5(2) = ind_v2
 
-            m6(1) = npunti
-            m6(2) = n10
+            m6(1) = ind_v1
+            m6(2) = ind_v2
 
             For tri = 1 To npv
                 ' xmp is the X of the constraint line at the vertex's Y.
@@ -1264,28 +1264,28 @@ Loop3:      For tri = 1 To npv
 
             For tri = 1 To nlati     '< per tutte le intersezioni
 
-                test = real_intersection(punti(maxtri(tri).p1).X, _
-                            punti(maxtri(tri).p1).Y, punti(maxtri(tri).p2).X, punti(maxtri(tri).p2).Y, _
+                test = real_intersection(punti(lati(tri).p1).X, _
+                            punti(lati(tri).p1).Y, punti(lati(tri).p2).X, punti(lati(tri).p2).Y, _
                             v1.X, v1.Y, v2.X, v2.Y, xi1, xi2)
 
                 If test = True Then
                     If Math.Abs(xi1 - v1.X) < teta And Math.Abs(xi2 - v1.Y) < teta Or _
                         Math.Abs(xi1 - v2.X) < teta And Math.Abs(xi2 - v2.Y) < teta Then
                     Else
-                        maxtri(tri).p1 = 0
-                        maxtri(tri).p2 = 0
+                        lati(tri).p1 = 0
+                        lati(tri).p2 = 0
                     End If
                 End If
             Next
 
             For tri = 1 To nlati - 1
                 For ipd = tri + 1 To nlati
-                    If maxtri(tri).p1 = maxtri(ipd).p1 And _
-                     maxtri(tri).p2 = maxtri(ipd).p2 Or _
-                     maxtri(tri).p1 = maxtri(ipd).p2 And _
-                     maxtri(tri).p2 = maxtri(ipd).p1 Then
-                        maxtri(ipd).p1 = 0
-                        maxtri(ipd).p2 = 0
+                    If lati(tri).p1 = lati(ipd).p1 And _
+                     lati(tri).p2 = lati(ipd).p2 Or _
+                     lati(tri).p1 = lati(ipd).p2 And _
+                     lati(tri).p2 = lati(ipd).p1 Then
+                        lati(ipd).p1 = 0
+                        lati(ipd).p2 = 0
 
                     End If
                 Next
@@ -1294,11 +1294,11 @@ Loop3:      For tri = 1 To npv
             ReDim n6(1000)
             k = 2
             For tri = 1 To nlati
-                If maxtri(tri).p1 <> 0 And maxtri(tri).p2 <> 0 Then
-                    n6(1) = maxtri(tri).p1
-                    n6(2) = maxtri(tri).p2
-                    maxtri(tri).p1 = 0
-                    maxtri(tri).p2 = 0
+                If lati(tri).p1 <> 0 And lati(tri).p2 <> 0 Then
+                    n6(1) = lati(tri).p1
+                    n6(2) = lati(tri).p2
+                    lati(tri).p1 = 0
+                    lati(tri).p2 = 0
                     Exit For
                 End If
             Next
@@ -1308,26 +1308,26 @@ Loop3:      For tri = 1 To npv
             Do
 
                 For tri = 1 To nlati
-                    If n6(k) = maxtri(tri).p1 And maxtri(tri).p1 <> 0 Then
+                    If n6(k) = lati(tri).p1 And lati(tri).p1 <> 0 Then
                         k += 1
                         If k > max_tri Then
                             max_tri += 1000
                             ReDim Preserve n6(max_tri)
                         End If
-                        n6(k) = maxtri(tri).p2
-                        maxtri(tri).p1 = 0
-                        maxtri(tri).p2 = 0
+                        n6(k) = lati(tri).p2
+                        lati(tri).p1 = 0
+                        lati(tri).p2 = 0
                         GoTo Loop5
                     End If
-                    If n6(k) = maxtri(tri).p2 And maxtri(tri).p2 <> 0 Then
+                    If n6(k) = lati(tri).p2 And lati(tri).p2 <> 0 Then
                         k += 1
                         If k > max_tri Then
                             max_tri += 1000
                             ReDim Preserve n6(max_tri)
                         End If
-                        n6(k) = maxtri(tri).p1
-                        maxtri(tri).p1 = 0
-                        maxtri(tri).p2 = 0
+                        n6(k) = lati(tri).p1
+                        lati(tri).p1 = 0
+                        lati(tri).p2 = 0
                         GoTo Loop5
                     End If
                 Next
