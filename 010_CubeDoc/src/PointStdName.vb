@@ -603,7 +603,7 @@ Public Class PointStdName
                     Exit While
                 End If
                 idx -= 1
-                res.numberNumDigits += CType(1US, UInt16)
+                res.numberNumDigits += 1US
             End While
             If idx <= idx_last Then
                 Try
