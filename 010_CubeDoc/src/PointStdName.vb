@@ -513,7 +513,7 @@ Public Class PointStdName
                 hash = 1
                 Dim tc As String = Me.m_Data.code.ToLower()
                 For Each ch As Char In tc
-                    hash = (hash * 17 + Asc(ch) * 19) Mod (&H7FFFFFFFL + 1)
+                    hash = (hash * 17 + Asc(ch) * 19) Mod (__MAXHASH + 1)
                 Next
             End If
             Me.m_Data.hash = hash
