@@ -405,13 +405,11 @@ Public Class PointStdName
     ''' other is parsed and trimmed first, so " P12 " matches "P12".
     ''' </summary>
     Public Function Compare(ByVal other As String) As Integer
-        Dim objo As New PointStdName(other)
-        Return Me.Compare(objo)
+        Return Me.Compare(New PointStdName(other))
     End Function
 
     Public Function CompareCS(ByVal other As String) As Integer
-        Dim objo As New PointStdName(other)
-        Return Me.CompareCS(objo)
+        Return Me.CompareCS(New PointStdName(other))
     End Function
 
     ''' <summary>
@@ -462,13 +460,11 @@ Public Class PointStdName
     End Function
 
     Public Function StringCompare(ByVal other As String) As Integer
-        Dim objo As New PointStdName(other)
-        Return Me.StringCompare(objo)
+        Return Me.StringCompare(New PointStdName(other))
     End Function
 
     Public Function StringCompareCS(ByVal other As String) As Integer
-        Dim objo As New PointStdName(other)
-        Return Me.StringCompareCS(objo)
+        Return Me.StringCompareCS(New PointStdName(other))
     End Function
 
     ''' <summary>
@@ -511,8 +507,7 @@ Public Class PointStdName
             Dim hash As Long = -1
             If (Me.m_Data.code.Length > 0) Then
                 hash = 1
-                Dim tc As String = Me.m_Data.code.ToLower()
-                For Each ch As Char In tc
+                For Each ch As Char In Me.m_Data.code.ToLower()
                     hash = (hash * 17 + Asc(ch) * 19) Mod (__MAXHASH + 1)
                 Next
             End If

@@ -53,7 +53,7 @@ Namespace Types
         ''' source.
         ''' </summary>
         Public Function Clone() As Layer
-            Dim a As New Layer With {
+            Return New Layer With {
                 .Nome = Me.Nome,
                 .colore = Me.colore,
                 .tipo_linea = Me.tipo_linea,
@@ -65,8 +65,6 @@ Namespace Types
                 .SimbOFF = Me.SimbOFF,
                 .NomiOFF = Me.NomiOFF
         }
-
-            Return a
         End Function
         ''' <summary>
         ''' VB string equality treats Nothing as "", so a Nome of Nothing also counts as deleted. A
