@@ -50,7 +50,7 @@ Public Class CubeEntDisPianta : Implements IDisposable
     ''' <summary>
     ''' Keeps slots 0..index; 0 removes every entity.
     ''' </summary>
-    Sub DeleteAllPointsAfterIndex(ByVal index As Int32)
+    Sub DeleteAllEntitiesAfterIndex(ByVal index As Int32)
         ReDim Preserve mEntDisPianta(index)
     End Sub
 
@@ -96,7 +96,7 @@ Public Class CubeEntDisPianta : Implements IDisposable
     End Sub
 
     Sub DeleteAll()
-        ' Same content as DeleteAllPointsAfterIndex(0), but in a new array.
+        ' Same content as DeleteAllEntitiesAfterIndex(0), but in a new array.
         mEntDisPianta = New Types.Disegno(0) {}
     End Sub
 

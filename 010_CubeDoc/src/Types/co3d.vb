@@ -10,13 +10,13 @@ Public Structure co3d
     Public z As Double
 
     ''' <summary>
-    ''' The local y hides the field, hence Me.y. The z value is dropped.
+    ''' The z value is dropped.
     ''' </summary>
     Friend Function as_co2d() As co2d
-        Dim y As New co2d
-        y.x = x
-        y.y = Me.y
-        Return y
+        Dim p As New co2d
+        p.x = x
+        p.y = Me.y
+        Return p
     End Function
 
     Friend Sub setxyz(ByVal _x As Double, ByVal _y As Double, ByVal _z As Double)
