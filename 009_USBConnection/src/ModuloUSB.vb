@@ -176,8 +176,7 @@ Module ModuloUSB
     Declare Function CeGetVersionEx Lib "rapi.dll" (ByVal lpVersionInformation As CEOSVERSIONINFO) As Boolean
 
     Private Function GetSub(ByVal Addr As Integer) As Integer
-        Dim DataAddress As Integer = Addr
-        Return DataAddress
+        Return Addr
     End Function
 
     Public Sub ConnectedRapi()
