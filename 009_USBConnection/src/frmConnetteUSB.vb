@@ -252,7 +252,7 @@ Public Class frmConnetteUSB
         Select Case Estensione
             Case "\*.gps", "\*.dxf", "\*.shp", "\*.rw5", "\*.raw", "\*.csv", "\*.*"
                 ' The buffer in p is freed on every path, including the zero-count early return.
-                CeFindAllFiles(cDirectory, 129, totalfiles, p)
+                CeFindAllFiles(cDirectory, FAF_ATTRIBUTES Or FAF_NAME, totalfiles, p)
                 If totalfiles = 0 Then
                     CeRapiFreeBuffer(p)
                     GetFilesFromDevice = New String() {}
@@ -284,7 +284,7 @@ Public Class frmConnetteUSB
             ' Raster and text types search with "*.*" on the device, so the filter is applied to
             ' each name here instead of in the pattern.
             Case "\*.bmp"
-                CeFindAllFiles(cDirectory, 129, totalfiles, p)
+                CeFindAllFiles(cDirectory, FAF_ATTRIBUTES Or FAF_NAME, totalfiles, p)
                 If totalfiles = 0 Then
                     CeRapiFreeBuffer(p)
                     GetFilesFromDevice = New String() {}
@@ -321,7 +321,7 @@ Public Class frmConnetteUSB
                 CeRapiFreeBuffer(p)
                 Me.Cursor = Cursors.Default
             Case "\*.txt"
-                CeFindAllFiles(cDirectory, 129, totalfiles, p)
+                CeFindAllFiles(cDirectory, FAF_ATTRIBUTES Or FAF_NAME, totalfiles, p)
                 If totalfiles = 0 Then
                     CeRapiFreeBuffer(p)
                     GetFilesFromDevice = New String() {}
@@ -433,8 +433,8 @@ Public Class frmConnetteUSB
                             sfoto = "\My Documents\My Pictures\" & sfoto
                             ' RapiOpenFile is used here only as an existence probe. -1 means the
                             ' file is absent; otherwise the handle is closed at once.
-                            fp = RapiOpenFile(sfoto, 1, False, 128)
-                            If fp <> -1 Then
+                            fp = RapiOpenFile(sfoto, 1, False, FILE_ATTRIBUTE_NORMAL)
+                            If fp <> INVALID_HANDLE_VALUE Then
                                 Dim X As Long = CeCloseHandle(fp)
                                 RiFil = IO.Path.Combine(CartellaFoto, NomeFile2)
                                 ' When the user declines to overwrite, only this photo is skipped
@@ -499,8 +499,8 @@ Public Class frmConnetteUSB
                         ' A world file is copied only when a companion name was derived and that
                         ' file exists on the device.
                         If FilePalmP <> FilePalm Then
-                            fp = RapiOpenFile(FilePalmP, 1, False, 128)
-                            If fp <> -1 Then
+                            fp = RapiOpenFile(FilePalmP, 1, False, FILE_ATTRIBUTE_NORMAL)
+                            If fp <> INVALID_HANDLE_VALUE Then
                                 Dim X As Long = CeCloseHandle(fp)
                                 If System.IO.File.Exists(FileComputerTfw) = True Then
                                     Try
@@ -522,8 +522,8 @@ Public Class frmConnetteUSB
                             Dim FileLocaleP As String
                             FilePalmP = IO.Path.ChangeExtension(FilePalm, ".shx")
                             FileLocaleP = IO.Path.ChangeExtension(FileLocale, ".shx")
-                            fp = RapiOpenFile(FilePalmP, 1, False, 128)
-                            If fp <> -1 Then
+                            fp = RapiOpenFile(FilePalmP, 1, False, FILE_ATTRIBUTE_NORMAL)
+                            If fp <> INVALID_HANDLE_VALUE Then
                                 Dim X As Long = CeCloseHandle(fp)
                                 If System.IO.File.Exists(FileLocaleP) = True Then
                                     Try
@@ -540,8 +540,8 @@ Public Class frmConnetteUSB
                             Dim FileLocaleP As String
                             FilePalmP = IO.Path.ChangeExtension(FilePalm, ".dbf")
                             FileLocaleP = IO.Path.ChangeExtension(FileLocale, ".dbf")
-                            fp = RapiOpenFile(FilePalmP, 1, False, 128)
-                            If fp <> -1 Then
+                            fp = RapiOpenFile(FilePalmP, 1, False, FILE_ATTRIBUTE_NORMAL)
+                            If fp <> INVALID_HANDLE_VALUE Then
                                 Dim X As Long = CeCloseHandle(fp)
                                 If System.IO.File.Exists(FileLocaleP) = True Then
                                     Try
@@ -570,8 +570,8 @@ Public Class frmConnetteUSB
                 Dim FileLocaleP As String
                 FilePalmP = IO.Path.ChangeExtension(FilePalm, ".crd")
                 FileLocaleP = IO.Path.ChangeExtension(FileLocale, ".crd")
-                fp = RapiOpenFile(FilePalmP, 1, False, 128)
-                If fp = -1 Then Exit Select
+                fp = RapiOpenFile(FilePalmP, 1, False, FILE_ATTRIBUTE_NORMAL)
+                If fp = INVALID_HANDLE_VALUE Then Exit Select
                 Dim X As Long = CeCloseHandle(fp)
                 If System.IO.File.Exists(FileLocaleP) = True Then
                     Try
@@ -824,7 +824,7 @@ Public Class frmConnetteUSB
         If cDirectory = "" Then
             cDirectory = "*.*"
         End If
-        CeFindAllFiles(cDirectory, 129, totalfiles, p)
+        CeFindAllFiles(cDirectory, FAF_ATTRIBUTES Or FAF_NAME, totalfiles, p)
         ListBoxListaFile.Items.Clear()
         If totalfiles = 0 Then
             ' /* Release memory! */
@@ -870,7 +870,7 @@ Public Class frmConnetteUSB
             cDirectory = "*.*"
         End If
 
-        CeFindAllFiles(cDirectory, 129, totalfiles, p)
+        CeFindAllFiles(cDirectory, FAF_ATTRIBUTES Or FAF_NAME, totalfiles, p)
 
         If totalfiles = 0 Then
             ' /* Release memory! */
@@ -1000,8 +1000,8 @@ Public Class frmConnetteUSB
         Dim FilePalm As String = txt_cartellaperiferica.Text & "\" & nomefile
         ' An existing device file is deleted with CeDeleteFile, after the user agrees, before the
         ' copy.
-        Dim fp As Long = RapiOpenFile(FilePalm, 1, False, 128)
-        If fp <> -1 Then
+        Dim fp As Long = RapiOpenFile(FilePalm, 1, False, FILE_ATTRIBUTE_NORMAL)
+        If fp <> INVALID_HANDLE_VALUE Then
             Dim X As Long = CeCloseHandle(fp)
             If MessageBox.Show(FilePalm & MsgLoader.GetMsg(15416), MsgLoader.GetMsg(458), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then Exit Sub
             Call CeDeleteFile(FilePalm)
@@ -1053,8 +1053,8 @@ Public Class frmConnetteUSB
                         ' "map.tfw".
                         If FileLocaleP = FileLocale Then Exit Select
                         If System.IO.File.Exists(FileLocaleP) = False Then Exit Select
-                        fp = RapiOpenFile(FilePalmTfw, 1, False, 128)
-                        If fp <> -1 Then
+                        fp = RapiOpenFile(FilePalmTfw, 1, False, FILE_ATTRIBUTE_NORMAL)
+                        If fp <> INVALID_HANDLE_VALUE Then
                             Dim X As Long = CeCloseHandle(fp)
                             Call CeDeleteFile(FilePalmTfw)
                         End If
@@ -1069,8 +1069,8 @@ Public Class frmConnetteUSB
                             ' Shapefile companions are sent only if they exist on the PC. Each one
                             ' replaces any device copy.
                             If System.IO.File.Exists(FileLocaleP) = True Then
-                                fp = RapiOpenFile(FilePalmP, 1, False, 128)
-                                If fp <> -1 Then
+                                fp = RapiOpenFile(FilePalmP, 1, False, FILE_ATTRIBUTE_NORMAL)
+                                If fp <> INVALID_HANDLE_VALUE Then
                                     Dim X As Long = CeCloseHandle(fp)
                                     Call CeDeleteFile(FilePalmP)
                                 End If
@@ -1084,8 +1084,8 @@ Public Class frmConnetteUSB
                             FileLocaleP = IO.Path.ChangeExtension(FileLocale, ".dbf")
                             FilePalmP = IO.Path.ChangeExtension(FilePalm, ".dbf")
                             If System.IO.File.Exists(FileLocaleP) = True Then
-                                fp = RapiOpenFile(FilePalmP, 1, False, 128)
-                                If fp <> -1 Then
+                                fp = RapiOpenFile(FilePalmP, 1, False, FILE_ATTRIBUTE_NORMAL)
+                                If fp <> INVALID_HANDLE_VALUE Then
                                     Dim X As Long = CeCloseHandle(fp)
                                     Call CeDeleteFile(FilePalmP)
                                 End If
