@@ -482,7 +482,7 @@ Public Class frm_arch
             comm.Dispose()
 
         Finally
-            If Not sr Is Nothing Then DirectCast(sr, IDisposable).Dispose()
+            If Not sr Is Nothing Then sr.Dispose()
         End Try
 
         'Aggiorno la lista delle tabelle e seleziono l'archivio importato
@@ -545,7 +545,7 @@ Public Class frm_arch
                     NomeModif = t
                     UpdateRecord(t, r)
                 Finally
-                    If Not sr Is Nothing Then DirectCast(sr, IDisposable).Dispose()
+                    If Not sr Is Nothing Then sr.Dispose()
                 End Try
             End If
         Catch ex As Exception
@@ -592,7 +592,7 @@ Public Class frm_arch
             Next
             sw.Close()
         Finally
-            If Not sw Is Nothing Then DirectCast(sw, IDisposable).Dispose()
+            If Not sw Is Nothing Then sw.Dispose()
         End Try
         Me.Close()
 
@@ -700,7 +700,7 @@ Public Class frm_arch
             sr.Dispose()
             Exit Sub
         Finally
-            If Not sr Is Nothing Then DirectCast(sr, IDisposable).Dispose()
+            If Not sr Is Nothing Then sr.Dispose()
         End Try
 
     End Sub
@@ -881,7 +881,7 @@ Public Class frm_arch
             objconn.Close()
             comm.Dispose()
         Finally
-            If Not sr Is Nothing Then DirectCast(sr, IDisposable).Dispose()
+            If Not sr Is Nothing Then sr.Dispose()
         End Try
 
         'Aggiorno la lista delle tabelle e seleziono l'archivio importato
@@ -1308,7 +1308,7 @@ Public Class frm_arch
                     End If
                 Finally
                     If Not OpenFileDialog1 Is Nothing Then
-                        DirectCast(OpenFileDialog1, IDisposable).Dispose()
+                        OpenFileDialog1.Dispose()
                     End If
                 End Try
             End If
@@ -1378,7 +1378,7 @@ Public Class frm_arch
             End If
         Finally
             If Not OpenFileDialog1 Is Nothing Then
-                DirectCast(OpenFileDialog1, IDisposable).Dispose()
+                OpenFileDialog1.Dispose()
             End If
         End Try
 
@@ -1409,7 +1409,7 @@ Public Class frm_arch
             End If
         Finally
             If Not OpenFileDialog1 Is Nothing Then
-                DirectCast(OpenFileDialog1, IDisposable).Dispose()
+                OpenFileDialog1.Dispose()
             End If
         End Try
 
