@@ -715,7 +715,7 @@ Public Class frm_arch
         Dim strAng, Prim, Seg As String
         Dim Gra, Min As Short
         Dim Sec As Double
-        Dim minFrac As Single
+        Dim fracSec As Single
         Dim SegFrac As String
         Dim NegAng As Boolean
 
@@ -725,17 +725,17 @@ Public Class frm_arch
         End If
         AngRad = AngRad * 180 / Math.PI
         Gra = Int(AngRad)
-        Dim Temp = (AngRad - Gra) * 60
-        Min = Int(Temp)
-        Sec = (Temp - Min) * 60
+        Dim MinDec = (AngRad - Gra) * 60
+        Min = Int(MinDec)
+        Sec = (MinDec - Min) * 60
         If BigPrec Then
             ' Rounded first to the six digits shown, so 44.9999999 becomes 45 and not 44.
             Sec = Math.Round(Sec, 6)
-            minFrac = Sec - Int(Sec)
+            fracSec = Sec - Int(Sec)
             ' The format yields 0.dddddd. Substring(2) keeps only the six fraction digits, so
-            ' minFrac must stay below 1. The Replace inside MyOutFormat keeps the separator a dot
+            ' fracSec must stay below 1. The Replace inside MyOutFormat keeps the separator a dot
             ' under a decimal-comma locale.
-            SegFrac = MyOutFormat(minFrac, "0.000000", 0)
+            SegFrac = MyOutFormat(fracSec, "0.000000", 0)
             SegFrac = SegFrac.Substring(2)
             Sec = Int(Sec)
         Else
@@ -1164,7 +1164,7 @@ Public Class frm_arch
 
     Private Sub GridPunti_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles GridPunti.CellEndEdit
 
-        Dim StrDD, Tabella As String
+        Dim StrDD, NomePunto As String
 
         If IsDBNull(GridPunti.Item(e.ColumnIndex, e.RowIndex).Value) Then Exit Sub
         Select Case e.ColumnIndex
@@ -1178,10 +1178,10 @@ Public Class frm_arch
                 GridPunti.Item("longi", e.RowIndex).Value = InputToDisp(StrDD)
         End Select
         If Not IsNothing(GridPunti.Item(0, e.RowIndex).Value) Then
-            ' Here Tabella receives the value of column 0, which after a rename is already the new
+            ' Here NomePunto receives the value of column 0, which after a rename is already the new
             ' point name.
-            Tabella = GridPunti.Item(0, e.RowIndex).Value
-            If Tabella.Trim <> "" Then UpdateRecord(Tabella, e.RowIndex)
+            NomePunto = GridPunti.Item(0, e.RowIndex).Value
+            If NomePunto.Trim <> "" Then UpdateRecord(NomePunto, e.RowIndex)
         End If
 
     End Sub
@@ -1193,7 +1193,7 @@ Public Class frm_arch
     ''' </summary>
     Private Function InputToDisp(ByVal MyAng As String) As String
 
-        Dim MyAngDMS, MyAngGradRad, Gradi, Primi, Secondi As String, n As Integer
+        Dim MyAngDMS, Gradi, Primi, Secondi As String, n As Integer
 
         MyAng = MyAng.Trim
         If MyAng = "" Then MyAng = "0"
@@ -1210,7 +1210,7 @@ Public Class frm_arch
             MyAngDMS = "0" & "°00'00.0000" & """"
         Else
             'Frazionario per: Intero.Primi+Secondi
-            MyAngGradRad = MyAng.Remove(n)
+            Gradi = MyAng.Remove(n)
             ' A trailing dot, as in 45., is treated as a whole number of degrees.
             If n + 1 > MyAng.Length Then
                 MyAng = MyAng.Replace(".", "")
@@ -1222,25 +1222,25 @@ Public Class frm_arch
                 ' and 45.304 gives 40 seconds, not 4.
                 Select Case n
                     Case 1
-                        Gradi = MyAng & "0"
+                        Primi = MyAng & "0"
                         Secondi = "00.0000"
                     Case 2
-                        Gradi = MyAng
+                        Primi = MyAng
                         Secondi = "00.0000"
                     Case 3
-                        Gradi = MyAng.Remove(2)
+                        Primi = MyAng.Remove(2)
                         MyAng = MyAng.Substring(2)
                         Secondi = MyAng & "0.0000"
                     Case 4
-                        Gradi = MyAng.Remove(2)
+                        Primi = MyAng.Remove(2)
                         MyAng = MyAng.Substring(2)
                         Secondi = MyAng & ".0000"
                     Case Else
-                        Gradi = MyAng.Remove(2)
+                        Primi = MyAng.Remove(2)
                         MyAng = MyAng.Substring(2)
                         Secondi = MyAng.Remove(2) & "." & MyAng.Substring(2)
                 End Select
-                MyAngDMS = MyAngGradRad & "°" & " " & Gradi & "'" & " " & Secondi & """"
+                MyAngDMS = Gradi & "°" & " " & Primi & "'" & " " & Secondi & """"
             End If
         End If
         Return (MyAngDMS)
@@ -1275,7 +1275,7 @@ Public Class frm_arch
 
     Private Sub BtnTAF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTAF.Click
 
-        Dim Tabella As String
+        Dim FileRTAA As String
         Dim Blocco_TAF As frmTAFWeb = New frmTAFWeb
         Blocco_TAF.ThoposResDir = ThpResDir
         Blocco_TAF.ThoposTempDir = ThpTempDir
@@ -1301,8 +1301,8 @@ Public Class frm_arch
                         Cursor.Current = Cursors.WaitCursor
                         lblInfo.Visible = True
                         Me.Refresh()
-                        Tabella = OpenFileDialog1.FileName
-                        LeggeTAF_PregeoRTAA(Blocco_TAF.CodeCom, Tabella)
+                        FileRTAA = OpenFileDialog1.FileName
+                        LeggeTAF_PregeoRTAA(Blocco_TAF.CodeCom, FileRTAA)
                         Cursor.Current = Cursors.Default
                         lblInfo.Visible = False
                     End If
