@@ -712,7 +712,7 @@ Public Class frm_arch
     ''' </summary>
     Private Function RadToDeg(ByVal AngRad As Double, ByVal BigPrec As Boolean) As String
 
-        Dim strAng, Prim, Seg As String
+        Dim Prim, Seg As String
         Dim Gra, Min As Short
         Dim Sec As Double
         Dim fracSec As Single
@@ -757,9 +757,8 @@ Public Class frm_arch
         If Seg.Length = 1 Then Seg = "0" & Seg
         If BigPrec Then Seg = Seg & "." & SegFrac
         If NegAng Then Gra = Gra * (-1)
-        strAng = Gra.ToString.Trim & "° " & _
+        Return Gra.ToString.Trim & "° " & _
             Prim & "' " & Seg & """"
-        Return (strAng)
 
     End Function
 
@@ -1254,10 +1253,7 @@ Public Class frm_arch
     ''' </summary>
     Private Function DispToInput(ByVal MyAng As String) As String
 
-        Dim MyAngRad As String
-
-        MyAngRad = MyAng.Replace("'", "").Replace(".", "").Replace("""", "").Replace(" ", "").Replace("°", ".").Trim
-        Return (MyAngRad)
+        Return MyAng.Replace("'", "").Replace(".", "").Replace("""", "").Replace(" ", "").Replace("°", ".").Trim
 
     End Function
 
