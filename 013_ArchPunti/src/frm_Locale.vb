@@ -119,12 +119,12 @@ Public Class frm_Locale
             ComboBoxGeoide.Text = mRSParams.gps_local.Geoide
             ComboBoxEllissoide.Text = mRSParams.gps_local.Elissoide
             TextBoxAsseMaggiore.Text = mRSParams.gps_local.AsseMaggiore
-            Dim asseMinore As Double = mRSParams.gps_local.AsseMaggiore - mRSParams.gps_local.AsseMinore
+            Dim diffAssi As Double = mRSParams.gps_local.AsseMaggiore - mRSParams.gps_local.AsseMinore
 
             ' The stored axes give the inverse flattening back as a/(a-b); 6378137/21384.686 is
             ' about 298.257. A zero difference shows 0, which the Procede button then reads as a
             ' sphere.
-            Dim myFlatness As Double = If(asseMinore <> 0, (mRSParams.gps_local.AsseMaggiore / asseMinore), 0)
+            Dim myFlatness As Double = If(diffAssi <> 0, (mRSParams.gps_local.AsseMaggiore / diffAssi), 0)
             TextBoxSchiacciamento.Text = MyOutFormat(myFlatness, "0.00000000")
 
             TextBoxQ.Text = mRSParams.gps_local.QuotaMedia
