@@ -194,17 +194,17 @@ Public Class frmTAFWeb
 
 
     Private Sub btn_importa_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_importa.Click
-        Dim T_rxtFileUrbana = New OpenFileDialog
+        Dim dlg = New OpenFileDialog
         Dim NomeFile As String
 
-        T_rxtFileUrbana.FileName = "*.taf"
-        T_rxtFileUrbana.Filter = "File degli archivi TAF (*.taf)|*.taf"
-        If T_rxtFileUrbana.ShowDialog <> DialogResult.OK Then Exit Sub
+        dlg.FileName = "*.taf"
+        dlg.Filter = "File degli archivi TAF (*.taf)|*.taf"
+        If dlg.ShowDialog <> DialogResult.OK Then Exit Sub
 
-        NomeFile = T_rxtFileUrbana.FileName
+        NomeFile = dlg.FileName
         If File.Exists(NomeFile) Then
             ' An archive with the same name already in the Taf folder is overwritten.
-            File.Copy(NomeFile, ThoposResDir & "\Taf\" & Path.GetFileName(T_rxtFileUrbana.FileName), True)
+            File.Copy(NomeFile, ThoposResDir & "\Taf\" & Path.GetFileName(dlg.FileName), True)
             VisualizzaArchiviTAF()
         End If
     End Sub
