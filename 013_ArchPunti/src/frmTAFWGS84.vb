@@ -16,7 +16,7 @@ Public Class frmTAFWGS84
     Public Property FileTAFWGS84 As String
 
 #Region "Form"
-    Private Sub frmTAFWeb_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub frmTAFWGS84_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Me.Dispose()
     End Sub
 
@@ -211,7 +211,7 @@ Public Class frmTAFWGS84
 
     End Sub
 
-    Private Sub frmTAFWeb_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmTAFWGS84_Load(sender As Object, e As EventArgs) Handles Me.Load
         'ridimensiona la form in base alla dimensione dei bottoni
         Dim wb As Short = Me.Width - Me.ClientRectangle.Width
         Dim hb As Short = Me.Height - Me.ClientRectangle.Height
