@@ -23,11 +23,11 @@ Public Class frmMisurateWeb
         ' The outer size minus the client size gives the border and title bar. The window is then
         ' sized to end 6 pixels past btnClose, whose right edge is at 418+120=538 and bottom edge
         ' at 390+40=430.
-        Dim BordoAltezza As Short = Me.Width - Me.ClientRectangle.Width
-        Dim BordoLarg As Short = Me.Height - Me.ClientRectangle.Height
+        Dim BordoLarg As Short = Me.Width - Me.ClientRectangle.Width
+        Dim BordoAltezza As Short = Me.Height - Me.ClientRectangle.Height
 
-        Me.Width = btnClose.Left + btnClose.Width + BordoAltezza + 6
-        Me.Height = btnClose.Top + btnClose.Height + BordoLarg + 6
+        Me.Width = btnClose.Left + btnClose.Width + BordoLarg + 6
+        Me.Height = btnClose.Top + btnClose.Height + BordoAltezza + 6
 
         ' Close does not stop the rest of Load, so Return is needed here.
         If File.Exists(DrasanexResDir + "\misurate\urldist.dat") = False Then
