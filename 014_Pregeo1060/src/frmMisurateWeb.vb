@@ -126,16 +126,16 @@ Public Class frmMisurateWeb
         'Mostra la dimensione totale del file
         Label3.Text = DimTotBytes
 
-        Dim DimBytesRitba As String
+        Dim DimBytesRicevuti As String
 
         If e.BytesReceived > 1073741824 Then
             'La dimensione del file download pari ai Gigabyte
-            DimBytesRitba = Math.Round((e.BytesReceived / 1024 / 1024 / 1024), 2) & " GB"
+            DimBytesRicevuti = Math.Round((e.BytesReceived / 1024 / 1024 / 1024), 2) & " GB"
         Else
-            DimBytesRitba = Math.Round((e.BytesReceived / 1024 / 1024), 2) & " MB"
+            DimBytesRicevuti = Math.Round((e.BytesReceived / 1024 / 1024), 2) & " MB"
         End If
         'Mostra la dimensione parziale del file scaricato
-        Label4.Text = DimBytesRitba
+        Label4.Text = DimBytesRicevuti
 
         'Mostra la percentuale globale del download completato
         Label5.Text = e.ProgressPercentage & "%"
