@@ -1146,9 +1146,9 @@ LoopAnni:
 
                 End Using
 
-                Using EDM As New ThEditor.ShowEditor
+                Using Editor As New ThEditor.ShowEditor
 
-                    EDM.VisualizzaEditor(ThpTempDir & "\imgpregeo.tmp", 2, New Point(0, 0), 0, 0) '1=Documento, 2=Stampa
+                    Editor.VisualizzaEditor(ThpTempDir & "\imgpregeo.tmp", 2, New Point(0, 0), 0, 0) '1=Documento, 2=Stampa
 
                 End Using
 
