@@ -15,42 +15,42 @@ Public Class frm_sister
             ' While the browser is still loading, the click does nothing and gives no feedback.
             If Not Me.WebBrowser.IsBusy Then
                 Dim StrRet As String
-                Dim IndexT As Int16
+                Dim NumCampi As Int16
                 ' Indices 0–4 map to registry keys t1–t5, in the same order CaricaTecnici adds
-                ' them. Any other index matches no case, so IndexT stays 0 and the "not
+                ' them. Any other index matches no case, so NumCampi stays 0 and the "not
                 ' configured" message below is shown.
                 Select Case Me.ListUtenti.SelectedIndex
                     Case 0
                         Dim SName As String = "tecnici"
                         Dim SKey As String = "t1"
                         StrRet = GetSetting(globalVariables_Pregeo1060.globalVariables.ChiaveRegistroN, SName, SKey, "Cognome1|Nome1|Qualifica1|Prov1|Num1|Strum1|CF1|PEC1|SISUTE1|SISPWD1|")
-                        ' IndexT is used as the count of fields read: at least 10 are needed
+                        ' NumCampi is used as the count of fields read: at least 10 are needed
                         ' because StrEstr(8) and StrEstr(9) are read as user code and password.
-                        IndexT = estrai("|", StrRet)
+                        NumCampi = estrai("|", StrRet)
                     Case 1
                         Dim SName As String = "tecnici"
                         Dim SKey As String = "t2"
                         StrRet = GetSetting(globalVariables_Pregeo1060.globalVariables.ChiaveRegistroN, SName, SKey, "Cognome2|Nome2|Qualifica2|Prov2|Num2|Strum2|CF2|PEC2|SISUTE2|SISPWD2|")
-                        IndexT = estrai("|", StrRet)
+                        NumCampi = estrai("|", StrRet)
                     Case 2
                         Dim SName As String = "tecnici"
                         Dim SKey As String = "t3"
                         StrRet = GetSetting(globalVariables_Pregeo1060.globalVariables.ChiaveRegistroN, SName, SKey, "Cognome3|Nome3|Qualifica3|Prov3|Num3|Strum3|CF3|PEC3|SISUTE3|SISPWD3|")
-                        IndexT = estrai("|", StrRet)
+                        NumCampi = estrai("|", StrRet)
                     Case 3
                         Dim SName As String = "tecnici"
                         Dim SKey As String = "t4"
                         StrRet = GetSetting(globalVariables_Pregeo1060.globalVariables.ChiaveRegistroN, SName, SKey, "Cognome4|Nome4|Qualifica4|Prov4|Num4|Strum4|CF4|PEC4|SISUTE4|SISPWD4|")
-                        IndexT = estrai("|", StrRet)
+                        NumCampi = estrai("|", StrRet)
                     Case 4
                         Dim SName As String = "tecnici"
                         Dim SKey As String = "t5"
                         StrRet = GetSetting(globalVariables_Pregeo1060.globalVariables.ChiaveRegistroN, SName, SKey, "Cognome5|Nome5|Qualifica5|Prov5|Num5|Strum5|CF5|PEC5|SISUTE5|SISPWD5|")
-                        IndexT = estrai("|", StrRet)
+                        NumCampi = estrai("|", StrRet)
                 End Select
 
                 'Verifichiamo aver estratto tutti gli elementi
-                If IndexT < 10 Then
+                If NumCampi < 10 Then
                     MessageBox.Show("Credenziali di accesso a Sister non configurate", "Attenzione", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Exit Sub
                 End If
@@ -100,7 +100,7 @@ Public Class frm_sister
 
     Private Sub CaricaTecnici()
         Dim StrRet As String
-        Dim IndexT As Int16
+        Dim NumCampi As Int16
 
         ListUtenti.Items.Clear()
 
@@ -109,31 +109,31 @@ Public Class frm_sister
         ' This default has 11 fields, one more than the one in InserisciCredenziali. Unconfigured
         ' technicians appear under their placeholder names.
         StrRet = GetSetting(globalVariables_Pregeo1060.globalVariables.ChiaveRegistroN, SName, SKey, "Cognome1|Nome1|Qualifica1|Prov1|Num1|Strum1|CF1|PEC1|SISUTE1|SISPWD1|FIRMA1|")
-        IndexT = estrai("|", StrRet)
+        NumCampi = estrai("|", StrRet)
         ListUtenti.Items.Add(StrEstr(0) & " " & StrEstr(1))
 
         SName = "tecnici"
         SKey = "t2"
         StrRet = GetSetting(globalVariables_Pregeo1060.globalVariables.ChiaveRegistroN, SName, SKey, "Cognome2|Nome2|Qualifica2|Prov2|Num2|Strum2|CF2|PEC2|SISUTE2|SISPWD2|FIRMA2|")
-        IndexT = estrai("|", StrRet)
+        NumCampi = estrai("|", StrRet)
         ListUtenti.Items.Add(StrEstr(0) & " " & StrEstr(1))
 
         SName = "tecnici"
         SKey = "t3"
         StrRet = GetSetting(globalVariables_Pregeo1060.globalVariables.ChiaveRegistroN, SName, SKey, "Cognome3|Nome3|Qualifica3|Prov3|Num3|Strum3|CF3|PEC3|SISUTE3|SISPWD3|FIRMA3|")
-        IndexT = estrai("|", StrRet)
+        NumCampi = estrai("|", StrRet)
         ListUtenti.Items.Add(StrEstr(0) & " " & StrEstr(1))
 
         SName = "tecnici"
         SKey = "t4"
         StrRet = GetSetting(globalVariables_Pregeo1060.globalVariables.ChiaveRegistroN, SName, SKey, "Cognome4|Nome4|Qualifica4|Prov4|Num4|Strum4|CF4|PEC4|SISUTE4|SISPWD4|FIRMA4|")
-        IndexT = estrai("|", StrRet)
+        NumCampi = estrai("|", StrRet)
         ListUtenti.Items.Add(StrEstr(0) & " " & StrEstr(1))
 
         SName = "tecnici"
         SKey = "t5"
         StrRet = GetSetting(globalVariables_Pregeo1060.globalVariables.ChiaveRegistroN, SName, SKey, "Cognome5|Nome5|Qualifica5|Prov5|Num5|Strum5|CF5|PEC5|SISUTE5|SISPWD5|FIRMA5|")
-        IndexT = estrai("|", StrRet)
+        NumCampi = estrai("|", StrRet)
         ListUtenti.Items.Add(StrEstr(0) & " " & StrEstr(1))
 
 
