@@ -482,7 +482,7 @@ Public Class frm_arch
             comm.Dispose()
 
         Finally
-            If Not sr Is Nothing Then DirectCast(sr, IDisposable).Dispose()
+            If Not sr Is Nothing Then sr.Dispose()
         End Try
 
         'Aggiorno la lista delle tabelle e seleziono l'archivio importato
@@ -545,7 +545,7 @@ Public Class frm_arch
                     NomeModif = t
                     UpdateRecord(t, r)
                 Finally
-                    If Not sr Is Nothing Then DirectCast(sr, IDisposable).Dispose()
+                    If Not sr Is Nothing Then sr.Dispose()
                 End Try
             End If
         Catch ex As Exception
@@ -592,7 +592,7 @@ Public Class frm_arch
             Next
             sw.Close()
         Finally
-            If Not sw Is Nothing Then DirectCast(sw, IDisposable).Dispose()
+            If Not sw Is Nothing Then sw.Dispose()
         End Try
         Me.Close()
 
@@ -700,7 +700,7 @@ Public Class frm_arch
             sr.Dispose()
             Exit Sub
         Finally
-            If Not sr Is Nothing Then DirectCast(sr, IDisposable).Dispose()
+            If Not sr Is Nothing Then sr.Dispose()
         End Try
 
     End Sub
@@ -712,10 +712,10 @@ Public Class frm_arch
     ''' </summary>
     Private Function RadToDeg(ByVal AngRad As Double, ByVal BigPrec As Boolean) As String
 
-        Dim strAng, Prim, Seg As String
+        Dim Prim, Seg As String
         Dim Gra, Min As Short
         Dim Sec As Double
-        Dim minFrac As Single
+        Dim fracSec As Single
         Dim SegFrac As String
         Dim NegAng As Boolean
 
@@ -725,17 +725,17 @@ Public Class frm_arch
         End If
         AngRad = AngRad * 180 / Math.PI
         Gra = Int(AngRad)
-        Dim Temp = (AngRad - Gra) * 60
-        Min = Int(Temp)
-        Sec = (Temp - Min) * 60
+        Dim MinDec = (AngRad - Gra) * 60
+        Min = Int(MinDec)
+        Sec = (MinDec - Min) * 60
         If BigPrec Then
             ' Rounded first to the six digits shown, so 44.9999999 becomes 45 and not 44.
             Sec = Math.Round(Sec, 6)
-            minFrac = Sec - Int(Sec)
+            fracSec = Sec - Int(Sec)
             ' The format yields 0.dddddd. Substring(2) keeps only the six fraction digits, so
-            ' minFrac must stay below 1. The Replace inside MyOutFormat keeps the separator a dot
+            ' fracSec must stay below 1. The Replace inside MyOutFormat keeps the separator a dot
             ' under a decimal-comma locale.
-            SegFrac = MyOutFormat(minFrac, "0.000000", 0)
+            SegFrac = MyOutFormat(fracSec, "0.000000", 0)
             SegFrac = SegFrac.Substring(2)
             Sec = Int(Sec)
         Else
@@ -757,9 +757,8 @@ Public Class frm_arch
         If Seg.Length = 1 Then Seg = "0" & Seg
         If BigPrec Then Seg = Seg & "." & SegFrac
         If NegAng Then Gra = Gra * (-1)
-        strAng = Gra.ToString.Trim & "° " & _
+        Return Gra.ToString.Trim & "° " & _
             Prim & "' " & Seg & """"
-        Return (strAng)
 
     End Function
 
@@ -881,7 +880,7 @@ Public Class frm_arch
             objconn.Close()
             comm.Dispose()
         Finally
-            If Not sr Is Nothing Then DirectCast(sr, IDisposable).Dispose()
+            If Not sr Is Nothing Then sr.Dispose()
         End Try
 
         'Aggiorno la lista delle tabelle e seleziono l'archivio importato
@@ -1164,7 +1163,7 @@ Public Class frm_arch
 
     Private Sub GridPunti_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles GridPunti.CellEndEdit
 
-        Dim StrDD, Tabella As String
+        Dim StrDD, NomePunto As String
 
         If IsDBNull(GridPunti.Item(e.ColumnIndex, e.RowIndex).Value) Then Exit Sub
         Select Case e.ColumnIndex
@@ -1178,10 +1177,10 @@ Public Class frm_arch
                 GridPunti.Item("longi", e.RowIndex).Value = InputToDisp(StrDD)
         End Select
         If Not IsNothing(GridPunti.Item(0, e.RowIndex).Value) Then
-            ' Here Tabella receives the value of column 0, which after a rename is already the new
+            ' Here NomePunto receives the value of column 0, which after a rename is already the new
             ' point name.
-            Tabella = GridPunti.Item(0, e.RowIndex).Value
-            If Tabella.Trim <> "" Then UpdateRecord(Tabella, e.RowIndex)
+            NomePunto = GridPunti.Item(0, e.RowIndex).Value
+            If NomePunto.Trim <> "" Then UpdateRecord(NomePunto, e.RowIndex)
         End If
 
     End Sub
@@ -1193,7 +1192,7 @@ Public Class frm_arch
     ''' </summary>
     Private Function InputToDisp(ByVal MyAng As String) As String
 
-        Dim MyAngDMS, MyAngGradRad, Gradi, Primi, Secondi As String, n As Integer
+        Dim MyAngDMS, Gradi, Primi, Secondi As String, n As Integer
 
         MyAng = MyAng.Trim
         If MyAng = "" Then MyAng = "0"
@@ -1210,7 +1209,7 @@ Public Class frm_arch
             MyAngDMS = "0" & "°00'00.0000" & """"
         Else
             'Frazionario per: Intero.Primi+Secondi
-            MyAngGradRad = MyAng.Remove(n)
+            Gradi = MyAng.Remove(n)
             ' A trailing dot, as in 45., is treated as a whole number of degrees.
             If n + 1 > MyAng.Length Then
                 MyAng = MyAng.Replace(".", "")
@@ -1222,25 +1221,25 @@ Public Class frm_arch
                 ' and 45.304 gives 40 seconds, not 4.
                 Select Case n
                     Case 1
-                        Gradi = MyAng & "0"
+                        Primi = MyAng & "0"
                         Secondi = "00.0000"
                     Case 2
-                        Gradi = MyAng
+                        Primi = MyAng
                         Secondi = "00.0000"
                     Case 3
-                        Gradi = MyAng.Remove(2)
+                        Primi = MyAng.Remove(2)
                         MyAng = MyAng.Substring(2)
                         Secondi = MyAng & "0.0000"
                     Case 4
-                        Gradi = MyAng.Remove(2)
+                        Primi = MyAng.Remove(2)
                         MyAng = MyAng.Substring(2)
                         Secondi = MyAng & ".0000"
                     Case Else
-                        Gradi = MyAng.Remove(2)
+                        Primi = MyAng.Remove(2)
                         MyAng = MyAng.Substring(2)
                         Secondi = MyAng.Remove(2) & "." & MyAng.Substring(2)
                 End Select
-                MyAngDMS = MyAngGradRad & "°" & " " & Gradi & "'" & " " & Secondi & """"
+                MyAngDMS = Gradi & "°" & " " & Primi & "'" & " " & Secondi & """"
             End If
         End If
         Return (MyAngDMS)
@@ -1254,10 +1253,7 @@ Public Class frm_arch
     ''' </summary>
     Private Function DispToInput(ByVal MyAng As String) As String
 
-        Dim MyAngRad As String
-
-        MyAngRad = MyAng.Replace("'", "").Replace(".", "").Replace("""", "").Replace(" ", "").Replace("°", ".").Trim
-        Return (MyAngRad)
+        Return MyAng.Replace("'", "").Replace(".", "").Replace("""", "").Replace(" ", "").Replace("°", ".").Trim
 
     End Function
 
@@ -1275,7 +1271,7 @@ Public Class frm_arch
 
     Private Sub BtnTAF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTAF.Click
 
-        Dim Tabella As String
+        Dim FileRTAA As String
         Dim Blocco_TAF As frmTAFWeb = New frmTAFWeb
         Blocco_TAF.ThoposResDir = ThpResDir
         Blocco_TAF.ThoposTempDir = ThpTempDir
@@ -1301,14 +1297,14 @@ Public Class frm_arch
                         Cursor.Current = Cursors.WaitCursor
                         lblInfo.Visible = True
                         Me.Refresh()
-                        Tabella = OpenFileDialog1.FileName
-                        LeggeTAF_PregeoRTAA(Blocco_TAF.CodeCom, Tabella)
+                        FileRTAA = OpenFileDialog1.FileName
+                        LeggeTAF_PregeoRTAA(Blocco_TAF.CodeCom, FileRTAA)
                         Cursor.Current = Cursors.Default
                         lblInfo.Visible = False
                     End If
                 Finally
                     If Not OpenFileDialog1 Is Nothing Then
-                        DirectCast(OpenFileDialog1, IDisposable).Dispose()
+                        OpenFileDialog1.Dispose()
                     End If
                 End Try
             End If
@@ -1378,7 +1374,7 @@ Public Class frm_arch
             End If
         Finally
             If Not OpenFileDialog1 Is Nothing Then
-                DirectCast(OpenFileDialog1, IDisposable).Dispose()
+                OpenFileDialog1.Dispose()
             End If
         End Try
 
@@ -1409,7 +1405,7 @@ Public Class frm_arch
             End If
         Finally
             If Not OpenFileDialog1 Is Nothing Then
-                DirectCast(OpenFileDialog1, IDisposable).Dispose()
+                OpenFileDialog1.Dispose()
             End If
         End Try
 
