@@ -130,7 +130,7 @@ Partial Public Class Frm_refDatum
 
     Private Sub Frm_RifDatum_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim percorsoFileOrigini As String
-        Dim posNord As String
+        Dim fusoUTM As String
         ApplicaMessaggi()
 
         PanelGrigliati.Visible = False
@@ -183,8 +183,8 @@ Partial Public Class Frm_refDatum
             If NomeDatum = "" Then NomeDatum = "WGS 84"
             ' UTM zone from longitude in 6° bands starting at 180°W. Int rounds down, so LonUTM
             ' 12.5 gives 2 + 31 = zone 33, and LonUTM -3 gives -1 + 31 = zone 30.
-            posNord = Trim((Int(LonUTM / 6) + 31).ToString)
-            NomeProiezione = "UTM zone " & posNord
+            fusoUTM = Trim((Int(LonUTM / 6) + 31).ToString)
+            NomeProiezione = "UTM zone " & fusoUTM
             ' Latitude 0 counts as the northern hemisphere.
             If LatUTM >= 0 Then
                 NomeProiezione = NomeProiezione & "N"
