@@ -240,10 +240,10 @@ Partial Public Class Frm_refDatum
                     ' List items hold file names without the folder, so the stored grid path is
                     ' stripped before comparing.
                     If listaGrigliati.Items(i - 1) = Replace(NomeGrigliato, percorsoFileOrigini & "\", "") Then
-                        Dim fileGrid As String = ""
-                        Dim NumVert As Integer
-                        CaricaGrigliatoItaliano(NomeGrigliato, NumVert, fileGrid)
-                        VediMinMax(NumVert, fileGrid)    ' legge massimi minimi grigliato
+                        Dim TipoGrid As String = ""
+                        Dim IndGrid As Integer
+                        CaricaGrigliatoItaliano(NomeGrigliato, IndGrid, TipoGrid)
+                        VediMinMax(IndGrid, TipoGrid)    ' legge massimi minimi grigliato
                         listaGrigliati.SelectedIndex = i - 1
                         Exit For
                     End If

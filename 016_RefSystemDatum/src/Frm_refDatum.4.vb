@@ -486,16 +486,16 @@ Partial Public Class Frm_refDatum
     Private Sub listaGrigliati_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles listaGrigliati.SelectedIndexChanged
         ' SelectedIndex is -1 when the selection is cleared, and then nothing is loaded.
         Dim Indx As Integer = listaGrigliati.SelectedIndex
-        Dim Novaild As Integer
+        Dim IndGrid As Integer
         If Indx >= 0 Then
             ' The file name is the list item text, relative to the same Grids\Italy folder
             ' used at 238.
             GrigliatoSelezionato = FolderSetter.GetDataFolder() & "Grids\Italy\" & listaGrigliati.Items(Indx)
-            Dim nt As String = ""
-            ' Novaild and nt are handed to CaricaGrigliatoItaliano and then to VediMinMax. nt
+            Dim TipoGrid As String = ""
+            ' IndGrid and TipoGrid are handed to CaricaGrigliatoItaliano and then to VediMinMax. TipoGrid
             ' starts empty for each selection.
-            Geodesia.CaricaGrigliatoItaliano(GrigliatoSelezionato, Novaild, nt)
-            VediMinMax(Novaild, nt)
+            Geodesia.CaricaGrigliatoItaliano(GrigliatoSelezionato, IndGrid, TipoGrid)
+            VediMinMax(IndGrid, TipoGrid)
         End If
     End Sub
 
