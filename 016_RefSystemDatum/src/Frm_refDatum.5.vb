@@ -164,7 +164,7 @@ Partial Public Class Frm_refDatum
 
         Dim l As Integer
         Dim isEDM50 As Boolean
-        Dim Trovato As Boolean
+        Dim NonTrovato As Boolean
 
         ' Keeps ComboBoxProiezione_SelectedIndexChanged from calling back into this routine while
         ' the combo and texts are being refreshed. It is cleared again at the end.
@@ -173,9 +173,9 @@ Partial Public Class Frm_refDatum
         Cursor = Cursors.WaitCursor
 
         isEDM50 = False
-        ' Trovato works inverted here: it stays True only when the typed projection matches no
-        ' list item, and that is the case that shows the warning.
-        Trovato = True
+        ' NonTrovato stays True only when the typed projection matches no list item, and that is
+        ' the case that shows the warning.
+        NonTrovato = True
         For l = 1 To ComboBoxProiezione.Items.Count
             If ComboBoxProiezione.Text = ComboBoxProiezione.Items(l - 1) Then
                 isEDM50 = ((ComboBoxCoumtry.Text = "Italy") And (InStr(ComboBoxProiezione.Text, "EDM50"))) <> 0
@@ -211,12 +211,12 @@ Partial Public Class Frm_refDatum
 
                 SQLdr.Close()
 
-                Trovato = False
+                NonTrovato = False
                 Exit For
             End If
         Next
 
-        If Trovato Then
+        If NonTrovato Then
             ' The wait cursor is reset before the modal warning so it does not stay on while the
             ' box is open.
             Cursor = Cursors.Default
