@@ -111,36 +111,37 @@ Partial Public Class Frm_refDatum
         txt_nuovoDatum.Text = NomeDatum
     End Sub
     ''' <summary>
-    ''' vv True means view only: the text boxes are read-only and the three combos disabled. vv
-    ''' False unlocks both, because isreadonly always holds the opposite of vv.
+    ''' solaLettura True means view only: the text boxes are read-only and the three combos
+    ''' disabled. solaLettura False unlocks both, because abilitato always holds the opposite of
+    ''' solaLettura.
     ''' </summary>
-    Public Sub AbilitaDisabilitaModifica(ByVal vv As Boolean)
-        Dim isreadonly As Boolean = False
-        If vv = False Then
-            isreadonly = True
+    Public Sub AbilitaDisabilitaModifica(ByVal solaLettura As Boolean)
+        Dim abilitato As Boolean = False
+        If solaLettura = False Then
+            abilitato = True
         End If
-        ComboBoxTrasformazione.Enabled = isreadonly
-        ComboBoxEllissoidi.Enabled = isreadonly
-        list_Meridiano.Enabled = isreadonly
-        txt_ModuloDeformazione.ReadOnly = vv
-        txt_FalsoEst.ReadOnly = vv
-        txt_FalsoNord.ReadOnly = vv
-        txt_lonOrigine.ReadOnly = vv
-        txt_LatOrigine.ReadOnly = vv
-        txt_LatPnord.ReadOnly = vv
-        txt_LatPsud.ReadOnly = vv
-        txt_Azimuth.ReadOnly = vv
-        txt_rectGrid.ReadOnly = vv
-        txt_longMeridiano.ReadOnly = vv
-        txt_FattoreScala.ReadOnly = vv
-        txt_Tx.ReadOnly = vv
-        txt_Ty.ReadOnly = vv
-        txt_Tz.ReadOnly = vv
-        txt_Rx.ReadOnly = vv
-        txt_Ry.ReadOnly = vv
-        txt_Rz.ReadOnly = vv
-        txt_AsseMaggiore.ReadOnly = vv
-        Txt_Schiacciamento.ReadOnly = vv
+        ComboBoxTrasformazione.Enabled = abilitato
+        ComboBoxEllissoidi.Enabled = abilitato
+        list_Meridiano.Enabled = abilitato
+        txt_ModuloDeformazione.ReadOnly = solaLettura
+        txt_FalsoEst.ReadOnly = solaLettura
+        txt_FalsoNord.ReadOnly = solaLettura
+        txt_lonOrigine.ReadOnly = solaLettura
+        txt_LatOrigine.ReadOnly = solaLettura
+        txt_LatPnord.ReadOnly = solaLettura
+        txt_LatPsud.ReadOnly = solaLettura
+        txt_Azimuth.ReadOnly = solaLettura
+        txt_rectGrid.ReadOnly = solaLettura
+        txt_longMeridiano.ReadOnly = solaLettura
+        txt_FattoreScala.ReadOnly = solaLettura
+        txt_Tx.ReadOnly = solaLettura
+        txt_Ty.ReadOnly = solaLettura
+        txt_Tz.ReadOnly = solaLettura
+        txt_Rx.ReadOnly = solaLettura
+        txt_Ry.ReadOnly = solaLettura
+        txt_Rz.ReadOnly = solaLettura
+        txt_AsseMaggiore.ReadOnly = solaLettura
+        Txt_Schiacciamento.ReadOnly = solaLettura
     End Sub
     ''' <summary>
     ''' Copies the edited boxes back into SysDatum with Val, so "0.9996" gives 0.9996 and
