@@ -419,7 +419,7 @@ Partial Public Class Frm_refDatum
         Dim var As String
         Dim varL As String
         Dim IndG As Short
-        Dim LatP As Short
+        Dim IndP As Short
 
         ' SelectedIndex is -1 when nothing is selected, e.g. after the list is cleared. Nothing is
         ' reloaded then.
@@ -438,18 +438,18 @@ Partial Public Class Frm_refDatum
                     varL = Geodesia.CatastoItaliano(IndS).latS
                     varL = Replace(varL, """", "")
                     IndG = InStr(varL, "°")
-                    LatP = InStr(varL, "'")
+                    IndP = InStr(varL, "'")
                     TextBoxLatitudineGradi.Text = Mid$(varL, 1, IndG - 1)
-                    TextBoxLatitudinePrimi.Text = Mid$(varL, IndG + 1, LatP - IndG - 1)
-                    TextBoxLatitudineSecondi.Text = Mid$(varL, LatP + 1)
+                    TextBoxLatitudinePrimi.Text = Mid$(varL, IndG + 1, IndP - IndG - 1)
+                    TextBoxLatitudineSecondi.Text = Mid$(varL, IndP + 1)
 
                     varL = Geodesia.CatastoItaliano(IndS).LonS
                     varL = Replace(varL, """", "")
                     IndG = InStr(varL, "°")
-                    LatP = InStr(varL, "'")
+                    IndP = InStr(varL, "'")
                     TextBoxLongitudineGradi.Text = Mid$(varL, 1, IndG - 1)
-                    TextBoxLongitudinePrimi.Text = Mid$(varL, IndG + 1, LatP - IndG - 1)
-                    TextBoxLongitudineSecondi.Text = Mid$(varL, LatP + 1)
+                    TextBoxLongitudinePrimi.Text = Mid$(varL, IndG + 1, IndP - IndG - 1)
+                    TextBoxLongitudineSecondi.Text = Mid$(varL, IndP + 1)
 
                     TextBoxEst.Text = Geodesia.MyOutFormat(Geodesia.CatastoItaliano(IndS).Dx, "0.000", 0)
                     TextBoxNord.Text = Geodesia.MyOutFormat(Geodesia.CatastoItaliano(IndS).Dy, "0.000", 0)
