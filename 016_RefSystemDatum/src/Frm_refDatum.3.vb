@@ -355,7 +355,7 @@ Partial Public Class Frm_refDatum
 
     Private Sub btnAvanti_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAvanti.Click
 
-        Dim grid As Double
+        Dim aMeasureUnit As Double
 
         ' While the edit panels are open, this click only closes them and the dialog stays up.
         If PanelCont.Visible = True Then
@@ -471,12 +471,12 @@ Partial Public Class Frm_refDatum
         ProiezioneR.TipoMisura = SysDatum.MeasureType
         ProiezioneR.StatePlane = SysDatum.StatePlane
 
-        ' grid starts at 1, so Est0 and Nord0 stay unchanged unless SelezionaUnitàMisura sets
+        ' aMeasureUnit starts at 1, so Est0 and Nord0 stay unchanged unless SelezionaUnitàMisura sets
         ' another unit factor.
-        grid = 1
-        SelezionaUnitàMisura(ProiezioneR.TipoMisura, grid)
-        ProiezioneR.Est0 /= grid
-        ProiezioneR.Nord0 /= grid
+        aMeasureUnit = 1
+        SelezionaUnitàMisura(ProiezioneR.TipoMisura, aMeasureUnit)
+        ProiezioneR.Est0 /= aMeasureUnit
+        ProiezioneR.Nord0 /= aMeasureUnit
 
         ' These closes are wrapped because the reader or connection may already be closed, or may
         ' never have been created when the database file is missing.
