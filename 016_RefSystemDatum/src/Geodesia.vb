@@ -1064,20 +1064,20 @@ Public Class Geodesia
         '*********************************************
         'Attribuzione struttura proiezione Parametri UTM 
         '*********************************************
-        Dim b As Double, e As Double
+        Dim b As Double, invF As Double
         Dim a As Double
         Dim scz As Double
         Dim OK As Boolean
         Dim aCentMeridianInDegrees As Double
         Dim aLat0InDegrees As Double
-        Dim bM As Double
+        Dim ecc As Double
         Dim aAzimut As Double
         Dim aPsud As Double, aPnord As Double
 
         a = DatumR.AsseA
         ' Flat holds the inverse flattening, as the Mercator branch shows: b = a·(Flat − 1)/Flat,
         ' with 0 meaning a sphere.
-        e = DatumR.Flat
+        invF = DatumR.Flat
         aLat0InDegrees = ProiezioneR.Lat0
         aCentMeridianInDegrees = ProiezioneR.Long0
         aAzimut = ProiezioneR.Az
@@ -1090,13 +1090,13 @@ Public Class Geodesia
 
                 Case 9802 ' Lambert Conformal Coniche 2sp
                     Try
-                        OK = Geo.GetLambert2p(a, e, aPsud, aPnord, aLat0InDegrees, b, bM, LambertP2)
+                        OK = Geo.GetLambert2p(a, invF, aPsud, aPnord, aLat0InDegrees, b, ecc, LambertP2)
                     Catch ex As Exception
                     End Try
 
                 Case 9801 ' Lambert Conformal Coniche 1sp
                     Try
-                        OK = Geo.GetLambert1p(a, e, scz, aLat0InDegrees, b, bM, LambertP1)
+                        OK = Geo.GetLambert1p(a, invF, scz, aLat0InDegrees, b, ecc, LambertP1)
                     Catch ex As Exception
                     End Try
 
@@ -1105,82 +1105,82 @@ Public Class Geodesia
                 ' object each.
                 Case 9826 ' Lambert Conformal Coniche 1sp
                     Try
-                        OK = Geo.GetLambert1p(a, e, scz, aLat0InDegrees, b, bM, LambertP1)
+                        OK = Geo.GetLambert1p(a, invF, scz, aLat0InDegrees, b, ecc, LambertP1)
                     Catch ex As Exception
                     End Try
 
                 Case 9817 ' Lambert Conformal Coniche con latitudine origine non nulla
                     Try
-                        OK = Geo.GetLambertNC(a, e, scz, aLat0InDegrees, b, bM, LambertNC)
+                        OK = Geo.GetLambertNC(a, invF, scz, aLat0InDegrees, b, ecc, LambertNC)
                     Catch ex As Exception
                     End Try
                 Case 9834 '(Lambert Conformal Conic  (1sp) Cameroon)
                     Try
-                        OK = Geo.GetLambertCEAS(a, e, b, bM, LambertCAES)
+                        OK = Geo.GetLambertCEAS(a, invF, b, ecc, LambertCAES)
                     Catch ex As Exception
                     End Try
                 Case 9819 'Krovak
                     Try
-                        OK = Geo.GetKrovak(a, e, aLat0InDegrees, aCentMeridianInDegrees, aAzimut, aPsud, scz, b, bM, Krovak)
+                        OK = Geo.GetKrovak(a, invF, aLat0InDegrees, aCentMeridianInDegrees, aAzimut, aPsud, scz, b, ecc, Krovak)
                     Catch ex As Exception
                     End Try
 
                 Case 9804 ' Mercator 1 Sp
                     OK = True
-                    ' Example: a 6378137 and Flat 298.257223563 give b ≈ 6356752.314 and bM ≈
+                    ' Example: a 6378137 and Flat 298.257223563 give b ≈ 6356752.314 and ecc ≈
                     ' 0.0818192, the first eccentricity.
-                    If e = 0 Then
+                    If invF = 0 Then
                         b = a
                     Else
-                        b = a * (e - 1) / e
+                        b = a * (invF - 1) / invF
                     End If
-                    bM = Math.Sqrt(1 - (b * b) / (a * a))
+                    ecc = Math.Sqrt(1 - (b * b) / (a * a))
                 Case 9805 ' Mercator 2 Sp
                     Try
-                        OK = Geo.GetMercator2sp(a, e, aLat0InDegrees, aPsud, b, bM, Mercator2sp)
+                        OK = Geo.GetMercator2sp(a, invF, aLat0InDegrees, aPsud, b, ecc, Mercator2sp)
                     Catch ex As Exception
                     End Try
 
                 Case 9806 'Cassini
                     Try
-                        OK = Geo.GetCassini(a, e, aLat0InDegrees, b, bM, Cassini)
+                        OK = Geo.GetCassini(a, invF, aLat0InDegrees, b, ecc, Cassini)
                     Catch ex As Exception
                     End Try
 
                 Case 9833 'HYBRID CASSINI
                     Try
-                        OK = Geo.GetCassini(a, e, aLat0InDegrees, b, bM, Cassini)
+                        OK = Geo.GetCassini(a, invF, aLat0InDegrees, b, ecc, Cassini)
                     Catch ex As Exception
                     End Try
 
                 Case 9807 'Trasverse Mercator
                     Try
-                        OK = Geo.GetTransverser_Mercator(a, e, aLat0InDegrees, scz, b, bM, Transverser_Mercator)
+                        OK = Geo.GetTransverser_Mercator(a, invF, aLat0InDegrees, scz, b, ecc, Transverser_Mercator)
                     Catch ex As Exception
                     End Try
                 Case 9808 'Trasverse Mercator
                     Try
-                        OK = Geo.GetTransverser_Mercator(a, e, aLat0InDegrees, scz, b, bM, Transverser_Mercator)
+                        OK = Geo.GetTransverser_Mercator(a, invF, aLat0InDegrees, scz, b, ecc, Transverser_Mercator)
                     Catch ex As Exception
                     End Try
 
 
                 Case 9812 'Hoblique Mercator (variant A)
                     Try
-                        OK = Geo.GetHOblique_Mercator(a, e, aLat0InDegrees, aCentMeridianInDegrees, b, bM, aAzimut _
+                        OK = Geo.GetHOblique_Mercator(a, invF, aLat0InDegrees, aCentMeridianInDegrees, b, ecc, aAzimut _
                                                      , scz, HObliqueMercator)
                     Catch ex As Exception
                     End Try
                 Case 9815 'Hoblique Mercator (variant B)
                     Try
-                        OK = Geo.GetHOblique_Mercator(a, e, aLat0InDegrees, aCentMeridianInDegrees, b, bM, aAzimut _
+                        OK = Geo.GetHOblique_Mercator(a, invF, aLat0InDegrees, aCentMeridianInDegrees, b, ecc, aAzimut _
                                                      , scz, HObliqueMercator)
                     Catch ex As Exception
                     End Try
 
                 Case 9814 ' Rosenmund Oblique Mercator
                     Try
-                        OK = Geo.GetRosenmundObliqueMercator(a, e, aLat0InDegrees, aCentMeridianInDegrees, b, bM, aAzimut _
+                        OK = Geo.GetRosenmundObliqueMercator(a, invF, aLat0InDegrees, aCentMeridianInDegrees, b, ecc, aAzimut _
                                                              , scz, RosenmundObliqueMercator)
                     Catch ex As Exception
                     End Try
@@ -1188,50 +1188,50 @@ Public Class Geodesia
 
                 Case 9813 'Laborde Oblique Mercator
                     Try
-                        OK = Geo.GetLOblique_Mercator(a, e, aLat0InDegrees, aCentMeridianInDegrees, b, bM, aAzimut, scz, LObliqueMercator)
+                        OK = Geo.GetLOblique_Mercator(a, invF, aLat0InDegrees, aCentMeridianInDegrees, b, ecc, aAzimut, scz, LObliqueMercator)
                     Catch ex As Exception
                     End Try
 
                 Case 9809 'Oblique Stereographic
                     Try
-                        OK = Geo.GetOEStereographic(a, e, aLat0InDegrees, aCentMeridianInDegrees, b, bM, OEStereographic)
+                        OK = Geo.GetOEStereographic(a, invF, aLat0InDegrees, aCentMeridianInDegrees, b, ecc, OEStereographic)
                     Catch ex As Exception
                     End Try
 
                 Case 9818 ' American Polyconic
                     Try
-                        OK = Geo.GetAmericanPolyconic(a, e, aLat0InDegrees, b, bM, AmericanPolyconic)
+                        OK = Geo.GetAmericanPolyconic(a, invF, aLat0InDegrees, b, ecc, AmericanPolyconic)
                     Catch ex As Exception
                     End Try
 
                 Case 9820 'Lambert equal area
                     Try
-                        OK = Geo.GetlambertAEA(a, e, aLat0InDegrees, b, bM, LambertAEA)
+                        OK = Geo.GetlambertAEA(a, invF, aLat0InDegrees, b, ecc, LambertAEA)
                     Catch ex As Exception
                     End Try
                 Case 9829 'Polar Stereographic
                     Try
-                        OK = Geo.GetPolarStereographicVB(a, e, aLat0InDegrees, b, bM, PolarStereographic)
+                        OK = Geo.GetPolarStereographicVB(a, invF, aLat0InDegrees, b, ecc, PolarStereographic)
                     Catch ex As Exception
                     End Try
                 Case 9822 'Albers Equal Area
                     Try
-                        OK = Geo.GetAlbersEqualArea(a, e, aLat0InDegrees, aPsud, aPnord, b, bM, AlbersEqualArea)
+                        OK = Geo.GetAlbersEqualArea(a, invF, aLat0InDegrees, aPsud, aPnord, b, ecc, AlbersEqualArea)
                     Catch ex As Exception
                     End Try
                 Case 9828 'Bonne
                     Try
-                        OK = Geo.GetBonne(a, e, aLat0InDegrees, b, bM, Bonne)
+                        OK = Geo.GetBonne(a, invF, aLat0InDegrees, b, ecc, Bonne)
                     Catch ex As Exception
                     End Try
                 Case 9832 'Modified Azimuthal Equidistant
                     Try
-                        OK = Geo.GetModifiedAzimuthalEquidistant(a, e, aLat0InDegrees, b, bM, ModifiedAzimuthalEquidistant)
+                        OK = Geo.GetModifiedAzimuthalEquidistant(a, invF, aLat0InDegrees, b, ecc, ModifiedAzimuthalEquidistant)
                     Catch ex As Exception
                     End Try
                 Case 9831 'GUAM PROJECTION
                     Try
-                        OK = Geo.GetGuamProjection(a, e, aLat0InDegrees, b, bM, GuamProjection)
+                        OK = Geo.GetGuamProjection(a, invF, aLat0InDegrees, b, ecc, GuamProjection)
                     Catch ex As Exception
                     End Try
 
@@ -1249,7 +1249,7 @@ Public Class Geodesia
         ' From here DatumR.Ecc holds the value the set-up returned, not a value read from the
         ' database. The conversion routines pass it on as the eccentricity.
         DatumR.AsseB = b
-        DatumR.Ecc = bM
+        DatumR.Ecc = ecc
         AsseMaggiore = a
         AsseMinore = b
         ' Squared first eccentricity, (a² − b²)/a²; about 0.00669438 for the example above.
