@@ -243,7 +243,7 @@ Partial Public Class Frm_refDatum
 
     Private Sub PictureBoxCancella_Click(sender As Object, e As EventArgs) Handles PictureBoxCancella.Click
 
-        Dim var As String
+        Dim nomeOrigine As String
 
         Dim IndS As Short
         Dim Ind As Short
@@ -254,27 +254,27 @@ Partial Public Class Frm_refDatum
             Exit Sub
         End If
 
-        var = Trim(TextBoxNome.Text)
+        nomeOrigine = Trim(TextBoxNome.Text)
 
         For Ind = 1 To ListBoxOrigini.Items.Count
-            If var = ListBoxOrigini.Items(Ind - 1) Then
+            If nomeOrigine = ListBoxOrigini.Items(Ind - 1) Then
                 Exit For
             End If
         Next
 
-        If MessageBox.Show(MsgLoader.GetMsg(10423) & " " & var, MsgLoader.GetMsg(458), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = vbNo Then Exit Sub
+        If MessageBox.Show(MsgLoader.GetMsg(10423) & " " & nomeOrigine, MsgLoader.GetMsg(458), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = vbNo Then Exit Sub
 
         ' CatastoItaliano is walked from index 1, so element 0 is never touched here. Deleting
         ' only sets the Delete flag on the first entry with this name. The array keeps its size.
         For IndS = 1 To Geodesia.CatastoItaliano.GetUpperBound(0)
-            If var = Geodesia.CatastoItaliano(IndS).Nomeorigine Then
+            If nomeOrigine = Geodesia.CatastoItaliano(IndS).Nomeorigine Then
                 Geodesia.CatastoItaliano(IndS).Delete = 1
                 Exit For
             End If
         Next
 
         For Ind = 1 To ListBoxOrigini.Items.Count
-            If var = ListBoxOrigini.Items(Ind - 1) Then
+            If nomeOrigine = ListBoxOrigini.Items(Ind - 1) Then
                 Me.ListBoxOrigini.Items.RemoveAt(Ind - 1)
                 Exit For
             End If
@@ -298,7 +298,7 @@ Partial Public Class Frm_refDatum
 
         Dim IndS As Short
 
-        Dim var As String
+        Dim nomeOrigine As String
         Dim varL As String
         Dim varSec As Double
 
@@ -322,7 +322,7 @@ Partial Public Class Frm_refDatum
 
         ' Conferma
 
-        var = Trim(TextBoxNome.Text)
+        nomeOrigine = Trim(TextBoxNome.Text)
 
         varL = Trim(TextBoxLatitudineGradi.Text) & "°" & Trim(TextBoxLatitudinePrimi.Text)
         varSec = Convert.ToDouble(TextBoxLatitudineSecondi.Text)
@@ -350,7 +350,7 @@ Partial Public Class Frm_refDatum
         ' Cerca nome
         Dim Trovato As Boolean
         For IndS = 1 To ListBoxOrigini.Items.Count
-            If var = ListBoxOrigini.Items(IndS - 1) Then
+            If nomeOrigine = ListBoxOrigini.Items(IndS - 1) Then
                 Trovato = True
                 Exit For
             End If
@@ -358,9 +358,9 @@ Partial Public Class Frm_refDatum
 
 
         If Trovato Then
-            If MessageBox.Show(MsgLoader.GetMsg(10423) & " " & var, MsgLoader.GetMsg(458), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = vbNo Then Exit Sub
+            If MessageBox.Show(MsgLoader.GetMsg(10423) & " " & nomeOrigine, MsgLoader.GetMsg(458), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = vbNo Then Exit Sub
         Else
-            If MessageBox.Show(MsgLoader.GetMsg(10425) & " " & var, MsgLoader.GetMsg(458), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = vbNo Then Exit Sub
+            If MessageBox.Show(MsgLoader.GetMsg(10425) & " " & nomeOrigine, MsgLoader.GetMsg(458), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = vbNo Then Exit Sub
         End If
         NmaxS = Geodesia.CatastoItaliano.GetUpperBound(0)
 
@@ -372,7 +372,7 @@ Partial Public Class Frm_refDatum
             ' Every array entry with this name is overwritten. There is no Exit For, and Delete is
             ' reset to 0.
             For IndS = 1 To NmaxS
-                If var = Geodesia.CatastoItaliano(IndS).Nomeorigine Then
+                If nomeOrigine = Geodesia.CatastoItaliano(IndS).Nomeorigine Then
 
                     Geodesia.CatastoItaliano(IndS).latS = varLat
                     Geodesia.CatastoItaliano(IndS).LonS = varLon
@@ -390,7 +390,7 @@ Partial Public Class Frm_refDatum
             ' the new upper bound.
             NmaxS = NmaxS + 1
             ReDim Preserve Geodesia.CatastoItaliano(NmaxS)
-            Geodesia.CatastoItaliano(NmaxS).Nomeorigine = var
+            Geodesia.CatastoItaliano(NmaxS).Nomeorigine = nomeOrigine
 
             Geodesia.CatastoItaliano(NmaxS).latS = varLat
             Geodesia.CatastoItaliano(NmaxS).LonS = varLon
@@ -401,11 +401,11 @@ Partial Public Class Frm_refDatum
             Geodesia.CatastoItaliano(NmaxS).Dy = Dy
             Geodesia.CatastoItaliano(NmaxS).Delete = 0
             ' Aggiunta in lista
-            ListBoxOrigini.Items.Add(var)
+            ListBoxOrigini.Items.Add(nomeOrigine)
             ' Selecting the new origin (the list is sorted) raises ListBoxOrigini_SelectedIndexChanged,
             ' which refills the text boxes from the array. The array entry must therefore be filled
             ' before this line.
-            ListBoxOrigini.SelectedItem = var
+            ListBoxOrigini.SelectedItem = nomeOrigine
         End If
 
         Cambiato = True
@@ -416,7 +416,7 @@ Partial Public Class Frm_refDatum
         Dim Ind As Integer
         Dim IndS As Integer
 
-        Dim var As String
+        Dim nomeOrigine As String
         Dim varL As String
         Dim IndG As Short
         Dim IndP As Short
@@ -426,11 +426,11 @@ Partial Public Class Frm_refDatum
         Ind = ListBoxOrigini.SelectedIndex
 
         If Ind <> -1 Then
-            var = ListBoxOrigini.Items(Ind)
+            nomeOrigine = ListBoxOrigini.Items(Ind)
 
             For IndS = 1 To Geodesia.CatastoItaliano.GetUpperBound(0)
-                If Geodesia.CatastoItaliano(IndS).Nomeorigine = var Then
-                    TextBoxNome.Text = var
+                If Geodesia.CatastoItaliano(IndS).Nomeorigine = nomeOrigine Then
+                    TextBoxNome.Text = nomeOrigine
 
                     ' The stored text has the form D°M'S. The quote is removed and the text split
                     ' at ° and '. For example, 41°53'24.5000 gives 41, 53 and 24.5000. If either
