@@ -63,7 +63,7 @@ Partial Public Class Frm_refDatum
 
     Public Sub VediMinMax(ByVal IndGrid As Integer, ByVal Tipo As String)
 
-        Dim var As String
+        Dim riga As String
         Dim Segno As String
         Dim Gradi As String
         Dim Primi As String
@@ -86,22 +86,22 @@ Partial Public Class Frm_refDatum
         ' Segno, Gradi, Primi and Secondi are passed to each Estrae call and read straight back.
         ' Every line shows the values of the call just above it, e.g. tab + 41°53'24.5"N.
         Geodesia.EstraeStringheLatitudine(Geodesia.GrigliatoItaliano(IndGrid).LatMin, Segno, Gradi, Primi, Secondi)
-        var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-        ListBoxMinMax.Items.Add(var)
+        riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+        ListBoxMinMax.Items.Add(riga)
 
         Geodesia.EstraeStringheLongitudine(Geodesia.GrigliatoItaliano(IndGrid).LonMin, Segno, Gradi, Primi, Secondi)
-        var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-        ListBoxMinMax.Items.Add(var)
+        riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+        ListBoxMinMax.Items.Add(riga)
 
         ' Max
         ListBoxMinMax.Items.Add(MsgLoader.getMsg(10418) & "  Roma40/ED50")
         Geodesia.EstraeStringheLatitudine(Geodesia.GrigliatoItaliano(IndGrid).LatMax, Segno, Gradi, Primi, Secondi)
-        var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-        ListBoxMinMax.Items.Add(var)
+        riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+        ListBoxMinMax.Items.Add(riga)
 
         Geodesia.EstraeStringheLongitudine(Geodesia.GrigliatoItaliano(IndGrid).LonMax, Segno, Gradi, Primi, Secondi)
-        var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-        ListBoxMinMax.Items.Add(var)
+        riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+        ListBoxMinMax.Items.Add(riga)
 
         ' ******************
         ' Seconda Serie di dati
@@ -111,22 +111,22 @@ Partial Public Class Frm_refDatum
             ListBoxMinMax.Items.Add("")
             ListBoxMinMax.Items.Add(MsgLoader.getMsg(10417) & "  ETRF89/Roma40")
             Geodesia.EstraeStringheLatitudine(Geodesia.GrigliatoItaliano(IndGrid).LatMinEtrf, Segno, Gradi, Primi, Secondi)
-            var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-            ListBoxMinMax.Items.Add(var)
+            riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+            ListBoxMinMax.Items.Add(riga)
 
             Geodesia.EstraeStringheLongitudine(Geodesia.GrigliatoItaliano(IndGrid).LonMinEtrf, Segno, Gradi, Primi, Secondi)
-            var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-            ListBoxMinMax.Items.Add(var)
+            riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+            ListBoxMinMax.Items.Add(riga)
 
             ' Max
             ListBoxMinMax.Items.Add(MsgLoader.getMsg(10418) & "  ETRF89/Roma40")
             Geodesia.EstraeStringheLatitudine(Geodesia.GrigliatoItaliano(IndGrid).LatMaxEtrf, Segno, Gradi, Primi, Secondi)
-            var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-            ListBoxMinMax.Items.Add(var)
+            riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+            ListBoxMinMax.Items.Add(riga)
 
             Geodesia.EstraeStringheLongitudine(Geodesia.GrigliatoItaliano(IndGrid).LonMaxEtrf, Segno, Gradi, Primi, Secondi)
-            var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-            ListBoxMinMax.Items.Add(var)
+            riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+            ListBoxMinMax.Items.Add(riga)
         End If
         ' ******************
         ' Terza Serie di dati
@@ -136,22 +136,22 @@ Partial Public Class Frm_refDatum
         ListBoxMinMax.Items.Add("")
         ListBoxMinMax.Items.Add(MsgLoader.GetMsg(10419))
         Geodesia.EstraeStringheLatitudine(Geodesia.GrigliatoItaliano(IndGrid).LatMinAlt, Segno, Gradi, Primi, Secondi)
-        var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-        ListBoxMinMax.Items.Add(var)
+        riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+        ListBoxMinMax.Items.Add(riga)
 
         Geodesia.EstraeStringheLongitudine(Geodesia.GrigliatoItaliano(IndGrid).LonMinAlt, Segno, Gradi, Primi, Secondi)
-        var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-        ListBoxMinMax.Items.Add(var)
+        riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+        ListBoxMinMax.Items.Add(riga)
 
         ' Max
         ListBoxMinMax.Items.Add(MsgLoader.getMsg(10420))
         Geodesia.EstraeStringheLatitudine(Geodesia.GrigliatoItaliano(IndGrid).LatMaxAlt, Segno, Gradi, Primi, Secondi)
-        var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-        ListBoxMinMax.Items.Add(var)
+        riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+        ListBoxMinMax.Items.Add(riga)
 
         Geodesia.EstraeStringheLongitudine(Geodesia.GrigliatoItaliano(IndGrid).LonMaxAlt, Segno, Gradi, Primi, Secondi)
-        var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-        ListBoxMinMax.Items.Add(var)
+        riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+        ListBoxMinMax.Items.Add(riga)
 
 
     End Sub
