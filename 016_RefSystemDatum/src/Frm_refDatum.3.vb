@@ -232,8 +232,7 @@ Partial Public Class Frm_refDatum
                 ComboBoxProiezione.Items.Add("UTM Zone 32N/ED50")
                 ComboBoxProiezione.Items.Add("UTM Zone 33N/ED50")
 
-                Dim NomeCombo As String = NomeProiezione & " / " & NomeDatum
-                ComboBoxProiezione.Text = NomeCombo
+                ComboBoxProiezione.Text = NomeProiezione & " / " & NomeDatum
 
                 VediCombo()
                 For i As Integer = 1 To listaGrigliati.Items.Count
@@ -515,7 +514,6 @@ Partial Public Class Frm_refDatum
         SQLcmd.CommandText = stringa
         SQLdr = SQLcmd.ExecuteReader()
         Dim ID As String
-        Dim IDN As String
         Do
             Try
                 SQLdr.Read()
@@ -524,8 +522,7 @@ Partial Public Class Frm_refDatum
                 ' The country is found by its displayed name, and its IDNAME is the table holding
                 ' its projections.
                 If CStr(SQLdr(SQLdr.GetOrdinal("NAME"))) = NomeSistema Then
-                    IDN = SQLdr(SQLdr.GetOrdinal("IDNAME"))
-                    IDCountry = IDN
+                    IDCountry = SQLdr(SQLdr.GetOrdinal("IDNAME"))
                     Exit Do
                 End If
             Catch ex As Exception
