@@ -456,9 +456,9 @@ Public Class Grids
         Dim b As Boolean
         Try
             ' LEGGE IL FILE BINARIO
-            Dim dataByte As System.Text.Encoding = System.Text.Encoding.[Default]
+            Dim encoding As System.Text.Encoding = System.Text.Encoding.[Default]
             File_F = New FileStream(FileP, FileMode.Open)
-            Reader_F = New BinaryReader(File_F, dataByte)
+            Reader_F = New BinaryReader(File_F, encoding)
             b = True
         Catch ex As Exception
             b = False
@@ -515,9 +515,9 @@ Public Class Grids
 
         Try
             ' LEGGE IL FILE BINARIO
-            Dim dataByte As System.Text.Encoding = System.Text.Encoding.[Default]
+            Dim encoding As System.Text.Encoding = System.Text.Encoding.[Default]
             File_F = New FileStream(FilePq, FileMode.Open)
-            Reader_F = New BinaryReader(File_F, dataByte)
+            Reader_F = New BinaryReader(File_F, encoding)
             bTrovato = True
         Catch ex As Exception
             bTrovato = False
