@@ -130,7 +130,7 @@ Partial Public Class Frm_refDatum
 
     Private Sub Frm_RifDatum_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim percorsoFileOrigini As String
-        Dim posNord As String
+        Dim fusoUTM As String
         ApplicaMessaggi()
 
         PanelGrigliati.Visible = False
@@ -183,8 +183,8 @@ Partial Public Class Frm_refDatum
             If NomeDatum = "" Then NomeDatum = "WGS 84"
             ' UTM zone from longitude in 6° bands starting at 180°W. Int rounds down, so LonUTM
             ' 12.5 gives 2 + 31 = zone 33, and LonUTM -3 gives -1 + 31 = zone 30.
-            posNord = Trim((Int(LonUTM / 6) + 31).ToString)
-            NomeProiezione = "UTM zone " & posNord
+            fusoUTM = Trim((Int(LonUTM / 6) + 31).ToString)
+            NomeProiezione = "UTM zone " & fusoUTM
             ' Latitude 0 counts as the northern hemisphere.
             If LatUTM >= 0 Then
                 NomeProiezione = NomeProiezione & "N"
@@ -232,18 +232,17 @@ Partial Public Class Frm_refDatum
                 ComboBoxProiezione.Items.Add("UTM Zone 32N/ED50")
                 ComboBoxProiezione.Items.Add("UTM Zone 33N/ED50")
 
-                Dim NomeCombo As String = NomeProiezione & " / " & NomeDatum
-                ComboBoxProiezione.Text = NomeCombo
+                ComboBoxProiezione.Text = NomeProiezione & " / " & NomeDatum
 
                 VediCombo()
                 For i As Integer = 1 To listaGrigliati.Items.Count
                     ' List items hold file names without the folder, so the stored grid path is
                     ' stripped before comparing.
                     If listaGrigliati.Items(i - 1) = Replace(NomeGrigliato, percorsoFileOrigini & "\", "") Then
-                        Dim fileGrid As String = ""
-                        Dim NumVert As Integer
-                        CaricaGrigliatoItaliano(NomeGrigliato, NumVert, fileGrid)
-                        VediMinMax(NumVert, fileGrid)    ' legge massimi minimi grigliato
+                        Dim TipoGrid As String = ""
+                        Dim IndGrid As Integer
+                        CaricaGrigliatoItaliano(NomeGrigliato, IndGrid, TipoGrid)
+                        VediMinMax(IndGrid, TipoGrid)    ' legge massimi minimi grigliato
                         listaGrigliati.SelectedIndex = i - 1
                         Exit For
                     End If
@@ -355,7 +354,7 @@ Partial Public Class Frm_refDatum
 
     Private Sub btnAvanti_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAvanti.Click
 
-        Dim grid As Double
+        Dim aMeasureUnit As Double
 
         ' While the edit panels are open, this click only closes them and the dialog stays up.
         If PanelCont.Visible = True Then
@@ -471,12 +470,12 @@ Partial Public Class Frm_refDatum
         ProiezioneR.TipoMisura = SysDatum.MeasureType
         ProiezioneR.StatePlane = SysDatum.StatePlane
 
-        ' grid starts at 1, so Est0 and Nord0 stay unchanged unless SelezionaUnitàMisura sets
+        ' aMeasureUnit starts at 1, so Est0 and Nord0 stay unchanged unless SelezionaUnitàMisura sets
         ' another unit factor.
-        grid = 1
-        SelezionaUnitàMisura(ProiezioneR.TipoMisura, grid)
-        ProiezioneR.Est0 /= grid
-        ProiezioneR.Nord0 /= grid
+        aMeasureUnit = 1
+        SelezionaUnitàMisura(ProiezioneR.TipoMisura, aMeasureUnit)
+        ProiezioneR.Est0 /= aMeasureUnit
+        ProiezioneR.Nord0 /= aMeasureUnit
 
         ' These closes are wrapped because the reader or connection may already be closed, or may
         ' never have been created when the database file is missing.
@@ -515,7 +514,6 @@ Partial Public Class Frm_refDatum
         SQLcmd.CommandText = stringa
         SQLdr = SQLcmd.ExecuteReader()
         Dim ID As String
-        Dim IDN As String
         Do
             Try
                 SQLdr.Read()
@@ -524,8 +522,7 @@ Partial Public Class Frm_refDatum
                 ' The country is found by its displayed name, and its IDNAME is the table holding
                 ' its projections.
                 If CStr(SQLdr(SQLdr.GetOrdinal("NAME"))) = NomeSistema Then
-                    IDN = SQLdr(SQLdr.GetOrdinal("IDNAME"))
-                    IDCountry = IDN
+                    IDCountry = SQLdr(SQLdr.GetOrdinal("IDNAME"))
                     Exit Do
                 End If
             Catch ex As Exception

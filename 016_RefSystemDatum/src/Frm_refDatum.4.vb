@@ -111,36 +111,37 @@ Partial Public Class Frm_refDatum
         txt_nuovoDatum.Text = NomeDatum
     End Sub
     ''' <summary>
-    ''' vv True means view only: the text boxes are read-only and the three combos disabled. vv
-    ''' False unlocks both, because isreadonly always holds the opposite of vv.
+    ''' solaLettura True means view only: the text boxes are read-only and the three combos
+    ''' disabled. solaLettura False unlocks both, because abilitato always holds the opposite of
+    ''' solaLettura.
     ''' </summary>
-    Public Sub AbilitaDisabilitaModifica(ByVal vv As Boolean)
-        Dim isreadonly As Boolean = False
-        If vv = False Then
-            isreadonly = True
+    Public Sub AbilitaDisabilitaModifica(ByVal solaLettura As Boolean)
+        Dim abilitato As Boolean = False
+        If solaLettura = False Then
+            abilitato = True
         End If
-        ComboBoxTrasformazione.Enabled = isreadonly
-        ComboBoxEllissoidi.Enabled = isreadonly
-        list_Meridiano.Enabled = isreadonly
-        txt_ModuloDeformazione.ReadOnly = vv
-        txt_FalsoEst.ReadOnly = vv
-        txt_FalsoNord.ReadOnly = vv
-        txt_lonOrigine.ReadOnly = vv
-        txt_LatOrigine.ReadOnly = vv
-        txt_LatPnord.ReadOnly = vv
-        txt_LatPsud.ReadOnly = vv
-        txt_Azimuth.ReadOnly = vv
-        txt_rectGrid.ReadOnly = vv
-        txt_longMeridiano.ReadOnly = vv
-        txt_FattoreScala.ReadOnly = vv
-        txt_Tx.ReadOnly = vv
-        txt_Ty.ReadOnly = vv
-        txt_Tz.ReadOnly = vv
-        txt_Rx.ReadOnly = vv
-        txt_Ry.ReadOnly = vv
-        txt_Rz.ReadOnly = vv
-        txt_AsseMaggiore.ReadOnly = vv
-        Txt_Schiacciamento.ReadOnly = vv
+        ComboBoxTrasformazione.Enabled = abilitato
+        ComboBoxEllissoidi.Enabled = abilitato
+        list_Meridiano.Enabled = abilitato
+        txt_ModuloDeformazione.ReadOnly = solaLettura
+        txt_FalsoEst.ReadOnly = solaLettura
+        txt_FalsoNord.ReadOnly = solaLettura
+        txt_lonOrigine.ReadOnly = solaLettura
+        txt_LatOrigine.ReadOnly = solaLettura
+        txt_LatPnord.ReadOnly = solaLettura
+        txt_LatPsud.ReadOnly = solaLettura
+        txt_Azimuth.ReadOnly = solaLettura
+        txt_rectGrid.ReadOnly = solaLettura
+        txt_longMeridiano.ReadOnly = solaLettura
+        txt_FattoreScala.ReadOnly = solaLettura
+        txt_Tx.ReadOnly = solaLettura
+        txt_Ty.ReadOnly = solaLettura
+        txt_Tz.ReadOnly = solaLettura
+        txt_Rx.ReadOnly = solaLettura
+        txt_Ry.ReadOnly = solaLettura
+        txt_Rz.ReadOnly = solaLettura
+        txt_AsseMaggiore.ReadOnly = solaLettura
+        Txt_Schiacciamento.ReadOnly = solaLettura
     End Sub
     ''' <summary>
     ''' Copies the edited boxes back into SysDatum with Val, so "0.9996" gives 0.9996 and
@@ -486,16 +487,16 @@ Partial Public Class Frm_refDatum
     Private Sub listaGrigliati_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles listaGrigliati.SelectedIndexChanged
         ' SelectedIndex is -1 when the selection is cleared, and then nothing is loaded.
         Dim Indx As Integer = listaGrigliati.SelectedIndex
-        Dim Novaild As Integer
+        Dim IndGrid As Integer
         If Indx >= 0 Then
             ' The file name is the list item text, relative to the same Grids\Italy folder
             ' used at 238.
             GrigliatoSelezionato = FolderSetter.GetDataFolder() & "Grids\Italy\" & listaGrigliati.Items(Indx)
-            Dim nt As String = ""
-            ' Novaild and nt are handed to CaricaGrigliatoItaliano and then to VediMinMax. nt
+            Dim TipoGrid As String = ""
+            ' IndGrid and TipoGrid are handed to CaricaGrigliatoItaliano and then to VediMinMax. TipoGrid
             ' starts empty for each selection.
-            Geodesia.CaricaGrigliatoItaliano(GrigliatoSelezionato, Novaild, nt)
-            VediMinMax(Novaild, nt)
+            Geodesia.CaricaGrigliatoItaliano(GrigliatoSelezionato, IndGrid, TipoGrid)
+            VediMinMax(IndGrid, TipoGrid)
         End If
     End Sub
 

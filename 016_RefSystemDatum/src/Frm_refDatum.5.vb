@@ -63,7 +63,7 @@ Partial Public Class Frm_refDatum
 
     Public Sub VediMinMax(ByVal IndGrid As Integer, ByVal Tipo As String)
 
-        Dim var As String
+        Dim riga As String
         Dim Segno As String
         Dim Gradi As String
         Dim Primi As String
@@ -86,22 +86,22 @@ Partial Public Class Frm_refDatum
         ' Segno, Gradi, Primi and Secondi are passed to each Estrae call and read straight back.
         ' Every line shows the values of the call just above it, e.g. tab + 41°53'24.5"N.
         Geodesia.EstraeStringheLatitudine(Geodesia.GrigliatoItaliano(IndGrid).LatMin, Segno, Gradi, Primi, Secondi)
-        var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-        ListBoxMinMax.Items.Add(var)
+        riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+        ListBoxMinMax.Items.Add(riga)
 
         Geodesia.EstraeStringheLongitudine(Geodesia.GrigliatoItaliano(IndGrid).LonMin, Segno, Gradi, Primi, Secondi)
-        var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-        ListBoxMinMax.Items.Add(var)
+        riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+        ListBoxMinMax.Items.Add(riga)
 
         ' Max
         ListBoxMinMax.Items.Add(MsgLoader.getMsg(10418) & "  Roma40/ED50")
         Geodesia.EstraeStringheLatitudine(Geodesia.GrigliatoItaliano(IndGrid).LatMax, Segno, Gradi, Primi, Secondi)
-        var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-        ListBoxMinMax.Items.Add(var)
+        riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+        ListBoxMinMax.Items.Add(riga)
 
         Geodesia.EstraeStringheLongitudine(Geodesia.GrigliatoItaliano(IndGrid).LonMax, Segno, Gradi, Primi, Secondi)
-        var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-        ListBoxMinMax.Items.Add(var)
+        riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+        ListBoxMinMax.Items.Add(riga)
 
         ' ******************
         ' Seconda Serie di dati
@@ -111,22 +111,22 @@ Partial Public Class Frm_refDatum
             ListBoxMinMax.Items.Add("")
             ListBoxMinMax.Items.Add(MsgLoader.getMsg(10417) & "  ETRF89/Roma40")
             Geodesia.EstraeStringheLatitudine(Geodesia.GrigliatoItaliano(IndGrid).LatMinEtrf, Segno, Gradi, Primi, Secondi)
-            var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-            ListBoxMinMax.Items.Add(var)
+            riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+            ListBoxMinMax.Items.Add(riga)
 
             Geodesia.EstraeStringheLongitudine(Geodesia.GrigliatoItaliano(IndGrid).LonMinEtrf, Segno, Gradi, Primi, Secondi)
-            var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-            ListBoxMinMax.Items.Add(var)
+            riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+            ListBoxMinMax.Items.Add(riga)
 
             ' Max
             ListBoxMinMax.Items.Add(MsgLoader.getMsg(10418) & "  ETRF89/Roma40")
             Geodesia.EstraeStringheLatitudine(Geodesia.GrigliatoItaliano(IndGrid).LatMaxEtrf, Segno, Gradi, Primi, Secondi)
-            var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-            ListBoxMinMax.Items.Add(var)
+            riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+            ListBoxMinMax.Items.Add(riga)
 
             Geodesia.EstraeStringheLongitudine(Geodesia.GrigliatoItaliano(IndGrid).LonMaxEtrf, Segno, Gradi, Primi, Secondi)
-            var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-            ListBoxMinMax.Items.Add(var)
+            riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+            ListBoxMinMax.Items.Add(riga)
         End If
         ' ******************
         ' Terza Serie di dati
@@ -136,22 +136,22 @@ Partial Public Class Frm_refDatum
         ListBoxMinMax.Items.Add("")
         ListBoxMinMax.Items.Add(MsgLoader.GetMsg(10419))
         Geodesia.EstraeStringheLatitudine(Geodesia.GrigliatoItaliano(IndGrid).LatMinAlt, Segno, Gradi, Primi, Secondi)
-        var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-        ListBoxMinMax.Items.Add(var)
+        riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+        ListBoxMinMax.Items.Add(riga)
 
         Geodesia.EstraeStringheLongitudine(Geodesia.GrigliatoItaliano(IndGrid).LonMinAlt, Segno, Gradi, Primi, Secondi)
-        var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-        ListBoxMinMax.Items.Add(var)
+        riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+        ListBoxMinMax.Items.Add(riga)
 
         ' Max
         ListBoxMinMax.Items.Add(MsgLoader.getMsg(10420))
         Geodesia.EstraeStringheLatitudine(Geodesia.GrigliatoItaliano(IndGrid).LatMaxAlt, Segno, Gradi, Primi, Secondi)
-        var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-        ListBoxMinMax.Items.Add(var)
+        riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+        ListBoxMinMax.Items.Add(riga)
 
         Geodesia.EstraeStringheLongitudine(Geodesia.GrigliatoItaliano(IndGrid).LonMaxAlt, Segno, Gradi, Primi, Secondi)
-        var = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
-        ListBoxMinMax.Items.Add(var)
+        riga = vbTab & Gradi & "°" & Primi & "'" & Secondi & """" & Segno
+        ListBoxMinMax.Items.Add(riga)
 
 
     End Sub
@@ -164,7 +164,7 @@ Partial Public Class Frm_refDatum
 
         Dim l As Integer
         Dim isEDM50 As Boolean
-        Dim Trovato As Boolean
+        Dim NonTrovato As Boolean
 
         ' Keeps ComboBoxProiezione_SelectedIndexChanged from calling back into this routine while
         ' the combo and texts are being refreshed. It is cleared again at the end.
@@ -173,9 +173,9 @@ Partial Public Class Frm_refDatum
         Cursor = Cursors.WaitCursor
 
         isEDM50 = False
-        ' Trovato works inverted here: it stays True only when the typed projection matches no
-        ' list item, and that is the case that shows the warning.
-        Trovato = True
+        ' NonTrovato stays True only when the typed projection matches no list item, and that is
+        ' the case that shows the warning.
+        NonTrovato = True
         For l = 1 To ComboBoxProiezione.Items.Count
             If ComboBoxProiezione.Text = ComboBoxProiezione.Items(l - 1) Then
                 isEDM50 = ((ComboBoxCoumtry.Text = "Italy") And (InStr(ComboBoxProiezione.Text, "EDM50"))) <> 0
@@ -211,12 +211,12 @@ Partial Public Class Frm_refDatum
 
                 SQLdr.Close()
 
-                Trovato = False
+                NonTrovato = False
                 Exit For
             End If
         Next
 
-        If Trovato Then
+        If NonTrovato Then
             ' The wait cursor is reset before the modal warning so it does not stay on while the
             ' box is open.
             Cursor = Cursors.Default
@@ -243,7 +243,7 @@ Partial Public Class Frm_refDatum
 
     Private Sub PictureBoxCancella_Click(sender As Object, e As EventArgs) Handles PictureBoxCancella.Click
 
-        Dim var As String
+        Dim nomeOrigine As String
 
         Dim IndS As Short
         Dim Ind As Short
@@ -254,27 +254,27 @@ Partial Public Class Frm_refDatum
             Exit Sub
         End If
 
-        var = Trim(TextBoxNome.Text)
+        nomeOrigine = Trim(TextBoxNome.Text)
 
         For Ind = 1 To ListBoxOrigini.Items.Count
-            If var = ListBoxOrigini.Items(Ind - 1) Then
+            If nomeOrigine = ListBoxOrigini.Items(Ind - 1) Then
                 Exit For
             End If
         Next
 
-        If MessageBox.Show(MsgLoader.GetMsg(10423) & " " & var, MsgLoader.GetMsg(458), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = vbNo Then Exit Sub
+        If MessageBox.Show(MsgLoader.GetMsg(10423) & " " & nomeOrigine, MsgLoader.GetMsg(458), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = vbNo Then Exit Sub
 
         ' CatastoItaliano is walked from index 1, so element 0 is never touched here. Deleting
         ' only sets the Delete flag on the first entry with this name. The array keeps its size.
         For IndS = 1 To Geodesia.CatastoItaliano.GetUpperBound(0)
-            If var = Geodesia.CatastoItaliano(IndS).Nomeorigine Then
+            If nomeOrigine = Geodesia.CatastoItaliano(IndS).Nomeorigine Then
                 Geodesia.CatastoItaliano(IndS).Delete = 1
                 Exit For
             End If
         Next
 
         For Ind = 1 To ListBoxOrigini.Items.Count
-            If var = ListBoxOrigini.Items(Ind - 1) Then
+            If nomeOrigine = ListBoxOrigini.Items(Ind - 1) Then
                 Me.ListBoxOrigini.Items.RemoveAt(Ind - 1)
                 Exit For
             End If
@@ -298,7 +298,7 @@ Partial Public Class Frm_refDatum
 
         Dim IndS As Short
 
-        Dim var As String
+        Dim nomeOrigine As String
         Dim varL As String
         Dim varSec As Double
 
@@ -322,7 +322,7 @@ Partial Public Class Frm_refDatum
 
         ' Conferma
 
-        var = Trim(TextBoxNome.Text)
+        nomeOrigine = Trim(TextBoxNome.Text)
 
         varL = Trim(TextBoxLatitudineGradi.Text) & "°" & Trim(TextBoxLatitudinePrimi.Text)
         varSec = Convert.ToDouble(TextBoxLatitudineSecondi.Text)
@@ -350,7 +350,7 @@ Partial Public Class Frm_refDatum
         ' Cerca nome
         Dim Trovato As Boolean
         For IndS = 1 To ListBoxOrigini.Items.Count
-            If var = ListBoxOrigini.Items(IndS - 1) Then
+            If nomeOrigine = ListBoxOrigini.Items(IndS - 1) Then
                 Trovato = True
                 Exit For
             End If
@@ -358,9 +358,9 @@ Partial Public Class Frm_refDatum
 
 
         If Trovato Then
-            If MessageBox.Show(MsgLoader.GetMsg(10423) & " " & var, MsgLoader.GetMsg(458), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = vbNo Then Exit Sub
+            If MessageBox.Show(MsgLoader.GetMsg(10423) & " " & nomeOrigine, MsgLoader.GetMsg(458), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = vbNo Then Exit Sub
         Else
-            If MessageBox.Show(MsgLoader.GetMsg(10425) & " " & var, MsgLoader.GetMsg(458), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = vbNo Then Exit Sub
+            If MessageBox.Show(MsgLoader.GetMsg(10425) & " " & nomeOrigine, MsgLoader.GetMsg(458), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = vbNo Then Exit Sub
         End If
         NmaxS = Geodesia.CatastoItaliano.GetUpperBound(0)
 
@@ -372,7 +372,7 @@ Partial Public Class Frm_refDatum
             ' Every array entry with this name is overwritten. There is no Exit For, and Delete is
             ' reset to 0.
             For IndS = 1 To NmaxS
-                If var = Geodesia.CatastoItaliano(IndS).Nomeorigine Then
+                If nomeOrigine = Geodesia.CatastoItaliano(IndS).Nomeorigine Then
 
                     Geodesia.CatastoItaliano(IndS).latS = varLat
                     Geodesia.CatastoItaliano(IndS).LonS = varLon
@@ -390,7 +390,7 @@ Partial Public Class Frm_refDatum
             ' the new upper bound.
             NmaxS = NmaxS + 1
             ReDim Preserve Geodesia.CatastoItaliano(NmaxS)
-            Geodesia.CatastoItaliano(NmaxS).Nomeorigine = var
+            Geodesia.CatastoItaliano(NmaxS).Nomeorigine = nomeOrigine
 
             Geodesia.CatastoItaliano(NmaxS).latS = varLat
             Geodesia.CatastoItaliano(NmaxS).LonS = varLon
@@ -401,11 +401,11 @@ Partial Public Class Frm_refDatum
             Geodesia.CatastoItaliano(NmaxS).Dy = Dy
             Geodesia.CatastoItaliano(NmaxS).Delete = 0
             ' Aggiunta in lista
-            ListBoxOrigini.Items.Add(var)
+            ListBoxOrigini.Items.Add(nomeOrigine)
             ' Selecting the new origin (the list is sorted) raises ListBoxOrigini_SelectedIndexChanged,
             ' which refills the text boxes from the array. The array entry must therefore be filled
             ' before this line.
-            ListBoxOrigini.SelectedItem = var
+            ListBoxOrigini.SelectedItem = nomeOrigine
         End If
 
         Cambiato = True
@@ -416,21 +416,21 @@ Partial Public Class Frm_refDatum
         Dim Ind As Integer
         Dim IndS As Integer
 
-        Dim var As String
+        Dim nomeOrigine As String
         Dim varL As String
         Dim IndG As Short
-        Dim LatP As Short
+        Dim IndP As Short
 
         ' SelectedIndex is -1 when nothing is selected, e.g. after the list is cleared. Nothing is
         ' reloaded then.
         Ind = ListBoxOrigini.SelectedIndex
 
         If Ind <> -1 Then
-            var = ListBoxOrigini.Items(Ind)
+            nomeOrigine = ListBoxOrigini.Items(Ind)
 
             For IndS = 1 To Geodesia.CatastoItaliano.GetUpperBound(0)
-                If Geodesia.CatastoItaliano(IndS).Nomeorigine = var Then
-                    TextBoxNome.Text = var
+                If Geodesia.CatastoItaliano(IndS).Nomeorigine = nomeOrigine Then
+                    TextBoxNome.Text = nomeOrigine
 
                     ' The stored text has the form D°M'S. The quote is removed and the text split
                     ' at ° and '. For example, 41°53'24.5000 gives 41, 53 and 24.5000. If either
@@ -438,18 +438,18 @@ Partial Public Class Frm_refDatum
                     varL = Geodesia.CatastoItaliano(IndS).latS
                     varL = Replace(varL, """", "")
                     IndG = InStr(varL, "°")
-                    LatP = InStr(varL, "'")
+                    IndP = InStr(varL, "'")
                     TextBoxLatitudineGradi.Text = Mid$(varL, 1, IndG - 1)
-                    TextBoxLatitudinePrimi.Text = Mid$(varL, IndG + 1, LatP - IndG - 1)
-                    TextBoxLatitudineSecondi.Text = Mid$(varL, LatP + 1)
+                    TextBoxLatitudinePrimi.Text = Mid$(varL, IndG + 1, IndP - IndG - 1)
+                    TextBoxLatitudineSecondi.Text = Mid$(varL, IndP + 1)
 
                     varL = Geodesia.CatastoItaliano(IndS).LonS
                     varL = Replace(varL, """", "")
                     IndG = InStr(varL, "°")
-                    LatP = InStr(varL, "'")
+                    IndP = InStr(varL, "'")
                     TextBoxLongitudineGradi.Text = Mid$(varL, 1, IndG - 1)
-                    TextBoxLongitudinePrimi.Text = Mid$(varL, IndG + 1, LatP - IndG - 1)
-                    TextBoxLongitudineSecondi.Text = Mid$(varL, LatP + 1)
+                    TextBoxLongitudinePrimi.Text = Mid$(varL, IndG + 1, IndP - IndG - 1)
+                    TextBoxLongitudineSecondi.Text = Mid$(varL, IndP + 1)
 
                     TextBoxEst.Text = Geodesia.MyOutFormat(Geodesia.CatastoItaliano(IndS).Dx, "0.000", 0)
                     TextBoxNord.Text = Geodesia.MyOutFormat(Geodesia.CatastoItaliano(IndS).Dy, "0.000", 0)
