@@ -157,7 +157,7 @@ Partial Public Class frm_CalcoliTopografici
         Dim stazioneDetail As String
         Dim iv, ik, imd, ind4, iv3 As Integer
 
-        Dim sttz As String, ccndextra As Integer
+        Dim TestoVertice As String, IndVertice As Integer
 
         ' With an empty vertex list an error is shown and nothing is changed.
         If lst_vertici.Items.Count = 0 Then
@@ -649,12 +649,12 @@ CHIUDI_SE_NON_PIU_COMPLETO:
 
         ' Every vertex still without the marker is listed as not computed.
         lst_nonCalcolate.Items.Clear()
-        For ccndextra = 1 To lst_vertici.Items.Count
+        For IndVertice = 1 To lst_vertici.Items.Count
 
-            sttz = lst_vertici.Items(ccndextra - 1)
+            TestoVertice = lst_vertici.Items(IndVertice - 1)
 
-            If Not sttz.StartsWith("● ") Then
-                lst_nonCalcolate.Items.Add(lst_vertici.Items(ccndextra - 1).trim)
+            If Not TestoVertice.StartsWith("● ") Then
+                lst_nonCalcolate.Items.Add(lst_vertici.Items(IndVertice - 1).trim)
             End If
 
         Next

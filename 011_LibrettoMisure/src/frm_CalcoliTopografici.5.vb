@@ -108,18 +108,18 @@ Partial Public Class frm_CalcoliTopografici
                     ' This mean is stored in NordPartenza and does not feed AzimutPrecedente.
                     NordPartenza = tAzimut / tAzimutConta
                     If tAzimutConta > 1 Then
-                        Dim klp As Double
+                        Dim DiffOrientamento As Double
                         For i = 1 To ContaOrientamenti 'C'è sempre un orientamento
-                            klp = (NordPartenza - ListaStazioniPoliginale(ContaStazioniPoligonale - 1).LOOrientamento(i - 1))
-                            If Math.Abs(klp) > 200 Then
-                                If klp < 0 Then
-                                    klp = klp + 400
+                            DiffOrientamento = (NordPartenza - ListaStazioniPoliginale(ContaStazioniPoligonale - 1).LOOrientamento(i - 1))
+                            If Math.Abs(DiffOrientamento) > 200 Then
+                                If DiffOrientamento < 0 Then
+                                    DiffOrientamento = DiffOrientamento + 400
                                 Else
-                                    klp = klp - 400
+                                    DiffOrientamento = DiffOrientamento - 400
                                 End If
                             End If
-                            ListaStazioniPoliginale(ContaStazioniPoligonale - 1).DOrientamento(i - 1) = klp
-                            If Math.Abs(klp) > TolleranzaLO Then OrientamentoFuori = True
+                            ListaStazioniPoliginale(ContaStazioniPoligonale - 1).DOrientamento(i - 1) = DiffOrientamento
+                            If Math.Abs(DiffOrientamento) > TolleranzaLO Then OrientamentoFuori = True
                         Next i
                     End If
                 Else

@@ -44,7 +44,7 @@ Partial Public Class frm_leggeFileLibretto
     Public Sub leggeUndo()
 
         Dim StreamUndo As StreamReader = Nothing
-        Dim NuovoSbeep As Integer
+        Dim IndStaz As Integer
         Dim ContaTemp As Integer
         Dim RigheEstratte As String
         Dim DelimitDoppoPunto As String
@@ -125,7 +125,7 @@ Partial Public Class frm_leggeFileLibretto
             ' Measurement undo files are numbered by ContaUndo. With ContaUndo = 3, this reads
             ' FieldBookUndo_3.tmp, deletes it, and the next undo reads FieldBookUndo_2.tmp.
             FileUndo = ThpTempDir & "\FieldBookUndo_" & ContaUndo.ToString & ".tmp"
-            NuovoSbeep = 1
+            IndStaz = 1
             ContaTemp = 0
             ' Chr(1) separates the fields inside one record line, so names and notes can contain
             ' commas, semicolons or spaces.
@@ -175,31 +175,31 @@ Partial Public Class frm_leggeFileLibretto
 
                     ' Each station record has 22 fields (0 to 21). It is followed by one line with
                     ' its point count, then one 48-field record (0 to 47) per point.
-                    For NuovoSbeep = 1 To ContaTemp
+                    For IndStaz = 1 To ContaTemp
                         RigheEstratte = StreamUndo.ReadLine()
                         estrai(DelimitDoppoPunto, RigheEstratte)
-                        FieldBook(NuovoSbeep - 1).NomeStazione = StrEstr(0)
-                        FieldBook(NuovoSbeep - 1).HsStazione = Val(StrEstr(1).Replace(",", "."))
-                        FieldBook(NuovoSbeep - 1).InfoStazione = StrEstr(2)
-                        FieldBook(NuovoSbeep - 1).CodiceStazione = StrEstr(3)
-                        FieldBook(NuovoSbeep - 1).TipoStazione = Val(StrEstr(4))
-                        FieldBook(NuovoSbeep - 1).CoordinateStazione.x = Val(StrEstr(5).Replace(",", "."))
-                        FieldBook(NuovoSbeep - 1).CoordinateStazione.y = Val(StrEstr(6).Replace(",", "."))
-                        FieldBook(NuovoSbeep - 1).CoordinateStazione.z = Val(StrEstr(7).Replace(",", "."))
-                        FieldBook(NuovoSbeep - 1).GeograficheStazione.Lat = Val(StrEstr(8).Replace(",", "."))
-                        FieldBook(NuovoSbeep - 1).GeograficheStazione.Lon = Val(StrEstr(9).Replace(",", "."))
-                        FieldBook(NuovoSbeep - 1).GeograficheStazione.Alt = Val(StrEstr(10).Replace(",", "."))
-                        FieldBook(NuovoSbeep - 1).AttivoStazione = Val(StrEstr(11))
-                        FieldBook(NuovoSbeep - 1).LayerStazione = Val(StrEstr(12))
-                        FieldBook(NuovoSbeep - 1).ColoreSimbStazione = Val(StrEstr(13))
-                        FieldBook(NuovoSbeep - 1).ColoreTxtStazione = Val(StrEstr(14))
-                        FieldBook(NuovoSbeep - 1).DimSimbStazione = Val(StrEstr(15).Replace(",", "."))
-                        FieldBook(NuovoSbeep - 1).RotSimbStazione = Val(StrEstr(16).Replace(",", "."))
-                        FieldBook(NuovoSbeep - 1).HFontStazione = Val(StrEstr(17).Replace(",", "."))
-                        FieldBook(NuovoSbeep - 1).NomeFontStazione = StrEstr(18)
-                        FieldBook(NuovoSbeep - 1).OffsetStazione.x = Val(StrEstr(19).Replace(",", "."))
-                        FieldBook(NuovoSbeep - 1).OffsetStazione.y = Val(StrEstr(20).Replace(",", "."))
-                        FieldBook(NuovoSbeep - 1).SimboloStazione = Val(StrEstr(21))
+                        FieldBook(IndStaz - 1).NomeStazione = StrEstr(0)
+                        FieldBook(IndStaz - 1).HsStazione = Val(StrEstr(1).Replace(",", "."))
+                        FieldBook(IndStaz - 1).InfoStazione = StrEstr(2)
+                        FieldBook(IndStaz - 1).CodiceStazione = StrEstr(3)
+                        FieldBook(IndStaz - 1).TipoStazione = Val(StrEstr(4))
+                        FieldBook(IndStaz - 1).CoordinateStazione.x = Val(StrEstr(5).Replace(",", "."))
+                        FieldBook(IndStaz - 1).CoordinateStazione.y = Val(StrEstr(6).Replace(",", "."))
+                        FieldBook(IndStaz - 1).CoordinateStazione.z = Val(StrEstr(7).Replace(",", "."))
+                        FieldBook(IndStaz - 1).GeograficheStazione.Lat = Val(StrEstr(8).Replace(",", "."))
+                        FieldBook(IndStaz - 1).GeograficheStazione.Lon = Val(StrEstr(9).Replace(",", "."))
+                        FieldBook(IndStaz - 1).GeograficheStazione.Alt = Val(StrEstr(10).Replace(",", "."))
+                        FieldBook(IndStaz - 1).AttivoStazione = Val(StrEstr(11))
+                        FieldBook(IndStaz - 1).LayerStazione = Val(StrEstr(12))
+                        FieldBook(IndStaz - 1).ColoreSimbStazione = Val(StrEstr(13))
+                        FieldBook(IndStaz - 1).ColoreTxtStazione = Val(StrEstr(14))
+                        FieldBook(IndStaz - 1).DimSimbStazione = Val(StrEstr(15).Replace(",", "."))
+                        FieldBook(IndStaz - 1).RotSimbStazione = Val(StrEstr(16).Replace(",", "."))
+                        FieldBook(IndStaz - 1).HFontStazione = Val(StrEstr(17).Replace(",", "."))
+                        FieldBook(IndStaz - 1).NomeFontStazione = StrEstr(18)
+                        FieldBook(IndStaz - 1).OffsetStazione.x = Val(StrEstr(19).Replace(",", "."))
+                        FieldBook(IndStaz - 1).OffsetStazione.y = Val(StrEstr(20).Replace(",", "."))
+                        FieldBook(IndStaz - 1).SimboloStazione = Val(StrEstr(21))
 
                         ' ContaTemp is reused here for this station's point count. Reusing it is
                         ' harmless because the bound of the outer For was read once when the loop
@@ -208,70 +208,70 @@ Partial Public Class frm_leggeFileLibretto
 
                         ' The inner loop writes indices 0 to ContaTemp-1 of this station's point
                         ' arrays, so they must be sized for this station before the loop starts.
-                        Ridimensiona(NuovoSbeep, ContaTemp)
+                        Ridimensiona(IndStaz, ContaTemp)
 
                         For a As Integer = 1 To ContaTemp
                             RigheEstratte = StreamUndo.ReadLine()
                             estrai(DelimitDoppoPunto, RigheEstratte)
-                            FieldBook(NuovoSbeep - 1).NomePunto(a - 1) = StrEstr(0)
-                            FieldBook(NuovoSbeep - 1).HpPunto(a - 1) = Val(StrEstr(1).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).InfoPunto(a - 1) = StrEstr(2)
-                            FieldBook(NuovoSbeep - 1).CodicePunto(a - 1) = StrEstr(3)
-                            FieldBook(NuovoSbeep - 1).LOdiritta(a - 1) = Val(StrEstr(4).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).LOrovescia(a - 1) = Val(StrEstr(5).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).LOmedia(a - 1) = Val(StrEstr(6).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).LOcorretta(a - 1) = Val(StrEstr(7).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).LOcalcolo(a - 1) = Val(StrEstr(8).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).LVdiritta(a - 1) = Val(StrEstr(9).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).LVrovescia(a - 1) = Val(StrEstr(10).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).LVmedia(a - 1) = Val(StrEstr(11).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).LVcorretta(a - 1) = Val(StrEstr(12).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).LVcalcolo(a - 1) = Val(StrEstr(13).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).DTdiritta(a - 1) = Val(StrEstr(14).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).DTrovescia(a - 1) = Val(StrEstr(15).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).DTmedia(a - 1) = Val(StrEstr(16).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).DTcorretta(a - 1) = Val(StrEstr(17).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).DTcalcolo(a - 1) = Val(StrEstr(18).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).DTorizzontale(a - 1) = Val(StrEstr(19).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).Dislivello(a - 1) = Val(StrEstr(20).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).Temperatura(a - 1) = Val(StrEstr(21).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).Pressione(a - 1) = Val(StrEstr(22).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).ECCtrasversale(a - 1) = Val(StrEstr(23).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).ECCorizzontale(a - 1) = Val(StrEstr(24).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).CostantePrisma(a - 1) = Val(StrEstr(25).Replace(",", "."))
+                            FieldBook(IndStaz - 1).NomePunto(a - 1) = StrEstr(0)
+                            FieldBook(IndStaz - 1).HpPunto(a - 1) = Val(StrEstr(1).Replace(",", "."))
+                            FieldBook(IndStaz - 1).InfoPunto(a - 1) = StrEstr(2)
+                            FieldBook(IndStaz - 1).CodicePunto(a - 1) = StrEstr(3)
+                            FieldBook(IndStaz - 1).LOdiritta(a - 1) = Val(StrEstr(4).Replace(",", "."))
+                            FieldBook(IndStaz - 1).LOrovescia(a - 1) = Val(StrEstr(5).Replace(",", "."))
+                            FieldBook(IndStaz - 1).LOmedia(a - 1) = Val(StrEstr(6).Replace(",", "."))
+                            FieldBook(IndStaz - 1).LOcorretta(a - 1) = Val(StrEstr(7).Replace(",", "."))
+                            FieldBook(IndStaz - 1).LOcalcolo(a - 1) = Val(StrEstr(8).Replace(",", "."))
+                            FieldBook(IndStaz - 1).LVdiritta(a - 1) = Val(StrEstr(9).Replace(",", "."))
+                            FieldBook(IndStaz - 1).LVrovescia(a - 1) = Val(StrEstr(10).Replace(",", "."))
+                            FieldBook(IndStaz - 1).LVmedia(a - 1) = Val(StrEstr(11).Replace(",", "."))
+                            FieldBook(IndStaz - 1).LVcorretta(a - 1) = Val(StrEstr(12).Replace(",", "."))
+                            FieldBook(IndStaz - 1).LVcalcolo(a - 1) = Val(StrEstr(13).Replace(",", "."))
+                            FieldBook(IndStaz - 1).DTdiritta(a - 1) = Val(StrEstr(14).Replace(",", "."))
+                            FieldBook(IndStaz - 1).DTrovescia(a - 1) = Val(StrEstr(15).Replace(",", "."))
+                            FieldBook(IndStaz - 1).DTmedia(a - 1) = Val(StrEstr(16).Replace(",", "."))
+                            FieldBook(IndStaz - 1).DTcorretta(a - 1) = Val(StrEstr(17).Replace(",", "."))
+                            FieldBook(IndStaz - 1).DTcalcolo(a - 1) = Val(StrEstr(18).Replace(",", "."))
+                            FieldBook(IndStaz - 1).DTorizzontale(a - 1) = Val(StrEstr(19).Replace(",", "."))
+                            FieldBook(IndStaz - 1).Dislivello(a - 1) = Val(StrEstr(20).Replace(",", "."))
+                            FieldBook(IndStaz - 1).Temperatura(a - 1) = Val(StrEstr(21).Replace(",", "."))
+                            FieldBook(IndStaz - 1).Pressione(a - 1) = Val(StrEstr(22).Replace(",", "."))
+                            FieldBook(IndStaz - 1).ECCtrasversale(a - 1) = Val(StrEstr(23).Replace(",", "."))
+                            FieldBook(IndStaz - 1).ECCorizzontale(a - 1) = Val(StrEstr(24).Replace(",", "."))
+                            FieldBook(IndStaz - 1).CostantePrisma(a - 1) = Val(StrEstr(25).Replace(",", "."))
 
-                            FieldBook(NuovoSbeep - 1).TipoPunto(a - 1) = Val(StrEstr(26))
-                            FieldBook(NuovoSbeep - 1).CoordinatePunto(a - 1).x = Val(StrEstr(27).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).CoordinatePunto(a - 1).y = Val(StrEstr(28).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).CoordinatePunto(a - 1).z = Val(StrEstr(29).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).GeografichePunto(a - 1).Lat = Val(StrEstr(30).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).GeografichePunto(a - 1).Lon = Val(StrEstr(31).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).GeografichePunto(a - 1).Alt = Val(StrEstr(32).Replace(",", "."))
+                            FieldBook(IndStaz - 1).TipoPunto(a - 1) = Val(StrEstr(26))
+                            FieldBook(IndStaz - 1).CoordinatePunto(a - 1).x = Val(StrEstr(27).Replace(",", "."))
+                            FieldBook(IndStaz - 1).CoordinatePunto(a - 1).y = Val(StrEstr(28).Replace(",", "."))
+                            FieldBook(IndStaz - 1).CoordinatePunto(a - 1).z = Val(StrEstr(29).Replace(",", "."))
+                            FieldBook(IndStaz - 1).GeografichePunto(a - 1).Lat = Val(StrEstr(30).Replace(",", "."))
+                            FieldBook(IndStaz - 1).GeografichePunto(a - 1).Lon = Val(StrEstr(31).Replace(",", "."))
+                            FieldBook(IndStaz - 1).GeografichePunto(a - 1).Alt = Val(StrEstr(32).Replace(",", "."))
 
-                            FieldBook(NuovoSbeep - 1).SchedaPunto(a - 1) = Val(StrEstr(33))
-                            FieldBook(NuovoSbeep - 1).PhotoPunto(a - 1) = Val(StrEstr(34))
-                            FieldBook(NuovoSbeep - 1).StratoPunto(a - 1) = Val(StrEstr(35))
-                            FieldBook(NuovoSbeep - 1).AttivoPunto(a - 1) = Val(StrEstr(36))
-                            FieldBook(NuovoSbeep - 1).LayerPunto(a - 1) = Val(StrEstr(37))
-                            FieldBook(NuovoSbeep - 1).ColoreSimbPunto(a - 1) = Val(StrEstr(38))
-                            FieldBook(NuovoSbeep - 1).ColoreTxtPunto(a - 1) = Val(StrEstr(39))
-                            FieldBook(NuovoSbeep - 1).DimSimbPunto(a - 1) = Val(StrEstr(40).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).RotSimbPunto(a - 1) = Val(StrEstr(41).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).HFontPunto(a - 1) = Val(StrEstr(42).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).NomeFontPunto(a - 1) = StrEstr(43)
-                            FieldBook(NuovoSbeep - 1).OffsetPunto(a - 1).x = Val(StrEstr(44).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).OffsetPunto(a - 1).y = Val(StrEstr(45).Replace(",", "."))
-                            FieldBook(NuovoSbeep - 1).SimboloPunto(a - 1) = Val(StrEstr(46))
-                            FieldBook(NuovoSbeep - 1).TempoMisura(a - 1) = StrEstr(47)
+                            FieldBook(IndStaz - 1).SchedaPunto(a - 1) = Val(StrEstr(33))
+                            FieldBook(IndStaz - 1).PhotoPunto(a - 1) = Val(StrEstr(34))
+                            FieldBook(IndStaz - 1).StratoPunto(a - 1) = Val(StrEstr(35))
+                            FieldBook(IndStaz - 1).AttivoPunto(a - 1) = Val(StrEstr(36))
+                            FieldBook(IndStaz - 1).LayerPunto(a - 1) = Val(StrEstr(37))
+                            FieldBook(IndStaz - 1).ColoreSimbPunto(a - 1) = Val(StrEstr(38))
+                            FieldBook(IndStaz - 1).ColoreTxtPunto(a - 1) = Val(StrEstr(39))
+                            FieldBook(IndStaz - 1).DimSimbPunto(a - 1) = Val(StrEstr(40).Replace(",", "."))
+                            FieldBook(IndStaz - 1).RotSimbPunto(a - 1) = Val(StrEstr(41).Replace(",", "."))
+                            FieldBook(IndStaz - 1).HFontPunto(a - 1) = Val(StrEstr(42).Replace(",", "."))
+                            FieldBook(IndStaz - 1).NomeFontPunto(a - 1) = StrEstr(43)
+                            FieldBook(IndStaz - 1).OffsetPunto(a - 1).x = Val(StrEstr(44).Replace(",", "."))
+                            FieldBook(IndStaz - 1).OffsetPunto(a - 1).y = Val(StrEstr(45).Replace(",", "."))
+                            FieldBook(IndStaz - 1).SimboloPunto(a - 1) = Val(StrEstr(46))
+                            FieldBook(IndStaz - 1).TempoMisura(a - 1) = StrEstr(47)
 
                             ' Corrections are recomputed for each point as soon as its fields are
                             ' restored. This call takes the station height and z from the station
                             ' record, so the station line must be read before its points.
-                            CorreggeTutteMisure(FieldBook(NuovoSbeep - 1).ECCtrasversale(a - 1), FieldBook(NuovoSbeep - 1).ECCorizzontale(a - 1), FieldBook(NuovoSbeep - 1).Temperatura(a - 1), FieldBook(NuovoSbeep - 1).Pressione(a - 1), FieldBook(NuovoSbeep - 1).HsStazione, FieldBook(NuovoSbeep - 1).HpPunto(a - 1), FieldBook(NuovoSbeep - 1).CoordinateStazione.z, FieldBook(NuovoSbeep - 1).CoordinatePunto(a - 1).z, FieldBook(NuovoSbeep - 1).LOmedia(a - 1), FieldBook(NuovoSbeep - 1).LOcorretta(a - 1), FieldBook(NuovoSbeep - 1).LOcalcolo(a - 1), FieldBook(NuovoSbeep - 1).LVmedia(a - 1), FieldBook(NuovoSbeep - 1).LVcorretta(a - 1), FieldBook(NuovoSbeep - 1).LVcalcolo(a - 1), FieldBook(NuovoSbeep - 1).DTmedia(a - 1), FieldBook(NuovoSbeep - 1).DTcorretta(a - 1), FieldBook(NuovoSbeep - 1).DTcalcolo(a - 1), FieldBook(NuovoSbeep - 1).DTorizzontale(a - 1), FieldBook(NuovoSbeep - 1).Dislivello(a - 1), FieldBook(NuovoSbeep - 1).CostantePrisma(a - 1))
+                            CorreggeTutteMisure(FieldBook(IndStaz - 1).ECCtrasversale(a - 1), FieldBook(IndStaz - 1).ECCorizzontale(a - 1), FieldBook(IndStaz - 1).Temperatura(a - 1), FieldBook(IndStaz - 1).Pressione(a - 1), FieldBook(IndStaz - 1).HsStazione, FieldBook(IndStaz - 1).HpPunto(a - 1), FieldBook(IndStaz - 1).CoordinateStazione.z, FieldBook(IndStaz - 1).CoordinatePunto(a - 1).z, FieldBook(IndStaz - 1).LOmedia(a - 1), FieldBook(IndStaz - 1).LOcorretta(a - 1), FieldBook(IndStaz - 1).LOcalcolo(a - 1), FieldBook(IndStaz - 1).LVmedia(a - 1), FieldBook(IndStaz - 1).LVcorretta(a - 1), FieldBook(IndStaz - 1).LVcalcolo(a - 1), FieldBook(IndStaz - 1).DTmedia(a - 1), FieldBook(IndStaz - 1).DTcorretta(a - 1), FieldBook(IndStaz - 1).DTcalcolo(a - 1), FieldBook(IndStaz - 1).DTorizzontale(a - 1), FieldBook(IndStaz - 1).Dislivello(a - 1), FieldBook(IndStaz - 1).CostantePrisma(a - 1))
 
                         Next a
 
-                    Next NuovoSbeep
+                    Next IndStaz
                     StreamUndo.Close()
                     StreamUndo.Dispose()
                     File.Delete(FileUndo)
