@@ -703,11 +703,11 @@ CHIUDI_SE_NON_PIU_COMPLETO:
 
         ' Each range is max minus min. East or north spans above 100000 and height spans above
         ' 1000 get a red background.
-        txt_est_minmax.Text = VarGlobal.MyOutFormat(CDbl(estmassimo - estminimo), Dec_Coord, 0)
+        txt_est_minmax.Text = VarGlobal.MyOutFormat(estmassimo - estminimo, Dec_Coord, 0)
         If (estmassimo - estminimo) > 100000 Then txt_est_minmax.BackColor = Color.Red
-        txt_nord_minmax.Text = VarGlobal.MyOutFormat(CDbl(nordmassimo - nordminimo), Dec_Coord, 0)
+        txt_nord_minmax.Text = VarGlobal.MyOutFormat(nordmassimo - nordminimo, Dec_Coord, 0)
         If (nordmassimo - nordminimo) > 100000 Then txt_nord_minmax.BackColor = Color.Red
-        txt_quota_minmax.Text = VarGlobal.MyOutFormat(CDbl(quotamassima - quotaminima), Dec_Coord, 0)
+        txt_quota_minmax.Text = VarGlobal.MyOutFormat(quotamassima - quotaminima, Dec_Coord, 0)
         If (quotamassima - quotaminima) > 1000 Then txt_quota_minmax.BackColor = Color.Red
 
         btn_report.Visible = True

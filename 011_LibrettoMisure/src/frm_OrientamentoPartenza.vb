@@ -238,10 +238,10 @@ Public Class frm_OrientamentoPartenza
             End If
             ' Val always uses a period as decimal separator and stops at the first invalid
             ' character: "12,5" gives 12.5, "1.234,5" gives 1.234, empty text gives 0.
-            Est_stazione = Val(Replace(txt_coord_x.Text.ToString, ",", "."))
-            Nord_stazione = Val(Replace(txt_coord_y.Text.ToString, ",", "."))
-            Est_orientamento = Val(Replace(txt_coord_or_x.Text.ToString, ",", "."))
-            Nord_orientamento = Val(Replace(txt_coord_or_y.Text.ToString, ",", "."))
+            Est_stazione = Val(Replace(txt_coord_x.Text, ",", "."))
+            Nord_stazione = Val(Replace(txt_coord_y.Text, ",", "."))
+            Est_orientamento = Val(Replace(txt_coord_or_x.Text, ",", "."))
+            Nord_orientamento = Val(Replace(txt_coord_or_y.Text, ",", "."))
             Call CalcolaAzimut()
             StrTemp = ""
             If ComeRappresento = 0 Then

@@ -208,7 +208,7 @@ Partial Public Class frm_leggeFileLibretto
                             Info = StrEstr(6).Trim
                             Const lun As Integer = 8
                             ' Fields 8 and 9 are joined with a space into TempoMisura.
-                            TempoMisura = StrEstr(lun.ToString) & " " & StrEstr(lun + 1).ToString
+                            TempoMisura = StrEstr(lun) & " " & StrEstr(lun + 1).ToString
                             Try
                                 ' Temperature is stored times ten, so "215" becomes 21.5; if the
                                 ' field cannot be read, the header value or the previous station's
