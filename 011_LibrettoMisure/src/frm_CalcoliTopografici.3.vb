@@ -79,7 +79,7 @@ Partial Public Class frm_CalcoliTopografici
 
             ' Only a first station of type 2 collects orientations. Any other first station
             ' returns 2 without them.
-            If FieldBook(ii - 1).TipoStazione = 2 Then
+            If FieldBook(ii - 1).TipoStazione = CompDoc.opPuntoMis.TP_Noto Then
                 'il primo lato NON e' misurato
 
                 Try
@@ -104,7 +104,7 @@ Partial Public Class frm_CalcoliTopografici
                 ContaOrientamenti = 0
                 For k = 1 To ctP
 
-                    If FieldBook(ii - 1).TipoPunto(k - 1) = 2 And FieldBook(ii - 1).LOcalcolo(k - 1) > -1 And FieldBook(ii - 1).NomePunto(k - 1) <> "" Then
+                    If FieldBook(ii - 1).TipoPunto(k - 1) = CompDoc.opPuntoMis.TP_Noto And FieldBook(ii - 1).LOcalcolo(k - 1) > -1 And FieldBook(ii - 1).NomePunto(k - 1) <> "" Then
 
                         Dim e As Double
                         Dim nn As Double
@@ -281,13 +281,13 @@ Partial Public Class frm_CalcoliTopografici
 
                 ' Only after the traverse is already flagged constrained-open can a station of
                 ' type 2 with sights to TipoPunto 2 points close it as constrained (code 4).
-                If FieldBook(ii - 1).TipoStazione = 2 Then
+                If FieldBook(ii - 1).TipoStazione = CompDoc.opPuntoMis.TP_Noto Then
 
                     ' restituisce anche l'orientamento
 
                     For k = 1 To ctP
 
-                        If FieldBook(ii - 1).TipoPunto(k - 1) = 2 And FieldBook(ii - 1).LOcalcolo(k - 1) > -1 And FieldBook(ii - 1).NomePunto(k - 1) <> "" Then
+                        If FieldBook(ii - 1).TipoPunto(k - 1) = CompDoc.opPuntoMis.TP_Noto And FieldBook(ii - 1).LOcalcolo(k - 1) > -1 And FieldBook(ii - 1).NomePunto(k - 1) <> "" Then
 
                             Dim e As Double
                             Dim nn As Double
@@ -453,11 +453,11 @@ Partial Public Class frm_CalcoliTopografici
             For i = 1 To FieldBook.Length
 
                 ' Type 2 entries are kept. Every other station and point type returns to 0.
-                If FieldBook(i - 1).TipoStazione <> 2 Then FieldBook(i - 1).TipoStazione = 0
+                If FieldBook(i - 1).TipoStazione <> CompDoc.opPuntoMis.TP_Noto Then FieldBook(i - 1).TipoStazione = CompDoc.opPuntoMis.TP_Misurato
 
                 For k = 1 To FieldBook(i - 1).NomePunto.Length
 
-                    If FieldBook(i - 1).TipoPunto(k - 1) <> 2 Then FieldBook(i - 1).TipoPunto(k - 1) = 0
+                    If FieldBook(i - 1).TipoPunto(k - 1) <> CompDoc.opPuntoMis.TP_Noto Then FieldBook(i - 1).TipoPunto(k - 1) = CompDoc.opPuntoMis.TP_Misurato
 
                 Next
 

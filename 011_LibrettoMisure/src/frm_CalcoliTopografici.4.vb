@@ -46,7 +46,7 @@ Partial Public Class frm_CalcoliTopografici
             If FieldBook(ii - 1).NomePunto(ilm - 1) <> "" And _
             FieldBook(ii - 1).LOcalcolo(ilm - 1) > -1 And _
             FieldBook(ii - 1).DTcalcolo(ilm - 1) > 0 And _
-            FieldBook(ii - 1).TipoPunto(ilm - 1) = 0 Then
+            FieldBook(ii - 1).TipoPunto(ilm - 1) = CompDoc.opPuntoMis.TP_Misurato Then
                 ' The reading is taken relative to the origin reading, folded into 0..400 gon,
                 ' then turned into an azimuth. For example, Origine 350 and reading 50 give LRif
                 ' 100; with AzimutPartenza 350 the azimuth is 450, folded to 50.
@@ -69,7 +69,7 @@ Partial Public Class frm_CalcoliTopografici
                 FieldBook(ii - 1).CoordinatePunto(ilm - 1).z = QuotaPunto
                 ' Type 1 stops this and later stations from computing the point again during the
                 ' run.
-                FieldBook(ii - 1).TipoPunto(ilm - 1) = 1
+                FieldBook(ii - 1).TipoPunto(ilm - 1) = CompDoc.opPuntoMis.TP_Calcolato
 
                 'stesso problema delle stazioni
                 If EstPunto < estminimo Then estminimo = EstPunto
@@ -91,19 +91,19 @@ Partial Public Class frm_CalcoliTopografici
                 ' their position.
                 For jj = 1 To FieldBook.Length
                     If jj <> ii Then
-                        If FieldBook(jj - 1).TipoStazione <> 2 Then
+                        If FieldBook(jj - 1).TipoStazione <> CompDoc.opPuntoMis.TP_Noto Then
                             If FieldBook(jj - 1).NomeStazione = FieldBook(ii - 1).NomePunto(ilm - 1) Then
                                 FieldBook(jj - 1).CoordinateStazione.x = EstPunto
                                 FieldBook(jj - 1).CoordinateStazione.y = NordPunto
                                 FieldBook(jj - 1).CoordinateStazione.z = QuotaPunto
-                                If FieldBook(jj - 1).TipoStazione = 0 Then FieldBook(jj - 1).TipoStazione = 1
+                                If FieldBook(jj - 1).TipoStazione = CompDoc.opPuntoMis.TP_Misurato Then FieldBook(jj - 1).TipoStazione = CompDoc.opPuntoMis.TP_Calcolato
                             End If
                             ' Other setups with this same station name get the same position.
                             If FieldBook(jj - 1).NomeStazione = FieldBook(ii - 1).NomeStazione Then
                                 FieldBook(jj - 1).CoordinateStazione.x = EstStaz
                                 FieldBook(jj - 1).CoordinateStazione.y = NordStaz
                                 FieldBook(jj - 1).CoordinateStazione.z = QuotaStaz
-                                If FieldBook(jj - 1).TipoStazione = 0 Then FieldBook(jj - 1).TipoStazione = 1
+                                If FieldBook(jj - 1).TipoStazione = CompDoc.opPuntoMis.TP_Misurato Then FieldBook(jj - 1).TipoStazione = CompDoc.opPuntoMis.TP_Calcolato
                             End If
                         End If
                         Try
@@ -116,18 +116,18 @@ Partial Public Class frm_CalcoliTopografici
                             ' point, named like this point or like this station, becomes type 1,
                             ' so it can later serve as an orientation point (TipoPunto > 0) for
                             ' its station.
-                            If FieldBook(jj - 1).TipoPunto(ik2 - 1) <> 2 Then
+                            If FieldBook(jj - 1).TipoPunto(ik2 - 1) <> CompDoc.opPuntoMis.TP_Noto Then
                                 If FieldBook(jj - 1).NomePunto(ik2 - 1) = FieldBook(ii - 1).NomePunto(ilm - 1) Then
                                     FieldBook(jj - 1).CoordinatePunto(ik2 - 1).x = EstPunto
                                     FieldBook(jj - 1).CoordinatePunto(ik2 - 1).y = NordPunto
                                     FieldBook(jj - 1).CoordinatePunto(ik2 - 1).z = QuotaPunto
-                                    FieldBook(jj - 1).TipoPunto(ik2 - 1) = 1
+                                    FieldBook(jj - 1).TipoPunto(ik2 - 1) = CompDoc.opPuntoMis.TP_Calcolato
                                 End If
                                 If FieldBook(jj - 1).NomePunto(ik2 - 1) = FieldBook(ii - 1).NomeStazione Then
                                     FieldBook(jj - 1).CoordinatePunto(ik2 - 1).x = EstStaz
                                     FieldBook(jj - 1).CoordinatePunto(ik2 - 1).y = NordStaz
                                     FieldBook(jj - 1).CoordinatePunto(ik2 - 1).z = QuotaStaz
-                                    FieldBook(jj - 1).TipoPunto(ik2 - 1) = 1
+                                    FieldBook(jj - 1).TipoPunto(ik2 - 1) = CompDoc.opPuntoMis.TP_Calcolato
                                 End If
                             End If
                         Next
@@ -136,7 +136,7 @@ Partial Public Class frm_CalcoliTopografici
             End If
         Next
         ' The station counts as computed even when none of its points could be computed.
-        If FieldBook(ii - 1).TipoStazione = 0 Then FieldBook(ii - 1).TipoStazione = 1
+        If FieldBook(ii - 1).TipoStazione = CompDoc.opPuntoMis.TP_Misurato Then FieldBook(ii - 1).TipoStazione = CompDoc.opPuntoMis.TP_Calcolato
 
     End Sub
 
@@ -205,7 +205,7 @@ Partial Public Class frm_CalcoliTopografici
         For iv3 = 1 To lst_vertici.Items.Count
             Try
                 IndStaz = CInt(Val(lst_verticiIndirizzi.Items(iv3 - 1)))
-                If FieldBook(IndStaz - 1).TipoStazione = 2 Then
+                If FieldBook(IndStaz - 1).TipoStazione = CompDoc.opPuntoMis.TP_Noto Then
                     Try
                         ik = FieldBook(IndStaz - 1).NomePunto.Length
                     Catch ex As Exception
@@ -219,7 +219,7 @@ Partial Public Class frm_CalcoliTopografici
                     End If
 
                     For ind4 = 1 To ik
-                        If FieldBook(IndStaz - 1).TipoPunto(ind4 - 1) = 2 And FieldBook(IndStaz - 1).LOcalcolo(ind4 - 1) > -1 And FieldBook(IndStaz - 1).NomePunto(ind4 - 1) <> "" Then
+                        If FieldBook(IndStaz - 1).TipoPunto(ind4 - 1) = CompDoc.opPuntoMis.TP_Noto And FieldBook(IndStaz - 1).LOcalcolo(ind4 - 1) > -1 And FieldBook(IndStaz - 1).NomePunto(ind4 - 1) <> "" Then
                             DetailStation = IndStaz
                             DetailPoint = ind4
                             OrientamentoCalcolato = True

@@ -232,18 +232,18 @@ Partial Public Class frm_PaginaLibretto
     Public Sub CambioTipoStazione()
         ' All three buttons are read, so it does not matter which button's CheckedChanged called
         ' this. If none is checked, TipoStazione keeps its last value, which starts at 0.
-        If Me.RadioButtonProvvisorieStazione.Checked = True Then TipoStazione = 0
-        If Me.RadioButtonCalcolateStazione.Checked = True Then TipoStazione = 1
-        If Me.RadioButtonNoteStazione.Checked = True Then TipoStazione = 2
+        If Me.RadioButtonProvvisorieStazione.Checked = True Then TipoStazione = CompDoc.opPuntoMis.TP_Misurato
+        If Me.RadioButtonCalcolateStazione.Checked = True Then TipoStazione = CompDoc.opPuntoMis.TP_Calcolato
+        If Me.RadioButtonNoteStazione.Checked = True Then TipoStazione = CompDoc.opPuntoMis.TP_Noto
     End Sub
 
     ''' <summary>
     ''' Sets TipoPunto from the point radio buttons with the same 0, 1, 2 codes as the station.
     ''' </summary>
     Public Sub CambiotipoPunto()
-        If Me.RadioButtonProvvisorie.Checked = True Then TipoPunto = 0
-        If Me.RadioButtonCalcolate.Checked = True Then TipoPunto = 1
-        If Me.RadioButtonNote.Checked = True Then TipoPunto = 2
+        If Me.RadioButtonProvvisorie.Checked = True Then TipoPunto = CompDoc.opPuntoMis.TP_Misurato
+        If Me.RadioButtonCalcolate.Checked = True Then TipoPunto = CompDoc.opPuntoMis.TP_Calcolato
+        If Me.RadioButtonNote.Checked = True Then TipoPunto = CompDoc.opPuntoMis.TP_Noto
     End Sub
 
     ''' <summary>

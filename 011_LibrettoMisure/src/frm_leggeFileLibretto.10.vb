@@ -61,7 +61,7 @@ Partial Public Class frm_leggeFileLibretto
         CodicePunto = ""
         SchedaPunto = 0
         PhotoPunto = 0
-        TipoPunto = 0
+        TipoPunto = CompDoc.opPuntoMis.TP_Misurato
         Temperatura = 20
         Pressione = 760
 

@@ -269,7 +269,7 @@ Partial Public Class frm_leggeFileLibretto
                             FieldBook(i - 1).CoordinateStazione.z = Cz
                             ' Type 2 marks coordinates loaded as known; AnnullaPuntiNoti turns
                             ' only this value back to 0.
-                            FieldBook(i - 1).TipoStazione = 2
+                            FieldBook(i - 1).TipoStazione = CompDoc.opPuntoMis.TP_Noto
                             contaUpdate += 1
                             punto_aggiornato = True
                             trovaStazione = True
@@ -290,7 +290,7 @@ Partial Public Class frm_leggeFileLibretto
                                     FieldBook(i - 1).CoordinatePunto(k - 1).x = Cx
                                     FieldBook(i - 1).CoordinatePunto(k - 1).y = Cy
                                     FieldBook(i - 1).CoordinatePunto(k - 1).z = Cz
-                                    FieldBook(i - 1).TipoPunto(k - 1) = 2
+                                    FieldBook(i - 1).TipoPunto(k - 1) = CompDoc.opPuntoMis.TP_Noto
                                     If Info <> "" Then
                                         FieldBook(i - 1).InfoPunto(k - 1) = Info
                                     End If
@@ -370,14 +370,14 @@ Partial Public Class frm_leggeFileLibretto
         Dim contastaz As Integer = FieldBook.Length
         For i = 1 To contastaz
             ' Only type 2 (known from file) is reset; every other type is left as it is.
-            If FieldBook(i - 1).TipoStazione = 2 Then
-                FieldBook(i - 1).TipoStazione = 0
+            If FieldBook(i - 1).TipoStazione = CompDoc.opPuntoMis.TP_Noto Then
+                FieldBook(i - 1).TipoStazione = CompDoc.opPuntoMis.TP_Misurato
             End If
             For k = 1 To FieldBook(i - 1).NomePunto.Length
 
-                If FieldBook(i - 1).TipoPunto(k - 1) = 2 Then
+                If FieldBook(i - 1).TipoPunto(k - 1) = CompDoc.opPuntoMis.TP_Noto Then
 
-                    FieldBook(i - 1).TipoPunto(k - 1) = 0
+                    FieldBook(i - 1).TipoPunto(k - 1) = CompDoc.opPuntoMis.TP_Misurato
                 End If
 
             Next

@@ -181,7 +181,7 @@ Partial Public Class frm_CalcoliTopografici
             With ListaStazioniPoliginale(i)
                 FieldBook(.IndiLibretto - 1).CoordinateStazione = .CoorrdinateMisurate
                 ' 1 calcolata, salvo che sia nota (2)
-                If FieldBook(.IndiLibretto - 1).TipoStazione <> 2 Then FieldBook(.IndiLibretto - 1).TipoStazione = 1
+                If FieldBook(.IndiLibretto - 1).TipoStazione <> CompDoc.opPuntoMis.TP_Noto Then FieldBook(.IndiLibretto - 1).TipoStazione = CompDoc.opPuntoMis.TP_Calcolato
                 AggiungeTabellaStazione(.IndiLibretto, .CoorrdinateMisurate.x, .CoorrdinateMisurate.y, .CoorrdinateMisurate.z)
             End With
         Next

@@ -37,7 +37,7 @@ Partial Public Class frm_leggeFileLibretto
         AttivoPunto = 0
         SchedaPunto = 0
         PhotoPunto = 0
-        TipoPunto = 0
+        TipoPunto = CompDoc.opPuntoMis.TP_Misurato
         AttivoPunto = 0
         CodiceStazione = ""
         CodicePunto = ""
