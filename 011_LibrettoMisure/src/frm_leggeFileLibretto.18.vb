@@ -445,7 +445,7 @@ Partial Public Class frm_leggeFileLibretto
         CancellaLinee()
     End Sub
 
-    Private Sub ToolStripMenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuModificaValore.Click
+    Private Sub ToolStripMenuModificaValore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuModificaValore.Click
         Dim formModifica As New frm_modificaValore
         ' Columns 2 and 4 hold heights and take a numeric value. The others take text.
         Select Case Cmax
@@ -660,7 +660,7 @@ Partial Public Class frm_leggeFileLibretto
 
     End Sub
 
-    Private Sub ToolStripMenuItem9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuCancellaRigheSelezionate.Click
+    Private Sub ToolStripMenuCancellaRigheSelezionate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuCancellaRigheSelezionate.Click
         ' CancellaLinee writes its own snapshot after its confirmation, so this one is written
         ' even if the user answers No.
         ScriveUndo()

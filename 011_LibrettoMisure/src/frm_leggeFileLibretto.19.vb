@@ -591,7 +591,7 @@ Partial Public Class frm_leggeFileLibretto
 
     End Sub
 
-    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles btnEsceFT.Click
+    Private Sub btnEsceFT_Click(sender As System.Object, e As System.EventArgs) Handles btnEsceFT.Click
 
         btnAvanti.Enabled = True
         btnAnnulla.Enabled = True

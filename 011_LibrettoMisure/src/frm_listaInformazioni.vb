@@ -106,7 +106,7 @@ Public Class frm_listaInformazioni
         Me.Hide()
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Aggiunge.Click
+    Private Sub btn_Aggiunge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Aggiunge.Click
         If txt_informazione.Text.Trim = "" Then
             MessageBox.Show(GetMsg(40309), GetMsg(458), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
