@@ -350,8 +350,7 @@ Partial Public Class frm_leggeFileLibretto
         ' Deletion errors are ignored, since a leftover temp file only means an old job list could
         ' be read again.
         Try
-            Dim cartella As String = ThpTempDir
-            Dim percorsoFile As String = cartella + "\TopoPointJob.tmp"
+            Dim percorsoFile As String = ThpTempDir + "\TopoPointJob.tmp"
             If System.IO.File.Exists(percorsoFile) Then
 
                 IO.File.Delete(percorsoFile)
@@ -367,8 +366,7 @@ Partial Public Class frm_leggeFileLibretto
 
         ScriveUndo()
 
-        Dim contastaz As Integer = FieldBook.Length
-        For i = 1 To contastaz
+        For i = 1 To FieldBook.Length
             ' Only type 2 (known from file) is reset; every other type is left as it is.
             If FieldBook(i - 1).TipoStazione = CompDoc.opPuntoMis.TP_Noto Then
                 FieldBook(i - 1).TipoStazione = CompDoc.opPuntoMis.TP_Misurato

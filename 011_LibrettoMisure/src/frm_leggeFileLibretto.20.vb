@@ -58,8 +58,7 @@ Partial Public Class frm_leggeFileLibretto
             objstreamwriterC.WriteLine("" + Chr(9) + "SYSTEM" + SpazioIniziale + Chr(34) + Strumento + Chr(34))
         End If
         objstreamwriterC.WriteLine(SpazioIniziale & "UNITS")
-        Dim StringA As String = "GRADS"
-        objstreamwriterC.WriteLine(SpazioIniziale & SpazioIniziale & "ANGULAR" & SpazioIniziale & StringA)
+        objstreamwriterC.WriteLine(SpazioIniziale & SpazioIniziale & "ANGULAR" & SpazioIniziale & "GRADS")
         objstreamwriterC.WriteLine(SpazioIniziale & SpazioIniziale & "LINEAR" & SpazioIniziale & "METRE")
         objstreamwriterC.WriteLine(SpazioIniziale & SpazioIniziale & "TEMP" & SpazioIniziale & "CELSIUS")
         objstreamwriterC.WriteLine(SpazioIniziale & SpazioIniziale & "PRESS" & SpazioIniziale & "MMHG")

@@ -26,8 +26,7 @@ Partial Public Class frm_leggeFileLibretto
             ReferenceConnection.ConnectionString = conString
             ReferenceConnection.Open()
             ReferenceCommand.Connection = ReferenceConnection
-            Dim textCom As String = "Select * FROM Ellipsoides;"
-            ReferenceCommand.CommandText = textCom
+            ReferenceCommand.CommandText = "Select * FROM Ellipsoides;"
             ReferenceData = ReferenceCommand.ExecuteReader()
 
             Dim nome As String
