@@ -342,11 +342,11 @@ Partial Public Class frm_CalcoliTopografici
         formaddObs.Hide()
 
         Me.Cursor = Cursors.WaitCursor
-        Dim mydistDiretta As Double
+        Dim myeccOrizz As Double
         Dim myeccLong As Single, myeccTrasv As Double
         Dim myParam As Single
         Dim HStaz As Double, HPunt As Double, quoIni As Double, quoFin As Double
-        Dim vodiretta As Double, voCor As Double, vcCalc As Double, vorovescia As Double, vocor2 As Double, vccalc2 As Double
+        Dim voLO As Double, voCor As Double, vcCalc As Double, voLV As Double, vocor2 As Double, vccalc2 As Double
         Dim voDT As Double, vc2DT As Double, vcCalc3 As Double, orizzDT As Double, dislivelloDT As Double
         Dim i As Integer, j As Integer
 
@@ -365,14 +365,14 @@ Partial Public Class frm_CalcoliTopografici
                 HPunt = VarGlobal.FieldBook(i - 1).HpPunto(j - 1)
                 quoFin = VarGlobal.FieldBook(i - 1).CoordinatePunto(j - 1).z
                 myeccTrasv = VarGlobal.FieldBook(i - 1).ECCtrasversale(j - 1)
-                mydistDiretta = VarGlobal.FieldBook(i - 1).ECCorizzontale(j - 1)
-                vodiretta = VarGlobal.FieldBook(i - 1).LOmedia(j - 1)
-                vorovescia = VarGlobal.FieldBook(i - 1).LVmedia(j - 1)
+                myeccOrizz = VarGlobal.FieldBook(i - 1).ECCorizzontale(j - 1)
+                voLO = VarGlobal.FieldBook(i - 1).LOmedia(j - 1)
+                voLV = VarGlobal.FieldBook(i - 1).LVmedia(j - 1)
                 voDT = VarGlobal.FieldBook(i - 1).DTmedia(j - 1)
                 ' voCor, vcCalc, vocor2, vccalc2, vc2DT, vcCalc3, orizzDT and dislivelloDT receive
                 ' the results of this call. They are copied into the point at the same indices
                 ' right after.
-                VarGlobal.CorreggeTutteMisure(myeccTrasv, mydistDiretta, myeccLong, myeccLong, HStaz, HPunt, quoIni, quoFin, vodiretta, voCor, vcCalc, vorovescia, vocor2, vccalc2, voDT, vc2DT, vcCalc3, orizzDT, dislivelloDT, myParam)
+                VarGlobal.CorreggeTutteMisure(myeccTrasv, myeccOrizz, myeccLong, myeccLong, HStaz, HPunt, quoIni, quoFin, voLO, voCor, vcCalc, voLV, vocor2, vccalc2, voDT, vc2DT, vcCalc3, orizzDT, dislivelloDT, myParam)
                 VarGlobal.FieldBook(i - 1).LOcorretta(j - 1) = voCor
                 VarGlobal.FieldBook(i - 1).LOcalcolo(j - 1) = vcCalc
                 VarGlobal.FieldBook(i - 1).LVcorretta(j - 1) = vocor2
