@@ -348,7 +348,7 @@ Partial Class FrmEdSimb
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.SystemColors.Control
-        Me.CancelButton = Me.BtnCanc
+        Me.CancelButton = Me.BtnAnnulla
         Me.ClientSize = New System.Drawing.Size(838, 581)
         Me.ControlBox = False
         Me.Controls.Add(Me.BtnImpTHP)
