@@ -179,7 +179,9 @@ Public Class FrmEdSimb
             End If
             MyPen.Dispose()
             If Not (BufferBitmapTemp Is Nothing) Then
-                Me.PicCAD.CreateGraphics.DrawImage(BufferBitmapTemp, 0, 0)
+                Using g As Graphics = Me.PicCAD.CreateGraphics
+                    g.DrawImage(BufferBitmapTemp, 0, 0)
+                End Using
             End If
         End If
     End Sub
@@ -219,11 +221,13 @@ Public Class FrmEdSimb
 
     Private Sub FrmEdit_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         ' Per migliorare la resa visuala della form, disegna un riquadro nero intorno al picCad
-        Me.CreateGraphics.FillRectangle(Brushes.Black, PicCAD.Left - 3, PicCAD.Top - 3, PicCAD.Width + 6, PicCAD.Height + 6)
-        ' metto in risalto alcuni pulsanti scelti con un bottone
-        Me.CreateGraphics.DrawImage(My.Resources.barra_sup, PicCAD.Left, 0, PicCAD.Width, PicCAD.Top)
-        Me.CreateGraphics.DrawImage(My.Resources.barra_lat, PicCAD.Left - 20, PicCAD.Top, 20, PicCAD.Height)
-        Me.CreateGraphics.DrawImage(My.Resources.edit_simb_64, BtnClose.Left - 34, BtnImpTHP.Top + BtnImpTHP.Height + 60, 64, 64)
+        Using g As Graphics = Me.CreateGraphics
+            g.FillRectangle(Brushes.Black, PicCAD.Left - 3, PicCAD.Top - 3, PicCAD.Width + 6, PicCAD.Height + 6)
+            ' metto in risalto alcuni pulsanti scelti con un bottone
+            g.DrawImage(My.Resources.barra_sup, PicCAD.Left, 0, PicCAD.Width, PicCAD.Top)
+            g.DrawImage(My.Resources.barra_lat, PicCAD.Left - 20, PicCAD.Top, 20, PicCAD.Height)
+            g.DrawImage(My.Resources.edit_simb_64, BtnClose.Left - 34, BtnImpTHP.Top + BtnImpTHP.Height + 60, 64, 64)
+        End Using
     End Sub
 
     Private Sub BtnLinea_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnLinea.Click
@@ -357,7 +361,9 @@ Public Class FrmEdSimb
         Next
         MyPen.Dispose()
         If Not (BufferBitmapPic Is Nothing) Then
-            Me.PicCAD.CreateGraphics.DrawImage(BufferBitmapPic, 0, 0)
+            Using g As Graphics = Me.PicCAD.CreateGraphics
+                g.DrawImage(BufferBitmapPic, 0, 0)
+            End Using
         End If
 
     End Sub
@@ -365,6 +371,7 @@ Public Class FrmEdSimb
     Private Function RefreshScreen() As Boolean
         ' Aggiorna la superficie di disegno in memoria
         Try
+            If BufferGraphicTemp IsNot Nothing Then BufferGraphicTemp.Dispose()
             BufferGraphicTemp = Graphics.FromImage(BufferBitmapTemp)
             SetGDIPerformance(BufferGraphicTemp, 1)
             BufferGraphicTemp.DrawImage(BufferBitmapPic, 0, 0)
@@ -509,6 +516,7 @@ Public Class FrmEdSimb
 
     Private Function EstraiCordinate(ByVal StriCmd As String, ByRef CoordImp As PointF, ByRef ValTipoSnap As Int16) As Boolean
         ' StriCmd must contain a comma: X is read before the first comma and Y after it.
+        If StriCmd.IndexOf(",") < 0 Then Return False
         CoordImp.X = Val(StriCmd.Substring(0, StriCmd.IndexOf(",")))
         CoordImp.Y = Val(StriCmd.Substring(StriCmd.IndexOf(",") + 1))
         Dim Snap_i As Int16
@@ -883,6 +891,7 @@ Public Class FrmEdSimb
                 BufferGr.DrawString(AppShared.MsgLoader.GetMsg(11140), FS, Brushes.Gray, RealToScreenX(CurPosX) + 12, RealToScreenY(CurPosY) - 18)
         End Select
         FS.Dispose()
+        PenSnap.Dispose()
     End Sub
 
     Private Sub ImpostaOsnap()
@@ -1221,6 +1230,7 @@ Public Class FrmEdSimb
 
     Private Function NomeValido(ByRef Nome As String, ByVal idSimb As Int16) As Boolean
         ' The length is checked on the name as typed, before the replacements below.
+        If Nome.Length = 0 Then Return False
         If Nome.Length > 30 Then
             MessageBox.Show(AppShared.MsgLoader.GetMsg(11147), AppShared.MsgLoader.GetMsg(458), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return False
