@@ -199,7 +199,11 @@ Public Class frmEdLine
 
             PenTeST.Dispose()
 
-            If Me.BufferBitmapTemp IsNot Nothing Then Me.PicCAD.CreateGraphics().DrawImage(Me.BufferBitmapTemp, 0, 0)
+            If Me.BufferBitmapTemp IsNot Nothing Then
+                Using gTemp As Graphics = Me.PicCAD.CreateGraphics()
+                    gTemp.DrawImage(Me.BufferBitmapTemp, 0, 0)
+                End Using
+            End If
         End If
     End Sub
 
@@ -244,16 +248,16 @@ Public Class frmEdLine
     Private Sub FrmEdLIne_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
 
         ' Disegna lo sfondo
-        Me.CreateGraphics.FillRectangle(Brushes.Black, Me.PicCAD.Left - 3, Me.PicCAD.Top - 3,
+        e.Graphics.FillRectangle(Brushes.Black, Me.PicCAD.Left - 3, Me.PicCAD.Top - 3,
                 Me.PicCAD.Width + 6, Me.PicCAD.Height + 6)
 
         '   Disegna le barre laterali a sinistra e sopra il riquadro grafico
-        Me.CreateGraphics().DrawImage(My.Resources.barra_sup_c, Me.PicCAD.Left, 0,
+        e.Graphics.DrawImage(My.Resources.barra_sup_c, Me.PicCAD.Left, 0,
                 Me.PicCAD.Width, Me.PicCAD.Top)
-        Me.CreateGraphics().DrawImage(My.Resources.barra_lat, Me.PicCAD.Left - 20, Me.PicCAD.Top,
+        e.Graphics.DrawImage(My.Resources.barra_lat, Me.PicCAD.Left - 20, Me.PicCAD.Top,
                 20, Me.PicCAD.Height)
         '   Sfondo per i pulsanti
-        Me.CreateGraphics().DrawImage(My.Resources.edit_line_64,
+        e.Graphics.DrawImage(My.Resources.edit_line_64,
                 Me.BtnClose.Left - 34, Me.BtnImpTHP.Top + Me.BtnImpTHP.Height + 60, 64, 64)
     End Sub
 
@@ -417,7 +421,11 @@ Public Class frmEdLine
         Pen1.Dispose()
 
         ' Visualizza il bitmap completato
-        If Me.BufferBitmapPic IsNot Nothing Then Me.PicCAD.CreateGraphics().DrawImage(Me.BufferBitmapPic, 0, 0)
+        If Me.BufferBitmapPic IsNot Nothing Then
+            Using gPic As Graphics = Me.PicCAD.CreateGraphics()
+                gPic.DrawImage(Me.BufferBitmapPic, 0, 0)
+            End Using
+        End If
     End Sub
 
     ''' <summary>
@@ -427,6 +435,7 @@ Public Class frmEdLine
     Private Function RefreshScreen() As Boolean
         Dim ErrExc As Exception
         Try
+            If Me.BufferGraphicTemp IsNot Nothing Then Me.BufferGraphicTemp.Dispose()
             Me.BufferGraphicTemp = Graphics.FromImage(Me.BufferBitmapTemp)
             Call SetGDIPerformance(Me.BufferGraphicTemp, 1)
             Me.BufferGraphicTemp.DrawImage(Me.BufferBitmapPic, 0, 0)
@@ -621,6 +630,7 @@ Public Class frmEdLine
 
         ' Expects "x,y" with a comma, split at the first comma, and "." as decimal separator. Val
         ' returns 0 for text that is not a number.
+        If StriCmd.IndexOf(",") < 0 Then Return False
         CoordImp.X = Val(StriCmd.Substring(0, StriCmd.IndexOf(",")))                          ' Coordinare X punto 1
         CoordImp.Y = Val(StriCmd.Substring(StriCmd.IndexOf(",") + 1))                         ' Coordinate Y punto 1
 
@@ -1151,6 +1161,7 @@ Public Class frmEdLine
                         Me.RealToScreenY(CurPosY) - 18)
         End Select
         newFont.Dispose()
+        Pen1.Dispose()
     End Sub
 
     Private Sub ImpostaOsnap()
