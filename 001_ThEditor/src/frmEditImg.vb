@@ -35,7 +35,7 @@ Public Class frmEditImg
         Get
             Dim cp As CreateParams = MyBase.CreateParams
             'Aggiunge la proprietà buffering doppio
-            cp.ClassStyle = cp.ClassStyle Or 512
+            cp.ExStyle = cp.ExStyle Or &H2000000
             Return cp
         End Get
     End Property
@@ -150,11 +150,10 @@ Public Class frmEditImg
             PicImg.Image.Save(FileImg)
         Else
             Dim PrimDir As String
-            ' Every match of the extension and every space in the whole path are replaced. If
+            ' The extension is dropped and spaces become underscores in the file name only. If
             ' fileExtens were "thp", "D:\Rilievi\Giro nord.thp" would become
-            ' "D:\Rilievi\Giro_nord", so parent folders with spaces get new underscored folders
-            ' too.
-            PrimDir = FileThp.Replace("." & globalVariables.fileExtens, "").Replace(" ", "_")
+            ' "D:\Rilievi\Giro_nord", and parent folders keep their names.
+            PrimDir = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(FileThp), System.IO.Path.GetFileNameWithoutExtension(FileThp).Replace(" ", "_"))
 
             'creo directory prima della directory del file thp
             If Not System.IO.Directory.Exists(PrimDir) Then
@@ -206,7 +205,9 @@ Public Class frmEditImg
             ' copy left by an earlier edit.
             System.IO.File.Copy(FileImg, FileProv, True)
 
-            BufferBitmap = New Bitmap(FileProv)  'bitmap provvisoria di disegno
+            Using ImgProv As New Bitmap(FileProv)
+                BufferBitmap = New Bitmap(ImgProv)  'bitmap provvisoria di disegno
+            End Using
             BufferGraphics = Graphics.FromImage(BufferBitmap) 'oggetto grafico
             PicImg.Image = BufferBitmap
         Else
@@ -291,9 +292,12 @@ Public Class frmEditImg
 
         If formcam.Annulla = False Then
             'carica nuova immagine
+            Dim BmpPrec As Bitmap = BufferBitmap
             BufferBitmap = formcam.BmpSnap.Clone
             If Not BufferBitmap Is Nothing Then
                 PicImg.Image = BufferBitmap
+                If Not BufferGraphics Is Nothing Then BufferGraphics.Dispose()
+                If Not BmpPrec Is Nothing Then BmpPrec.Dispose()
                 ' Strokes now go to the snapshot, and PicImg resizes to it through AutoSize.
                 BufferGraphics = Graphics.FromImage(BufferBitmap) 'oggetto grafico
             End If
