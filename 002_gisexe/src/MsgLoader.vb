@@ -69,7 +69,7 @@ Module MsgLoader
             ' return "".
             Clear()
             Try
-                Dim sr As System.IO.StreamReader = New System.IO.StreamReader(path)
+                Using sr As System.IO.StreamReader = New System.IO.StreamReader(path)
                 While Not sr.EndOfStream
 
                     ln = sr.ReadLine()
@@ -99,6 +99,7 @@ Module MsgLoader
                         msgStore.Add(id, ln)
                     End If
                 End While
+                End Using
             Catch ex As Exception
                 Return False
             End Try
