@@ -9,16 +9,16 @@ Public Class frmGIS
             ' Only the last command-line argument is read, trimmed.
             s = My.Application.CommandLineArgs(My.Application.CommandLineArgs.Count - 1).Trim
             Dim NEst As Int16
-            ' Fields are split on "~": 0 is the function code, 1 is the file path, 2 is the
-            ' product name and 3 is the language id. For example, "1~c:\a.tif~thopos~1" gives 4
-            ' fields.
+            ' Fields are split on "~": 0 is the function code, 1 is the file path, 7 is the
+            ' product name and 8 is the language id. For example, "1~c:\a.tif~a~b~c~1~d~thopos~1"
+            ' gives 9 fields.
             NEst = estrai("~", s)
             If NEst > 3 Then 'c'è il parametro di funzione
             ' The product name must be set before SelectLanguage, because it picks the language
             ' folder and replaces %appname% in messages.
-            NomeProdotto = StrEstr(2)
-            ' Val returns 0 for non-numeric text, so an unreadable language id loads Italian.
-            SelectLanguage(Val(StrEstr(3)))
+            If NEst > 7 Then NomeProdotto = StrEstr(7)
+            ' Val returns 0 for non-numeric text, so an unreadable or missing language id loads Italian.
+            SelectLanguage(If(NEst > 8, Val(StrEstr(8)), 0))
             ' This runs after the messages are loaded. A missing message id leaves the control
             ' text empty.
             ApplicaMessaggi()
@@ -42,7 +42,7 @@ Public Class frmGIS
                         End If
 
                     Case "3"    'Esportazione raster (GRID da GIS)
-                        ' Here field 2 is used both as the product name and as the export target.
+                        ' Here field 2 is used as the export target.
                         EsportaRasterGIS(StrEstr(1), StrEstr(2))
 
                 End Select
