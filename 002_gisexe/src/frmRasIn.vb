@@ -23,6 +23,7 @@ Public Class frmRasIn
             If MessageBox.Show(MsgLoader.GetMsg(15788), MsgLoader.GetMsg(15769), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
 
                 Map.RemoveLayer(HandleLayer)
+                HandleLayer = -1
                 Map.SendMouseMove = False
                 LabelTit.Text = MsgLoader.GetMsg(15786)
                 LblFile.Text = ""
@@ -194,7 +195,11 @@ Public Class frmRasIn
                     End Select
 
                     Try
-                        MyImage.Save(MyImageName, True)
+                        If Not MyImage.Save(MyImageName, True) Then
+                            'Cursor normal
+                            Windows.Forms.Cursor.Current = Cursors.Default
+                            MessageBox.Show(MsgLoader.GetMsg(15792), MsgLoader.GetMsg(15771), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                        End If
                     Catch ex As Exception
                         'Cursor normal
                         Windows.Forms.Cursor.Current = Cursors.Default
@@ -212,7 +217,12 @@ Public Class frmRasIn
 
             Try
                 'World file
-                MyImage.Save(FileEsp, True)
+                If Not MyImage.Save(FileEsp, True) Then
+                    'Cursor normal
+                    Windows.Forms.Cursor.Current = Cursors.Default
+                    MessageBox.Show(MsgLoader.GetMsg(15792), MsgLoader.GetMsg(15771), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    Exit Sub
+                End If
             Catch ex As Exception
                 'Cursor normal
                 Windows.Forms.Cursor.Current = Cursors.Default
