@@ -140,7 +140,6 @@ Partial Public Class frm_postprocessing
         Dim NomeCat As String = mRefSysParams.gps_predef.ProiezioneCatastoItaliano
         PaeseG = mRefSysParams.gps_predef.NomePaese
         Dim ProiezioneG As String = mRefSysParams.gps_predef.Proiezione
-        Dim ExDatumGeo As Boolean = False
         ' Matches ED50 anywhere in the projection name, ignoring case.
         Dim ExED50 As Boolean = (InStr(UCase(ProiezioneG), "ED50") <> 0)
         Dim DatumG As String = mRefSysParams.gps_predef.Datum
@@ -216,7 +215,7 @@ Partial Public Class frm_postprocessing
                     lon = PostProcessPoint(i - 1).Corrected.Lon
                     alt = PostProcessPoint(i - 1).Corrected.Alt
 
-                    Call CalcolaCoordinateTrasformate(PaeseG, DatumG, ProiezioneG, NomePaese, NomeCat, CStr(lat), CStr(lon), CStr(alt), Tx, Ty, Tz, Rx, Ry, Rz, FacSt, Asseminore, e2, AsseMaggiore, ExDatum, ExDatumGeo, ExGeoide, Gridind, IndCatasto, parEst, ParNord, ParQuota)
+                    Call CalcolaCoordinateTrasformate(PaeseG, DatumG, ProiezioneG, NomePaese, NomeCat, CStr(lat), CStr(lon), CStr(alt), Tx, Ty, Tz, Rx, Ry, Rz, FacSt, Asseminore, e2, AsseMaggiore, ExDatum, ExED50, ExGeoide, Gridind, IndCatasto, parEst, ParNord, ParQuota)
 
                     PostProcessPoint(i - 1).NewCoordinates.x = parEst
                     PostProcessPoint(i - 1).NewCoordinates.y = ParNord
