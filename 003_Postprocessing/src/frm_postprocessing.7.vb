@@ -153,31 +153,34 @@ Partial Public Class frm_postprocessing
 
     Private Sub ToolStripMenuItemProcessamento_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemProcessamento.Click
         ' 0 means no point is selected. Otherwise the current settings are copied into the P
-        ' fields before the user edits them for this point.
+        ' fields before the user edits them for this point, unless a run is already pending
+        ' and they were saved before.
         If PuntoSelezionato <> 0 Then
 
             'Sono sulla riga selezionata
 
             'Parametri di calcolo al momento
-            TipoSoluzioneP = TipoSoluzione
-            TipoCalcoloP = TipoCalcolo
+            If AzioneCalcolo = 0 Then
+                TipoSoluzioneP = TipoSoluzione
+                TipoCalcoloP = TipoCalcolo
 
-            ckbGPSP = ckbGPS
-            ckbGlonasP = ckbGlonas
-            ckbGalileoP = ckbGalileo
-            ckbBeidouP = ckbBeidou
-            ckbQzsP = ckbQzs
-            ckbSbasP = ckbSbas
+                ckbGPSP = ckbGPS
+                ckbGlonasP = ckbGlonas
+                ckbGalileoP = ckbGalileo
+                ckbBeidouP = ckbBeidou
+                ckbQzsP = ckbQzs
+                ckbSbasP = ckbSbas
 
-            ckbCodeP = ckbCode
-            ckbBaseP = ckbBase
-            ckbPreciseP = ckbPrecise
-            ckbL1P = ckbL1
-            ckbL2P = ckbL2
-            ckbL5P = ckbL5
-            MinElevationP = MinElevation
-            MinRatioP = MinRatio
-            MinNoiseP = MinNoise
+                ckbCodeP = ckbCode
+                ckbBaseP = ckbBase
+                ckbPreciseP = ckbPrecise
+                ckbL1P = ckbL1
+                ckbL2P = ckbL2
+                ckbL5P = ckbL5
+                MinElevationP = MinElevation
+                MinRatioP = MinRatio
+                MinNoiseP = MinNoise
+            End If
 
             TabProcessing.TabIndex = 2
             ' Index 2 is the third tab, where the settings for this point are edited.

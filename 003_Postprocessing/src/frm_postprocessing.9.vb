@@ -10,28 +10,31 @@ Partial Public Class frm_postprocessing
 
     ''' <summary>
     ''' Copies every current setting into its P counterpart. These copies keep the values as they
-    ''' stood when recalculation was requested.
+    ''' stood when recalculation was requested, unless a run is already pending and they were
+    ''' saved before.
     ''' </summary>
     Private Sub ToolStripMenuItemRicalcolaND_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemRicalcolaND.Click
 
         'guarda se ha fatto delle modifiche nella seconda parte
-        TipoSoluzioneP = TipoSoluzione
-        TipoCalcoloP = TipoCalcolo
-        ckbGPSP = ckbGPS
-        ckbGlonasP = ckbGlonas
-        ckbGalileoP = ckbGalileo
-        ckbBeidouP = ckbBeidou
-        ckbQzsP = ckbQzs
-        ckbSbasP = ckbSbas
-        ckbCodeP = ckbCode
-        ckbBaseP = ckbBase
-        ckbPreciseP = ckbPrecise
-        ckbL1P = ckbL1
-        ckbL2P = ckbL2
-        ckbL5P = ckbL5
-        MinElevationP = MinElevation
-        MinRatioP = MinRatio
-        MinNoiseP = MinNoise
+        If AzioneCalcolo = 0 Then
+            TipoSoluzioneP = TipoSoluzione
+            TipoCalcoloP = TipoCalcolo
+            ckbGPSP = ckbGPS
+            ckbGlonasP = ckbGlonas
+            ckbGalileoP = ckbGalileo
+            ckbBeidouP = ckbBeidou
+            ckbQzsP = ckbQzs
+            ckbSbasP = ckbSbas
+            ckbCodeP = ckbCode
+            ckbBaseP = ckbBase
+            ckbPreciseP = ckbPrecise
+            ckbL1P = ckbL1
+            ckbL2P = ckbL2
+            ckbL5P = ckbL5
+            MinElevationP = MinElevation
+            MinRatioP = MinRatio
+            MinNoiseP = MinNoise
+        End If
 
         'visualizza solo la tab analisi dati
         TabProcessing.TabIndex = 2
