@@ -68,8 +68,8 @@ Partial Public Class frm_postprocessing
         If Me.Contappp > 0 Then cont = cont + 1
         If Me.ContaND > 0 Then cont = cont + 1
 
-        ' Spacer row after the solution-type summary.
-        cont = cont + 1
+        ' Spacer rows after the navigation rows and after the solution-type summary.
+        cont = cont + 2
         ' Rows whose cell 1 equals message 63022 take a three-row block; all others take the full
         ' fifteen-row block. Example: two complete points and one 63022 row add 15 + 15 + 3 = 33
         ' rows.
