@@ -58,6 +58,8 @@ Public Class frm_dtm_srtm3
     Private Sub PrgComplete(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles TCP.DownloadFileCompleted
         If e.Cancelled Then
             MessageBox.Show(MsgLoader.GetMsg(45032), MsgLoader.GetMsg(45024) & "!", MessageBoxButtons.OK, MessageBoxIcon.Hand)
+        ElseIf e.Error IsNot Nothing Then
+            MessageBox.Show(MsgLoader.GetMsg(45024) & "! " & e.Error.Message, MsgLoader.GetMsg(45024), MessageBoxButtons.OK, MessageBoxIcon.Hand)
         Else
             MessageBox.Show(MsgLoader.GetMsg(45058), MsgLoader.GetMsg(45059), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             ' The name is rebuilt from LatStri and LonStri, so they must not change during the
@@ -106,10 +108,10 @@ Public Class frm_dtm_srtm3
 
     Private Sub frm_dtm_srtm3_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         ' disegna immagine
-        Me.CreateGraphics.DrawImage(My.Resources.shuttle_80, 10, 200, 80, 72)
+        e.Graphics.DrawImage(My.Resources.shuttle_80, 10, 200, 80, 72)
         ' disegna linea
         Using pSep As New Pen(Color.DarkGray, 1.0F)
-            Me.CreateGraphics.DrawLine(pSep, 0, 0, Me.ClientRectangle.Width, 0)
+            e.Graphics.DrawLine(pSep, 0, 0, Me.ClientRectangle.Width, 0)
         End Using
     End Sub
 #Region "FUNZIONI E SUB"
