@@ -1089,6 +1089,7 @@ Loop7:
             ' Both sides draw on the same list of freed triangle slots in t.
             triangola_vincolo(m6, nppos2, v, t, itri_vin, punti, k2, k)
             triangola_vincolo(m5, nppos1, v, t, itri_vin, punti, k2, k)
+            ntri_i = UBound(v)
 
             ' A slot still nonzero means fewer triangles were rebuilt than removed. The old
             ' triangle stays in that slot and code 2 is logged.
@@ -1359,6 +1360,7 @@ Loop7:
             Next
             triangola_vincolo(m6, nppos2, v, t, itri_vin, punti, k2, k)
             triangola_vincolo(m5, nppos1, v, t, itri_vin, punti, k2, k)
+            ntri_i = UBound(v)
 
             For tri = 1 To itri_vin
                 If t(tri) <> 0 Then
@@ -1613,7 +1615,7 @@ continua:
         Dim dt As Double
 
         '< esamina se il punto di intersezione è interno ai due segmenti
-        If Xint = 0 And Yint = 0 Then 'qualunque valore tale da non andare oltre
+        If Double.IsNaN(Xint) Or Double.IsNaN(Yint) Then 'qualunque valore tale da non andare oltre
             real_intersection = False
         Else
             xc1 = xp1
@@ -1683,14 +1685,14 @@ continua:
         If (xp4 - xp3) <> 0 Then azim2 = (yp4 - yp3) / (xp4 - xp3)
 
         '< Se i due segmenti sono paralleli non si intersecano
-        If Math.Abs(azim1 - azim2) < teta Then Xint = 0 : Yint = 0 : Exit Sub
+        If Math.Abs(azim1 - azim2) < teta Then Xint = Double.NaN : Yint = Double.NaN : Exit Sub
 
         Xint = (xp1 * azim1 - yp1 - xp3 * azim2 + yp3) / (azim1 - azim2)
         Yint = ((Xint * azim1) - (xp1 * azim1) + yp1)
 
         '< Si occupa dell'intersezione ortogonali 
-        If (Math.Abs(xp2 - xp1) < teta) Then Xint = xp1
-        If (Math.Abs(xp4 - xp3) < teta) Then Xint = xp3
+        If (Math.Abs(xp2 - xp1) < teta) Then Xint = xp1 : Yint = ((xp1 - xp3) * azim2) + yp3
+        If (Math.Abs(xp4 - xp3) < teta) Then Xint = xp3 : Yint = ((xp3 - xp1) * azim1) + yp1
         If (Math.Abs(yp2 - yp1) < teta) Then Yint = yp1
         If (Math.Abs(yp4 - yp3) < teta) Then Yint = yp3
 
