@@ -36,6 +36,7 @@ Public Class UsbClass
         Try
             Intero = CeRapiInit()
         Catch excp As Exception
+            MessageBox.Show(excp.Message)
             Exit Sub
 
         End Try
