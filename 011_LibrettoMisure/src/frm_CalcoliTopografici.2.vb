@@ -99,7 +99,7 @@ Partial Public Class frm_CalcoliTopografici
                 lbl_stazioni.Text = MsgLoader.GetMsg(40232)
                 PanelCalcoliVari.Controls.Add(lbl_vertici)
                 lbl_vertici.Text = MsgLoader.GetMsg(40128)
-                PanelDettaglio.Controls.Add(pct_trasferisceTutte)
+                PanelCalcoliVari.Controls.Add(pct_trasferisceTutte)
                 PanelCalcoliVari.Controls.Add(lst_stazioni)
                 PanelCalcoliVari.Controls.Add(lst_vertici)
                 PanelCalcoliVari.Controls.Add(pct_cancellaselezionato)
@@ -173,9 +173,9 @@ Partial Public Class frm_CalcoliTopografici
     ''' </summary>
     Private Sub frm_CalcoliTopografici_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Dim b As New SolidBrush(Color.White)
-        Me.CreateGraphics.FillRectangle(b, 0, 20, ClientRectangle.Width, 40)
+        e.Graphics.FillRectangle(b, 0, 20, ClientRectangle.Width, 40)
         lbl_istruz.BackColor = b.Color
-        Me.CreateGraphics.DrawImage(My.Resources.LibrettoEsistente32, 10, 25, 30, 30)
+        e.Graphics.DrawImage(My.Resources.LibrettoEsistente32, 10, 25, 30, 30)
         b.Dispose()
     End Sub
 
