@@ -339,12 +339,12 @@ Partial Public Class frm_CalcoliTopografici
         Me.Cursor = Cursors.WaitCursor
         aa = AnalisiPunto(PuntoSelezionato, Indi)
         Me.Cursor = Cursors.Default
-        ' Only code 0 clears AddS; the caller adds the vertex for every other code.
+        ' Only codes 0 and -1 clear AddS; the caller adds the vertex for every other code.
         ' PoligonaleVincolataAperta is set only here, and it gates the closing check in
         ' AnalisiPunto.
         Select Case aa
 
-            Case 0
+            Case 0, -1
 
                 AddS = False
 
@@ -538,6 +538,10 @@ Partial Public Class frm_CalcoliTopografici
                 th -= da
                 If th < 0 Then th += 400
                 oa(Ck - 1) = th
+                If Ck > 1 Then
+                    If th - oa(0) > 200 Then th -= 400
+                    If th - oa(0) < -200 Then th += 400
+                End If
                 az += th
 
                 ' Se la stazione e` libera, allora azzera quella orientazione e non considera piu' letture successive (dopo l'ultima)
@@ -570,6 +574,8 @@ Partial Public Class frm_CalcoliTopografici
 
                 Dim i As Integer
                 Azimut = az / Ck
+                If Azimut < 0 Then Azimut += 400
+                If Azimut >= 400 Then Azimut -= 400
                 ContaOrientamenti += 1
                 ReDim Preserve ListaOrientamenti(0 To ContaOrientamenti - 1)
                 ReDim ListaOrientamenti(ContaOrientamenti - 1).Punto(0 To Ck - 1)
@@ -585,6 +591,8 @@ Partial Public Class frm_CalcoliTopografici
                     ' Each deviation is measured from the mean in gon. One sight beyond
                     ' TolleranzaLO sets OrientamentoFuori, which this routine never clears.
                     da = oa(i - 1) - Azimut
+                    If da > 200 Then da -= 400
+                    If da < -200 Then da += 400
                     ListaOrientamenti(ContaOrientamenti - 1).Da(i - 1) = da
                     If Abs(da) > VarGlobal.TolleranzaLO Then OrientamentoFuori = True
 

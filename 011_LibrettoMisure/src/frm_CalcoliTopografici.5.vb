@@ -48,6 +48,11 @@ Partial Public Class frm_CalcoliTopografici
                 If temp < 0 Then temp = temp + 400
                 temp = temp + ListaStazioniPoliginale(0).Azimut(i - 1)
                 If temp >= 400 Then temp = temp - 400
+                ' Taken the short way round from the first one, so 399.9 and 0.1 average to 0.
+                If i > 1 Then
+                    If temp - ListaStazioniPoliginale(0).Azimut(0) > 200 Then tAzimut = tAzimut - 400
+                    If temp - ListaStazioniPoliginale(0).Azimut(0) < -200 Then tAzimut = tAzimut + 400
+                End If
                 tAzimut = tAzimut + temp
                 tAzimutConta = tAzimutConta + 1
                 ' The input azimuth is overwritten in place, so from here on the array holds
@@ -58,6 +63,8 @@ Partial Public Class frm_CalcoliTopografici
                 ' EstPartenza here holds the mean starting azimuth, not a coordinate, and it seeds
                 ' AzimutPrecedente for the first leg.
                 EstPartenza = tAzimut / tAzimutConta
+                If EstPartenza < 0 Then EstPartenza = EstPartenza + 400
+                If EstPartenza >= 400 Then EstPartenza = EstPartenza - 400
                 AzimutPrecedente = EstPartenza
                 ' Deviations and the tolerance check run only with two or more orientations; with
                 ' one, DOrientamento is left as it was.
