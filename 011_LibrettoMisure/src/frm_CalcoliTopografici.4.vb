@@ -227,7 +227,7 @@ Partial Public Class frm_CalcoliTopografici
                             Exit For
                         End If
                     Next
-                    If DetailStation > 0 And DetailPoint > 0 Then
+                    If OrientamentoCalcolato = True Then
                         Exit For
                     End If
                 Else
@@ -269,6 +269,7 @@ Partial Public Class frm_CalcoliTopografici
         ' This is the body of the report, overwritten on each run; the header file is written only
         ' at the end.
         myStream = New StreamWriter(ThpTempDir + "\reportDetail_2.prt", False)
+        Try
         RigheTab = 3
 
         ' The undo copy is taken before any coordinate changes; leggeUndo restores it on cancel or
@@ -304,7 +305,7 @@ Partial Public Class frm_CalcoliTopografici
             ' Coordinate orientation is offered only if another usable point of the station has
             ' x,y different from the orientation point, compared exactly.
             If SolaLettura = True Then
-                For i = 1 To ik
+                For i = 1 To FieldBook(DetailStation - 1).NomePunto.Length
                     If i <> DetailPoint Then
                         If FieldBook(DetailStation - 1).AttivoPunto(i - 1) > -10 And FieldBook(DetailStation - 1).LOcalcolo(i - 1) > -1 And FieldBook(DetailStation - 1).NomePunto(i - 1) <> "" Then
                             If Not ((FieldBook(DetailStation - 1).CoordinatePunto(i - 1).x = FieldBook(DetailStation - 1).CoordinatePunto(DetailPoint - 1).x) And _
@@ -549,6 +550,7 @@ Partial Public Class frm_CalcoliTopografici
 
                     'trova stazione corrispondente al vertice non cancellato
                     Dim jj As Integer
+                    IndStaz = 0
                     For jj = 1 To kk
                         pezzo = True
 
@@ -718,8 +720,10 @@ CHIUDI_SE_NON_PIU_COMPLETO:
         btnAvanti.Enabled = False
         Me.CalcoloDettaglioFine = True
 
+        Finally
         myStream.Close()
         myStream.Dispose()
+        End Try
 
     End Sub
 
