@@ -36,6 +36,7 @@ Partial Public Class frm_CalcoliTopografici
             ' the reader in leggeUndo, or non-ASCII names and notes come back altered.
             SWUndo = New System.IO.StreamWriter(FileUndo, False, System.Text.Encoding.Default)
         Catch ex As Exception
+            ContaUndo -= 1
             MessageBox.Show(MsgLoader.GetMsg(40096) & vbCrLf & ex.Message, MsgLoader.GetMsg(458), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End Try
@@ -149,8 +150,16 @@ Partial Public Class frm_CalcoliTopografici
             Next
 
         Catch ex As Exception
+            Try
+                SWUndo.Dispose()
+            Catch
+            End Try
+            System.IO.File.Delete(FileUndo)
+            ContaUndo -= 1
+            MessageBox.Show(MsgLoader.GetMsg(40096) & vbCrLf & ex.Message, MsgLoader.GetMsg(458), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
         End Try
-        ' The writer is closed even when writing stopped part way, so the file handle is released
+        ' The writer is closed after a complete write, so the file handle is released
         ' before leggeUndo or a later ScriveUndo opens the path.
         SWUndo.Close()
         SWUndo.Dispose()
