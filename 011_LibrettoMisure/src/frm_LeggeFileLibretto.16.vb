@@ -150,6 +150,10 @@ Partial Public Class frm_leggeFileLibretto
             sw.Dispose()
             Return True
         Catch ex As Exception
+            Try
+                sw.Dispose()
+            Catch
+            End Try
             Return False
         End Try
     End Function
