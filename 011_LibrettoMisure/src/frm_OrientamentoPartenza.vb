@@ -71,6 +71,8 @@ Public Class frm_OrientamentoPartenza
         Quota_orientamentoP = Quota_orientamento
 
         LetturaP = Lettura
+        IndOrientamentoP = IndOrientamento
+        OrigineP = Origine
 
         Call CalcolaAzimut()
         AzimutPartenzaP = AzimutPartenza
@@ -86,6 +88,17 @@ Public Class frm_OrientamentoPartenza
         chk_puntoNoto.Checked = False
         btn_confermaCoordinate.Enabled = False
         Call ScriveCoordinate(NomeOrientamentoP, Est_stazioneP, Nord_stazioneP, Quota_stazioneP, Est_orientamentoP, Nord_orientamentoP, Quota_orientamentoP, LetturaP, AzimutPartenzaP)
+        NomeOrientamento = NomeOrientamentoP
+        Est_stazione = Est_stazioneP
+        Nord_stazione = Nord_stazioneP
+        Quota_stazione = Quota_stazioneP
+        Est_orientamento = Est_orientamentoP
+        Nord_orientamento = Nord_orientamentoP
+        Quota_orientamento = Quota_orientamentoP
+        Lettura = LetturaP
+        AzimutPartenza = AzimutPartenzaP
+        IndOrientamento = IndOrientamentoP
+        Origine = OrigineP
         txt_coord_x.ReadOnly = True
         txt_coord_y.ReadOnly = True
         txt_coord_z.ReadOnly = True
@@ -99,10 +112,10 @@ Public Class frm_OrientamentoPartenza
 
         ' Paints a white band 40 pixels high from y = 20 behind the instruction label, whose back
         ' colour is matched to it.
-        Me.CreateGraphics.FillRectangle(MyBrush, 0, 20, Me.ClientRectangle.Width, 40)
+        e.Graphics.FillRectangle(MyBrush, 0, 20, Me.ClientRectangle.Width, 40)
         lbl_istruz.BackColor = MyBrush.Color
 
-        Me.CreateGraphics.DrawImage(My.Resources.LibrettoEsistente32, 10, 25, 30, 30)
+        e.Graphics.DrawImage(My.Resources.LibrettoEsistente32, 10, 25, 30, 30)
         MyBrush.Dispose()
     End Sub
     Sub ScriveCoordinate(ByVal Nome As String, ByVal EstS As Double, ByVal NordS As Double, ByVal QuotaS As Double, ByVal EstO As Double, ByVal NordO As Double, ByVal QuotaO As Double, ByVal LetturaO As Double, ByVal Az As Double)
