@@ -101,9 +101,9 @@ Partial Public Class frm_PaginaLibretto
         Dim newsolidbrush As New SolidBrush(Color.White)
         ' Paints a white band 40 pixels high across the top of the client area. The instruction
         ' label gets the same colour so it blends into the band.
-        Me.CreateGraphics.FillRectangle(newsolidbrush, 0, 0, Me.ClientRectangle.Width, 40)
+        e.Graphics.FillRectangle(newsolidbrush, 0, 0, Me.ClientRectangle.Width, 40)
         lbl_istruz.BackColor = newsolidbrush.Color
-        Me.CreateGraphics.DrawImage(My.Resources.LibrettoEsistente32, 10, 5, 30, 30)
+        e.Graphics.DrawImage(My.Resources.LibrettoEsistente32, 10, 5, 30, 30)
 
         newsolidbrush.Dispose()
 
@@ -572,6 +572,7 @@ Partial Public Class frm_PaginaLibretto
             ' effect at once.
             ScrivePagina()
         End If
+        parametri.Dispose()
     End Sub
 
 
