@@ -182,16 +182,16 @@ Public Class frm_ParametriLibretto
 
         ' The local sphere is computed after Leggeellissoidi has set AsseMaggiore and Flat for the
         ' saved ellipsoid.
-        CalcolaSferaLocale()
-
-        ComboBoxEllissoidi.Text = NomeEllissoide
-        TextBoxSferaLocale.Text = MyOutFormat(RaggioSferaLocale, "0.000", 0)
-
         LatitudineApprossimata = My.Settings.LatitudineApprossimata
         ' A stored 0 counts as unset, so a latitude of exactly 0 is always replaced by 45.
         If LatitudineApprossimata = 0 Then
             LatitudineApprossimata = 45.0#
         End If
+        CalcolaSferaLocale()
+
+        ComboBoxEllissoidi.Text = NomeEllissoide
+        TextBoxSferaLocale.Text = MyOutFormat(RaggioSferaLocale, "0.000", 0)
+
         TextBoxLatitudine.Text = MyOutFormat(LatitudineApprossimata, "0.00000000", 0)
 
         ' These lists are drop-down only. A stored pattern that matches none of the items leaves
@@ -503,9 +503,9 @@ Public Class frm_ParametriLibretto
         Dim brush As New SolidBrush(Color.White)
         ' This paints a white header band 40 pixels high behind the title label. The label gets
         ' the same colour so it blends with the band.
-        Me.CreateGraphics.FillRectangle(brush, 0, 0, Me.ClientRectangle.Width, 40)
+        e.Graphics.FillRectangle(brush, 0, 0, Me.ClientRectangle.Width, 40)
         lbl_istruz.BackColor = brush.Color
-        Me.CreateGraphics.DrawImage(My.Resources.LibrettoEsistente32, 10, 5, 30, 30)
+        e.Graphics.DrawImage(My.Resources.LibrettoEsistente32, 10, 5, 30, 30)
         brush.Dispose()
     End Sub
 
