@@ -488,6 +488,7 @@ Partial Public Class frm_leggeFileLibretto
             ' are shown.
             MediaPunti()
             ScriveInGrigliaPunti()
+            Me.Cursor = Cursors.Default
 
         End If
         Noclick = False
