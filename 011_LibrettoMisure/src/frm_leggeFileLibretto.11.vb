@@ -253,7 +253,7 @@ Partial Public Class frm_leggeFileLibretto
                             CorreggeTutteMisure(EccTrasversale, EccOrizzontale, Temperatura, Pressione, Hstaz, Hprisma, QuotaStazione, Quota, LetturaOmedia, LetturaVdestra, LetturaVsinistra, LetturaVmedia, DistzenDestra, DistzenSinistra, DistanzaMedia, DistanzaZenDestra, DistanzaZenSinistra, DtOrizzontale, Dislivello, CostantePrisma)
                             AttivoPunto = 0
                             If FuoriT = True Then
-                                IncreContaf(NomeStazione, PuntoLibretto, ContaStazioni, ContaPunti, 0)
+                                IncreContaf(NomeStazione, PuntoLibretto, ContaStazioni, Indice, 0)
                                 LettureFuoriTolleranza(contaFt - 1).TipoMisura = 0
                                 AttivoPunto = -2
                             End If
@@ -486,7 +486,7 @@ Partial Public Class frm_leggeFileLibretto
                 myStream.WriteLine(RigheTab.ToString)       'può inserire quale riga. Per ora solo una riga
                 myStream.WriteLine("4")                     'colonna
                 If ComeRappresento = 0 Then
-                    Appoggio = MyOutFormat(FieldBook(Contas - 1).LVmedia(Cp - 1), Dec_LO, 0)
+                    Appoggio = MyOutFormat(FieldBook(Contas - 1).LVmedia(Cp - 1), Dec_LV, 0)
                 Else
                     ConverteInSessagesimale(FieldBook(Contas - 1).LVmedia(Cp - 1), Dec_Sec, Appoggio)
                 End If
