@@ -63,11 +63,15 @@ Partial Public Class frm_leggeFileLibretto
                 nomeFile = ""
             End If
             If nomeFile <> "" Then
-                ContaReport += 1
-                ReDim Preserve ListaReport(ContaReport - 1)
                 ' Entries are stored lowercased and relative to the job folder. For example,
                 ' c:\job\rep1.prt becomes rep1.prt when the folder is c:\job\.
-                ListaReport(ContaReport - 1) = Replace(nomeFile.ToLower, CartellaLavoroAttuale.ToLower, "")
+                Dim nomeRel As String = Replace(nomeFile.ToLower, CartellaLavoroAttuale.ToLower, "")
+                For k As Integer = 0 To ContaReport - 1
+                    If String.Equals(ListaReport(k), nomeRel, StringComparison.OrdinalIgnoreCase) Then Exit Sub
+                Next
+                ContaReport += 1
+                ReDim Preserve ListaReport(ContaReport - 1)
+                ListaReport(ContaReport - 1) = nomeRel
                 ' AllReport keeps every entry followed by "|", for example "rep1.prt|rep2.prt|".
                 AllReport &= ListaReport(ContaReport - 1) & "|"
             End If
