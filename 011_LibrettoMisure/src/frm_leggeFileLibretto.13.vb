@@ -67,6 +67,8 @@ Partial Public Class frm_leggeFileLibretto
                     ' stored in the book.
                     VarGlobal.CorreggeTutteMisure(VarGlobal.FieldBook(Conta - 1).ECCtrasversale(j - 1), VarGlobal.FieldBook(Conta - 1).ECCorizzontale(j - 1), VarGlobal.FieldBook(Conta - 1).Temperatura(j - 1), VarGlobal.FieldBook(Conta - 1).Pressione(j - 1), VarGlobal.FieldBook(Conta - 1).HsStazione, VarGlobal.FieldBook(Conta - 1).HpPunto(j - 1), VarGlobal.FieldBook(Conta - 1).CoordinateStazione.z, VarGlobal.FieldBook(Conta - 1).CoordinatePunto(j - 1).z, VarGlobal.FieldBook(Conta - 1).LOmedia(j - 1), VarGlobal.FieldBook(Conta - 1).LOcorretta(j - 1), VarGlobal.FieldBook(Conta - 1).LOcalcolo(j - 1), VarGlobal.FieldBook(Conta - 1).LVmedia(j - 1), VarGlobal.FieldBook(Conta - 1).LVcorretta(j - 1), VarGlobal.FieldBook(Conta - 1).LVcalcolo(j - 1), VarGlobal.FieldBook(Conta - 1).DTmedia(j - 1), VarGlobal.FieldBook(Conta - 1).DTcorretta(j - 1), VarGlobal.FieldBook(Conta - 1).DTcalcolo(j - 1), DtOrizzontale, Dislivello, CostantePrisma)
                     LetturaOrizzontaleInv = VarGlobal.FieldBook(Conta - 1).LOrovescia(j - 1)
+                    LetturaVerticale = VarGlobal.FieldBook(Conta - 1).LVdiritta(j - 1)
+                    LetturaVerticaleInv = VarGlobal.FieldBook(Conta - 1).LVrovescia(j - 1)
                 End If
                 ' Sums and counters restart for each point, and the first reading seeds them only
                 ' with the values it actually has.
