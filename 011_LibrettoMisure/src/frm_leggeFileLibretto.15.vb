@@ -184,6 +184,7 @@ Partial Public Class frm_leggeFileLibretto
                                 MessageBox.Show(FileLibretto & " " & GetMsg(40091), GetMsg(458), MessageBoxButtons.OK, MessageBoxIcon.Warning)
                             End If
                         End If
+                        SaveFileDialog1.Dispose()
 
                 End Select
 
