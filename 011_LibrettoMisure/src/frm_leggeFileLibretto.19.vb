@@ -134,6 +134,7 @@ Partial Public Class frm_leggeFileLibretto
         frmRip.lbl_istruz.Text = MsgLoader.GetMsg(40102)
 
         frmRip.ShowDialog()
+        frmRip.Dispose()
 
 
 
@@ -154,6 +155,7 @@ Partial Public Class frm_leggeFileLibretto
 
 
         frmRip.ShowDialog()
+        frmRip.Dispose()
 
     End Sub
 
@@ -232,6 +234,8 @@ Partial Public Class frm_leggeFileLibretto
             End Try
 
             If contastaz = 0 Then
+                lettore.Close()
+                CancellaUltimoUndo(ContaUndo)
                 Exit Sub
             End If
 
@@ -252,6 +256,8 @@ Partial Public Class frm_leggeFileLibretto
                     Cz = Val(StrEstr(3).Trim.Replace(",", "."))
                     If quanticampi = 5 Then
                         Info = StrEstr(4).Trim
+                    Else
+                        Info = ""
                     End If
 
                     punto_aggiornato = False
@@ -455,6 +461,8 @@ Partial Public Class frm_leggeFileLibretto
 
                     End If
 
+                    M_modcoord.Close()
+                    M_modcoord.Dispose()
                 End If
             End If
         Next
