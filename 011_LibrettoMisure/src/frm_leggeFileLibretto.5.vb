@@ -54,7 +54,7 @@ Partial Public Class frm_leggeFileLibretto
                 ' size until Ridimensiona.
                 Do
                     p = p + 1
-                    If p >= NumeroPuntiStazione Then
+                    If p > NumeroPuntiStazione Then
                         Exit Do
                     End If
                     If FieldBook(s - 1).AttivoPunto(p - 1) = 1 And (FieldBook(s - 1).NomePunto(p - 1) <> "") Then
@@ -62,6 +62,7 @@ Partial Public Class frm_leggeFileLibretto
                             SlittaMenoUno(s, t)
                         Next
                         NumeroPuntiStazione = NumeroPuntiStazione - 1
+                        p = p - 1
                     End If
                 Loop
                 ' The arrays are resized only when something was removed.
@@ -104,11 +105,11 @@ Partial Public Class frm_leggeFileLibretto
         ' Paints a white band 40 pixels high starting at y 20, and gives the two labels the same
         ' colour so they blend into it.
         Dim BrushAzzurro As New SolidBrush(Color.White)
-        Me.CreateGraphics.FillRectangle(BrushAzzurro, 0, 20, Me.ClientRectangle.Width, 40)
+        e.Graphics.FillRectangle(BrushAzzurro, 0, 20, Me.ClientRectangle.Width, 40)
         lbl_istruz.BackColor = BrushAzzurro.Color
         LabelMessaggio.BackColor = BrushAzzurro.Color
 
-        Me.CreateGraphics.DrawImage(My.Resources.LibrettoEsistente32, 10, 25, 30, 30)
+        e.Graphics.DrawImage(My.Resources.LibrettoEsistente32, 10, 25, 30, 30)
         BrushAzzurro.Dispose()
     End Sub
 
