@@ -71,12 +71,13 @@ Partial Public Class frm_leggeFileLibretto
         Dim k As Integer
 
 
-        ' If the report file cannot be created, the error is swallowed and reading goes on.
+        ' If the report file cannot be created, reading goes on without the report.
         Try
             If ScriveReport Then
                 myStream = New StreamWriter(ThpTempDir & "\reportlib_2.prt")
             End If
         Catch ex As Exception
+            ScriveReport = False
         End Try
 
         'Imposto contatori
@@ -356,13 +357,16 @@ Partial Public Class frm_leggeFileLibretto
             Else
                 MediaPunti()
                 ScriveInGrigliaPunti()
+                Me.Cursor = Cursors.Default
 
             End If
 
         Catch ex As Exception
-
+            Me.Cursor = Cursors.Default
+            If ScriveReport AndAlso myStream IsNot Nothing Then myStream.Dispose()
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
-        ' This runs even when the final step failed, because the exception above is swallowed.
+        ' This runs even when the final step failed, because the exception above is handled here.
         Noclick = False
     End Sub
 End Class
