@@ -58,17 +58,17 @@ Partial Public Class frm_leggeFileLibretto
 
         Try
             If ScriveReport Then
-                ' A failure to create the report file is swallowed, and writing still goes through
-                ' myStream later.
+                ' A failure to create the report file turns report writing off for this read.
                 myStream = New StreamWriter(ThpTempDir & "\reportlib_2.prt")
             End If
         Catch ex As Exception
+            ScriveReport = False
         End Try
 
         RigheTab = 3
         ContaStazioni = 0
-        ' The mode is reloaded from the radio button only here. The grid and report choice above
-        ' used the value held before this call, while the branch after the loop uses this one.
+        ' The mode is read from the radio button again here. The caller (btnAvanti) read it just
+        ' before this call, so the grid and report choice above and the branch after the loop agree.
         TrasferisceInLibretto = rbt_Libretto.Checked
         My.Settings.TrasferisceInLibretto = TrasferisceInLibretto
         My.Settings.Save()
@@ -143,7 +143,7 @@ Partial Public Class frm_leggeFileLibretto
                         Catch ex As Exception
                         End Try
                     Case "LS" ' riga battuta di stazione
-                        HStazione = 0
+                        Hstaz = 0
                         Hprisma = 0
                         Try
                             For i = 1 To 2
@@ -198,6 +198,8 @@ Partial Public Class frm_leggeFileLibretto
                         ' and a horizontal reading feed the averages below. When AR and AZ both
                         ' appear, the later field wins.
                         LetturaOrizzontale = -1
+                        LetturaVerticale = -1
+                        DistanzaInclinata = 0
                         Try
                             For i = 1 To id - 1
                                 If StrEstr(i).StartsWith("OP") Then
@@ -382,6 +384,7 @@ Partial Public Class frm_leggeFileLibretto
 
             MediaPunti()
             ScriveInGrigliaPunti()
+            Me.Cursor = Cursors.Default
 
         End If
 
