@@ -65,12 +65,11 @@ Partial Public Class frm_leggeFileLibretto
 
         Dim ContaQuote As Integer
 
-        ' A failure to create the report file is swallowed, so the writer keeps whatever it held
-        ' before.
+        ' A failure to create the report file turns report writing off for this read.
         Try
             If ScriveReport Then myStream = New StreamWriter(ThpTempDir & "\reportlib_2.prt")
         Catch ex As Exception
-
+            ScriveReport = False
         End Try
 
         RigheTab = 3
@@ -178,6 +177,10 @@ Partial Public Class frm_leggeFileLibretto
                                 QuotaPunto = Val(Replace(StrEstr(5), ",", "."))
                                 VarGlobal.QuotaMediaLavoro += QuotaPunto
                                 ContaQuote += 1
+                                ' "C" reads this flag and resets it. It stays set until the next "C"
+                                ' line.
+                                LineaMediata = True
+                                PuntoValido = True
                                 TempoMisura = ""
                                 For Indice = 7 To 12
                                     TempoMisura &= StrEstr(Indice)
@@ -190,10 +193,6 @@ Partial Public Class frm_leggeFileLibretto
                                 End Try
                             Catch ex4 As Exception
                             End Try
-                            ' "C" reads this flag and resets it. It stays set until the next "C"
-                            ' line.
-                            LineaMediata = True
-                            PuntoValido = True
                         Case "C"             'prisma
                             ' A prism line leaves PuntoValido at False from the reset above. Only
                             ' "A", "B" and "F" set it.
@@ -357,6 +356,7 @@ Partial Public Class frm_leggeFileLibretto
             'PATCH PER TRASFERIRE I PUNTI NEL PUNTATORE
             MediaPunti()
             ScriveInGrigliaPunti()
+            Cursor = Cursors.Default
 
         End If
         ' This re-enables click handling on the station list once loading has finished.
