@@ -59,7 +59,7 @@ Partial Class frm_modificaValore
         '
         'btnAvanti
         '
-        Me.btnAvanti.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnAvanti.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnAvanti.Image = CType(resources.GetObject("btnAvanti.Image"), System.Drawing.Image)
         Me.btnAvanti.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.btnAvanti.Location = New System.Drawing.Point(11, 60)
