@@ -59,7 +59,12 @@ Public Class frm_modificaValore
 
                 Try
                     'procede al salvataggio
-                    ValoreNumerico = Val(ValoreFormattato.Replace(",", "."))
+                    Dim Numero As Double
+                    If Double.TryParse(ValoreFormattato.Replace(",", "."), System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, Numero) Then
+                        ValoreNumerico = Numero
+                    Else
+                        Errore = True
+                    End If
 
 
                 Catch ex
