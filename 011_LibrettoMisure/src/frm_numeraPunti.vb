@@ -47,6 +47,7 @@ Public Class frm_numeraPunti
             ' Val gives 0 for non-numeric text. Storing it in an Integer rounds "2.6" to 3 and
             ' "2.5" to 2, and a value out of range such as "3000000000" throws and sets Problema.
             a = Val(txt_incremento.Text.Trim)
+            If a = 0 Then Problema = True
         Catch ex
             problema = True
         End Try
