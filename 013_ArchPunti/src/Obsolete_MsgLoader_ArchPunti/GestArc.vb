@@ -123,6 +123,7 @@ Public Class GestArch
             MessageBox.Show("Errore inaspettato sulla lettura dell'archivio" & vbCrLf & ex.Message, "Attenzione", _
                            MessageBoxButtons.OK, MessageBoxIcon.Warning)
             sqConnect.Close()
+            sqCommand.Dispose()
             sqConnect.Dispose()
             Return False
         End Try
@@ -247,7 +248,7 @@ Public Class GestArch
         ' Exactly three parts are required (degrees, minutes, seconds). A value without seconds
         ' returns 0.
         If NumCr <> 3 Then Return 0
-        Deg = CInt(StrEstr(0).Trim)
+        Deg = CInt(Val(StrEstr(0).Trim))
         Min = Val(StrEstr(1).Trim)
         Sec = Val(StrEstr(2).Trim)
         Min /= 60
