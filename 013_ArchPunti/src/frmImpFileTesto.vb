@@ -55,19 +55,22 @@ Public Class frmImpFileTesto
         OpenDialog.Dispose()
         ' This also runs when the dialog is cancelled, so a path already in txt_file is reloaded
         ' into the preview.
-        If Me.txt_file.Text.Trim <> "" Then
+        If Me.txt_file.Text.Trim <> "" AndAlso File.Exists(Me.txt_file.Text.Trim) Then
             Dim FileLetto As StreamReader
             Dim Stringa As String
 
             ListBoxShow.Items.Clear()
             ' Encoding.Default is the system ANSI code page.
             FileLetto = New StreamReader(txt_file.Text.Trim, System.Text.Encoding.Default)
-            Do Until FileLetto.EndOfStream
-                Stringa = FileLetto.ReadLine()
-                ListBoxShow.Items.Add(Stringa)
-            Loop
-            FileLetto.Close()
-            FileLetto.Dispose()
+            Try
+                Do Until FileLetto.EndOfStream
+                    Stringa = FileLetto.ReadLine()
+                    ListBoxShow.Items.Add(Stringa)
+                Loop
+            Finally
+                FileLetto.Close()
+                FileLetto.Dispose()
+            End Try
         End If
     End Sub
 
