@@ -34,10 +34,10 @@ Public Class frmImportUtility
         Dim BianchetMe As New SolidBrush(Color.White)
         ' Paints a white band 60 pixels high behind the logo; the instruction label takes the same
         ' colour so it blends into the band.
-        CreateGraphics.FillRectangle(BianchetMe, 0, 0, _
+        e.Graphics.FillRectangle(BianchetMe, 0, 0, _
             ClientRectangle.Width, 60)
         lbl_istruz.BackColor = BianchetMe.Color
-        CreateGraphics.DrawImage(My.Resources.wizard, 10, 4, 47, 53)
+        e.Graphics.DrawImage(My.Resources.wizard, 10, 4, 47, 53)
         BianchetMe.Dispose()
     End Sub
 
@@ -85,12 +85,22 @@ Public Class frmImportUtility
         Next
         NomeFile = Path.Combine(Percorso, Path.GetFileName(NomeFile))
         ' File.Copy without the overwrite flag throws if the target exists, so any file of the
-        ' same name is deleted first.
-        If File.Exists(NomeFile) Then
-            File.Delete(NomeFile)
-        End If
-        ' Copies from the same trimmed text the file name was taken from.
-        File.Copy(txt_file.Text.Trim, NomeFile)
+        ' same name is deleted first, unless it is the source file itself.
+        Try
+            If String.Compare(Path.GetFullPath(txt_file.Text.Trim), Path.GetFullPath(NomeFile), True) <> 0 Then
+                If File.Exists(NomeFile) Then
+                    File.Delete(NomeFile)
+                End If
+                ' Copies from the same trimmed text the file name was taken from.
+                File.Copy(txt_file.Text.Trim, NomeFile)
+            End If
+        Catch ex As IOException
+            MessageBox.Show(ex.Message, AppShared.MsgLoader.GetMsg(458), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        Catch ex As UnauthorizedAccessException
+            MessageBox.Show(ex.Message, AppShared.MsgLoader.GetMsg(458), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End Try
         MessageBox.Show(txt_file.Text & " " & AppShared.MsgLoader.GetMsg(10564), AppShared.MsgLoader.GetMsg(458), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Close()
         Dispose()
