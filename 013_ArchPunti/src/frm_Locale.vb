@@ -86,9 +86,9 @@ Public Class frm_Locale
                 End If
             Next i
             ' Floor(x + 0.5) rounds halves up, for example 12.5 becomes 13. The divisor is
-            ' AllPoint, the count of all points. QuotaMedia is an Integer, so each addition stores
+            ' CountQuota, the count of points with a valid height. QuotaMedia is an Integer, so each addition stores
             ' a whole number.
-            QuotaMedia = CInt(Math.Floor(QuotaMedia / AllPoint + 0.5))
+            If CountQuota > 0 Then QuotaMedia = CInt(Math.Floor(QuotaMedia / CountQuota + 0.5))
 
             aLocPtRec = mGivenPts.GetAt(0, True)
             TextBoxNome.Text = aLocPtRec.name
@@ -278,9 +278,9 @@ Public Class frm_Locale
         'Al termine della chiamate a queste procedure, grafica adattata
 
         Dim spazzola As New SolidBrush(Color.White) 'Creation nouvel toolbrush pour la propriété ‘FillRectangle’
-        Me.CreateGraphics().FillRectangle(spazzola, 0, 0, Me.ClientRectangle.Width, 60) 'La fenêtre est remplie de votre couleur, vous devrez changer quelques variables pour ajuster vos besoins, les chiffres peuvent être placés dans le code de votre caprice, ils représentent la taille en pixels d'un objet.
+        e.Graphics.FillRectangle(spazzola, 0, 0, Me.ClientRectangle.Width, 60) 'La fenêtre est remplie de votre couleur, vous devrez changer quelques variables pour ajuster vos besoins, les chiffres peuvent être placés dans le code de votre caprice, ils représentent la taille en pixels d'un objet.
         lbl_istruz.BackColor = spazzola.Color
-        Me.CreateGraphics().DrawImage(My.Resources.Globo48, 10, 4, 53, 53)
+        e.Graphics.DrawImage(My.Resources.Globo48, 10, 4, 53, 53)
 
         'suppressione dell'oggetto con il termine dell'immagine
         spazzola.Dispose()
@@ -445,11 +445,11 @@ Public Class frm_Locale
 
 
             If quotalnQuota Then
-                ' Scales the plane offsets up to the origin height; with Ng near 6 380 000 m and a
+                ' Scales the plane offsets up to the mean height; with Ng near 6 380 000 m and a
                 ' height of 100 m the factor is about 1.0000157, so 1000 m becomes about 1000.016
                 ' m.
-                l1 = (Ng + locQuotaPti) / Ng * l1
-                l2 = (Ng + locQuotaPti) / Ng * l2
+                l1 = (Ng + H0loc) / Ng * l1
+                l2 = (Ng + H0loc) / Ng * l2
             End If
 
             ' Converts the offsets into a distance and a direction U. The last two lines show U is
