@@ -94,41 +94,44 @@ Public Class PregeoCls
         Cursor.Current = Cursors.WaitCursor
 
         Dim fileDatComu As New IO.StreamReader(DrasanexDirRes + "\misurate\comuni.dat", System.Text.Encoding.Default)
-        Dim coNumerico, StriAppo, StriProd, StriComune, StriProvin, nfoglio As String
-        ' A five-character code keeps its first four characters, so "12345" becomes "1234". Other
-        ' lengths pass unchanged.
-        coNumerico = StrEstr(2)
-        If coNumerico.Length = 5 Then
-            coNumerico = coNumerico.Substring(0, 4)
-        End If
-        ' The sheet part is cut to at most three characters. Then up to two leading zeros are
-        ' dropped, so "007" becomes "7" and "012" becomes "12".
-        StrEstr(1) = Microsoft.VisualBasic.Left(StrEstr(1), 3)
-        If StrEstr(1).StartsWith("0") Then
-            StrEstr(1) = StrEstr(1).Substring(1)
-        End If
-        If StrEstr(1).StartsWith("0") Then
-            StrEstr(1) = StrEstr(1).Substring(1)
-        End If
-        nfoglio = StrEstr(1)
-
-        Do While Not fileDatComu.EndOfStream
-            StriAppo = fileDatComu.ReadLine
-            ' Records are fixed-width: the code is in columns 56-60, the town name in columns 6-55
-            ' and the province in the last three characters. Only the first match opens a page.
-            ' With no match, nothing opens and no message is shown.
-            If coNumerico = UCase(Trim(Mid(StriAppo, 56, 5))) Then
-                StriComune = UCase(Trim(Mid(StriAppo, 6, 50)))
-                StriProvin = UCase(Trim(Microsoft.VisualBasic.Right(StriAppo, 3)))
-                ' StriConnect is used as the URL prefix and must end where the query parameters
-                ' begin. The values are appended as they are.
-                StriProd = StriConnect + "provincia=" + StriProvin + "&comune=" + StriComune & "&co=" + coNumerico + "&foglio=" + nfoglio
-                ApriURL(StriProd)
-                Exit Do
+        Try
+            Dim coNumerico, StriAppo, StriProd, StriComune, StriProvin, nfoglio As String
+            ' A five-character code keeps its first four characters, so "12345" becomes "1234". Other
+            ' lengths pass unchanged.
+            coNumerico = StrEstr(2)
+            If coNumerico.Length = 5 Then
+                coNumerico = coNumerico.Substring(0, 4)
             End If
-        Loop
-        fileDatComu.Close()
-        fileDatComu.Dispose()
+            ' The sheet part is cut to at most three characters. Then up to two leading zeros are
+            ' dropped, so "007" becomes "7" and "012" becomes "12".
+            StrEstr(1) = Microsoft.VisualBasic.Left(StrEstr(1), 3)
+            If StrEstr(1).StartsWith("0") Then
+                StrEstr(1) = StrEstr(1).Substring(1)
+            End If
+            If StrEstr(1).StartsWith("0") Then
+                StrEstr(1) = StrEstr(1).Substring(1)
+            End If
+            nfoglio = StrEstr(1)
+
+            Do While Not fileDatComu.EndOfStream
+                StriAppo = fileDatComu.ReadLine
+                ' Records are fixed-width: the code is in columns 56-60, the town name in columns 6-55
+                ' and the province in the last three characters. Only the first match opens a page.
+                ' With no match, nothing opens and no message is shown.
+                If coNumerico = UCase(Trim(Mid(StriAppo, 56, 5))) Then
+                    StriComune = UCase(Trim(Mid(StriAppo, 6, 50)))
+                    StriProvin = UCase(Trim(Microsoft.VisualBasic.Right(StriAppo, 3)))
+                    ' StriConnect is used as the URL prefix and must end where the query parameters
+                    ' begin. The values are appended as they are.
+                    StriProd = StriConnect + "provincia=" + StriProvin + "&comune=" + StriComune & "&co=" + coNumerico + "&foglio=" + nfoglio
+                    ApriURL(StriProd)
+                    Exit Do
+                End If
+            Loop
+        Finally
+            fileDatComu.Close()
+            fileDatComu.Dispose()
+        End Try
         Cursor.Current = Cursors.Default
     End Sub
 
@@ -153,30 +156,33 @@ Public Class PregeoCls
 
             Dim fil2 As SQLiteDataReader = SQLLiteCmd.ExecuteReader()
             Dim trovato As Boolean = False
+            Try
 
-            Do While fil2.Read
-                If fil2("IDLibretto") = idLibPregeo Then
-                    Stato = fil2("Stato")
-                    Protocollo = fil2("Protocollo")
-                    Natura = fil2("Natura")
-                    EstrattoAssociato = fil2("EstrattoAssociato")
-                    NomeFileEstrattoEMP = fil2("NomeFileEstrattoEMP")
-                    Nomedat = fil2("Nomedat")
-                    Datae = fil2("Datae")
-                    dat = fil2("dat")
-                    Diagnostici = fil2("diagnostici")
-                    ' Stored diagnostics use "~" as the line separator.
-                    Diagnostici = Diagnostici.Replace("~", vbCrLf)
-                    StriAgg = fil2("agg")
-                    trovato = True
-                    Exit Do
-                End If
-            Loop
+                Do While fil2.Read
+                    If fil2("IDLibretto") = idLibPregeo Then
+                        Stato = If(IsDBNull(fil2("Stato")), "", fil2("Stato"))
+                        Protocollo = If(IsDBNull(fil2("Protocollo")), "", fil2("Protocollo"))
+                        Natura = If(IsDBNull(fil2("Natura")), "", fil2("Natura"))
+                        EstrattoAssociato = If(IsDBNull(fil2("EstrattoAssociato")), 0, fil2("EstrattoAssociato"))
+                        NomeFileEstrattoEMP = If(IsDBNull(fil2("NomeFileEstrattoEMP")), "", fil2("NomeFileEstrattoEMP"))
+                        Nomedat = If(IsDBNull(fil2("Nomedat")), "", fil2("Nomedat"))
+                        Datae = If(IsDBNull(fil2("Datae")), "", fil2("Datae"))
+                        dat = If(IsDBNull(fil2("dat")), "", fil2("dat"))
+                        Diagnostici = If(IsDBNull(fil2("diagnostici")), "", fil2("diagnostici"))
+                        ' Stored diagnostics use "~" as the line separator.
+                        Diagnostici = Diagnostici.Replace("~", vbCrLf)
+                        StriAgg = If(IsDBNull(fil2("agg")), "", fil2("agg"))
+                        trovato = True
+                        Exit Do
+                    End If
+                Loop
 
-            fil2.Close()
-            SQLLiteCmd.Dispose()
-            SQLLiteConn.Close()
-            SQLLiteConn.Dispose()
+            Finally
+                fil2.Close()
+                SQLLiteCmd.Dispose()
+                SQLLiteConn.Close()
+                SQLLiteConn.Dispose()
+            End Try
 
             Cursor.Current = Cursors.Default
             Return trovato
