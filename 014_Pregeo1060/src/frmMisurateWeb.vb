@@ -11,6 +11,10 @@ Public Class frmMisurateWeb
     Private WithEvents TCP As New WebClient
 
     Private Sub frmMisurateWeb_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        RemoveHandler TCP.DownloadFileCompleted, AddressOf PrgComplete
+        RemoveHandler TCP.DownloadProgressChanged, AddressOf PrgChngd
+        TCP.CancelAsync()
+        TCP.Dispose()
         MyBase.Dispose()
     End Sub
 
@@ -147,6 +151,9 @@ Public Class frmMisurateWeb
         If e.Cancelled = True Then
             'Download interrotto prima della fine
             MessageBox.Show("Errore! Il download non è stato completato!", "Errore!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        ElseIf e.Error IsNot Nothing Then
+            'Download terminato con errore
+            MessageBox.Show("Errore!" & vbCrLf & e.Error.Message, "Errore", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Else
             'Download completato
             MessageBox.Show("Il Download è stato completato con successo!", "Download Completo", MessageBoxButtons.OK, MessageBoxIcon.Information)
