@@ -32,10 +32,10 @@ Partial Public Class frm_firma
         Dim brush As SolidBrush = New SolidBrush(Color.White)
         ' This paints a white header band over the top 60 px, above LblTit at y = 63. The
         ' instruction label takes the same colour so it blends into the band.
-        CreateGraphics().FillRectangle(brush, 0, 0, Me.ClientRectangle.Width, 60)
+        e.Graphics.FillRectangle(brush, 0, 0, Me.ClientRectangle.Width, 60)
         lbl_istruz.BackColor = brush.Color
 
-        CreateGraphics().DrawImage(My.Resources.firma_48, 10, 4, 48, 48)
+        e.Graphics.DrawImage(My.Resources.firma_48, 10, 4, 48, 48)
 
         brush.Dispose()
 
