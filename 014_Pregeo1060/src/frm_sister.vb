@@ -1,5 +1,6 @@
 Public Class frm_sister
     Private _SisterURL As String
+    Private _ChiusuraInCorso As Boolean
 
     Property SisterURL() As String
         Get
@@ -84,12 +85,11 @@ Public Class frm_sister
             If Not Me.WebBrowser.IsBusy Then
                 ' Click su collegamento di chiusura sessioni aperte a quell'User.
                 For Each Elemento As HtmlElement In Me.WebBrowser.Document.GetElementsByTagName("A")
-                    If Elemento.OuterHtml.Contains("CloseSessions") And Elemento.OuterHtml.Contains("accedi_ar") Then Elemento.InvokeMember("click") : Exit For
+                    If Elemento.OuterHtml.Contains("CloseSessions") And Elemento.OuterHtml.Contains("accedi_ar") Then Elemento.InvokeMember("click") : Me._ChiusuraInCorso = True : Exit For
                 Next
-                ' The form closes only after this 500 ms pause. The UI thread is blocked for that
-                ' time.
-                System.Threading.Thread.Sleep(500)
-                Me.Close()
+                ' The form closes once the page opened by the click has loaded, or at once if
+                ' there is no session link to click.
+                If Not Me._ChiusuraInCorso Then Me.Close()
             End If
         Catch ex As Exception
             MessageBox.Show("Errore inaspettato nella chiusura della sessione." & ControlChars.NewLine & ex.Message, "Attenzione", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -191,6 +191,10 @@ Public Class frm_sister
     End Sub
 
     Private Sub WebBrowser_DocumentCompleted(sender As Object, e As WebBrowserDocumentCompletedEventArgs) Handles WebBrowser.DocumentCompleted
+        If Me._ChiusuraInCorso Then
+            Me.Close()
+            Exit Sub
+        End If
         ' The label shows the state of the last completed document.
         If AccessoEseguito() Then
             LblConn.Visible = True
