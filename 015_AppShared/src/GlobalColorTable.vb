@@ -29,34 +29,37 @@ Public Module GlobalColorTable
                 Exit Sub
             End If
             Dim Tr As New StreamReader(FolderSetter.GetDataFolder() + "cadrgb.txt", Encoding.Default)
-            Dim Stri As String
-            Dim i As Integer = 0
-            Dim r, g, b As Integer
-            While Not Tr.EndOfStream
-                Stri = Tr.ReadLine
-                ' Only lines with exactly four fields count, so "x;10;20;30" gives RGB 10,20,30;
-                ' other lines are skipped without using a slot.
-                If estrai(";", Stri) = 4 Then
-                    r = Convert.ToInt32(StrEstr(1))
-                    g = Convert.ToInt32(StrEstr(2))
-                    b = Convert.ToInt32(StrEstr(3))
-                    ColorTable(i) = Color.FromArgb(r, g, b)
-                    i = i + 1
-                    ' Stop at 262 entries so i stays within the array; extra lines are ignored.
-                    If i >= 262 Then
-                        Exit While
+            Try
+                Dim Stri As String
+                Dim i As Integer = 0
+                Dim r, g, b As Integer
+                While Not Tr.EndOfStream
+                    Stri = Tr.ReadLine
+                    ' Only lines with exactly four fields count, so "x;10;20;30" gives RGB 10,20,30;
+                    ' other lines are skipped without using a slot.
+                    If estrai(";", Stri) = 4 Then
+                        r = Convert.ToInt32(StrEstr(1))
+                        g = Convert.ToInt32(StrEstr(2))
+                        b = Convert.ToInt32(StrEstr(3))
+                        ColorTable(i) = Color.FromArgb(r, g, b)
+                        i = i + 1
+                        ' Stop at 262 entries so i stays within the array; extra lines are ignored.
+                        If i >= 262 Then
+                            Exit While
+                        End If
                     End If
-                End If
-            End While
+                End While
 
-            'Carico il mio colore per la grafica selezionata
-            If sfondografica = 0 Or sfondografica = 256 Or sfondografica = 257 Or sfondografica = 258 Then
-                ColorTable(7) = Color.White
-            Else
-                ColorTable(7) = Color.Black
-            End If
-            Tr.Close()
-            Tr.Dispose()
+                'Carico il mio colore per la grafica selezionata
+                If sfondografica = 0 Or sfondografica = 256 Or sfondografica = 257 Or sfondografica = 258 Then
+                    ColorTable(7) = Color.White
+                Else
+                    ColorTable(7) = Color.Black
+                End If
+            Finally
+                Tr.Close()
+                Tr.Dispose()
+            End Try
         End Sub
 
         ''' <summary>
