@@ -16,9 +16,9 @@ Friend Module NumFormat
             System.Globalization.CultureInfo.CurrentUICulture
         Public Shared nfi As System.Globalization.NumberFormatInfo = CType(UI_Culture.GetFormat(GetType(NumberFormatInfo)), NumberFormatInfo)
         Public Shared Function Double2Str(ByVal value As Double, ByVal numDecs As Integer) As String
-            ' The format string is "0", the culture's separator, then numDecs zeros.
-            Dim numberformatstr As String = "0" & nfi.NumberDecimalSeparator & New String("0"c, numDecs)
-            Return value.ToString(numberformatstr)
+            ' The format string is "0", the decimal point placeholder, then numDecs zeros; nfi supplies the culture's separator.
+            Dim numberformatstr As String = "0." & New String("0"c, numDecs)
+            Return value.ToString(numberformatstr, nfi)
         End Function
     End Class
     Public Class NonLocalized
@@ -29,7 +29,7 @@ Friend Module NumFormat
             ' With numDecs = 2 this builds "0.00", so 3.14159 is rounded to two decimals with
             ' at least one integer digit.
             Dim numberformatstr As String = "0" & nfi.NumberDecimalSeparator & New String("0"c, numDecs)
-            Return value.ToString(numberformatstr)
+            Return value.ToString(numberformatstr, nfi)
         End Function
     End Class
 
