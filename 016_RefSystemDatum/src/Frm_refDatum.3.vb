@@ -501,6 +501,8 @@ Partial Public Class Frm_refDatum
         Dim NomeSistema As String
         NomeSistema = Trim(ComboBoxCoumtry.Text)
         If NomeSistema = "" Then
+            noCheck = False
+            Cursor = Cursors.Default
             Exit Sub
         End If
         NomeSys = NomeSistema
@@ -563,10 +565,10 @@ Partial Public Class Frm_refDatum
                         ProjName = ProjName & " / " & datumname
                     End If
                     ComboBoxNomi.Items.Add(ProjName)
-                    ' The row ID becomes a 1-based item index below. Items(posEnd - 1) is the
-                    ' matching entry only when IDs run 1, 2, 3… in the same order as the added
-                    ' items. If nothing matches, posEnd stays 1 and the first entry is shown.
-                    If ProjName = NomeCombo Then posEnd = Val(ID)
+                    ' posEnd takes the 1-based index of the item just added, so Items(posEnd - 1)
+                    ' is the matching entry. If nothing matches, posEnd stays 1 and the first
+                    ' entry is shown.
+                    If ProjName = NomeCombo Then posEnd = ComboBoxNomi.Items.Count
                 End If
                 SQLdr.Read()
             Catch ex As Exception
