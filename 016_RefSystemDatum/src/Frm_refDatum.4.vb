@@ -205,11 +205,11 @@ Partial Public Class Frm_refDatum
     ''' <summary>
     ''' Reads a file of five-line records: name, latitude text, longitude text, origin type, and
     ''' "Dx,Dy". Records fill CatastoItaliano from index 1, and index 0 is never written. A last
-    ''' line with no comma makes riga(1) fail. The empty Catch then stops before anything is
-    ''' added to the list box.
+    ''' line with no comma makes riga(1) fail. The Catch then releases the file and stops before
+    ''' anything is added to the list box.
     ''' </summary>
     Public Sub MostraOrigini(ByVal Fileorigini As String)
-        Dim LeggiOrigini As StreamReader
+        Dim LeggiOrigini As StreamReader = Nothing
         Dim latitudine As Double
         Dim longitudine As Double
         Dim riga As String()
@@ -264,12 +264,13 @@ Partial Public Class Frm_refDatum
 
             End If
         Catch ex As Exception
+            If LeggiOrigini IsNot Nothing Then LeggiOrigini.Dispose()
         End Try
     End Sub
 
     ''' <summary>
     ''' noCheck stops this handler from running again while it is already running. It is set
-    ''' here and cleared before the grid branch and the lookup path return.
+    ''' here and cleared before the grid branch, the cadastre branch and the lookup path return.
     ''' </summary>
     Private Sub ComboBoxNomi_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxNomi.SelectedIndexChanged
         If noCheck = True Then
@@ -325,6 +326,7 @@ Partial Public Class Frm_refDatum
                 Me.Cursor = Windows.Forms.Cursors.Default
                 MessageBox.Show(nFile & " " & MsgLoader.GetMsg(10416), MsgLoader.GetMsg(458), MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
             End If
+            noCheck = False
             Exit Sub
         End If
 
@@ -351,9 +353,9 @@ Partial Public Class Frm_refDatum
         'set up a Drawing Surface on the form (a "canvas")
         'Draw the rectangle using the specified fill color and screen position
 
-        Me.CreateGraphics().FillRectangle(brush, 0, 0, Me.ClientRectangle.Width, 60)
+        e.Graphics.FillRectangle(brush, 0, 0, Me.ClientRectangle.Width, 60)
         lbl_istruz.BackColor = brush.Color
-        Me.CreateGraphics().DrawImage(My.Resources.Globo48, 10, 4, 53, 53)
+        e.Graphics.DrawImage(My.Resources.Globo48, 10, 4, 53, 53)
         brush.Dispose() 'release the brush
     End Sub
 
