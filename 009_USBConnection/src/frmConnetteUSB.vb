@@ -363,9 +363,9 @@ Public Class frmConnetteUSB
         Dim br As New System.Drawing.SolidBrush(Color.White)
         ' Paints a white header band 60 pixels tall, and gives the label the same color so it
         ' blends in.
-        Me.CreateGraphics.FillRectangle(br, 0, 0, Me.ClientRectangle.Width, 60)
+        e.Graphics.FillRectangle(br, 0, 0, Me.ClientRectangle.Width, 60)
         lbl_istruz.BackColor = br.Color
-        Me.CreateGraphics.DrawImage(My.Resources.USB32, 10, 4, 32, 32)
+        e.Graphics.DrawImage(My.Resources.USB32, 10, 4, 32, 32)
         br.Dispose()
     End Sub
     Private Sub btn_copia_a_computer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_copia_a_computer.Click

@@ -465,9 +465,9 @@ Public Class FrmImpASCII_graf
         Dim brush As New SolidBrush(Color.White)
         ' The top 60 pixels form a white header band. lbl_istruz gets the same colour so it blends
         ' in.
-        Me.CreateGraphics().FillRectangle(brush, 0, 0, Me.ClientRectangle.Width, 60)
+        e.Graphics.FillRectangle(brush, 0, 0, Me.ClientRectangle.Width, 60)
         lbl_istruz.BackColor = brush.Color
-        Me.CreateGraphics().DrawImage(My.Resources.wizard, 10, 4, 47, 53)
+        e.Graphics.DrawImage(My.Resources.wizard, 10, 4, 47, 53)
         brush.Dispose()
     End Sub
 

@@ -533,7 +533,7 @@ Public Class frm_colori
 
         Using pnShadow As New System.Drawing.Pen(System.Drawing.Color.DarkGray, 1)
             ' Draws a single dark gray line along the top edge of the client area.
-            Me.CreateGraphics.DrawLine(pnShadow, 0, 0, ClientRectangle.Width, 0)
+            e.Graphics.DrawLine(pnShadow, 0, 0, ClientRectangle.Width, 0)
         End Using
 
 
@@ -544,7 +544,7 @@ Public Class frm_colori
         ' client area. The 90 degree angle runs the gradient from white at the top to gray at the
         ' bottom.
         Using Gb As New Drawing2D.LinearGradientBrush(r, Color.FromArgb(255, 255, 255, 255), Color.FromArgb(255, 180, 180, 180), 90.0F, False)
-            Me.CreateGraphics.FillRectangle(Gb, r)
+            e.Graphics.FillRectangle(Gb, r)
         End Using
     End Sub
 
