@@ -269,13 +269,16 @@ Public Class ArchPuntiTests
     ''' <summary>
     ''' Document points whose latitudes the archive holds (P2 10" north of P1; P3 not in it): the
     ''' local system from P1 puts P2 about 308.7 m north of it, and the settings stay in the document.
+    ''' P2 has no height, so the mean height offered is P1's archive height.
     ''' </summary>
     <Fact>
     Public Sub SistemaLocaleDaiPuntiDelDocumento()
         For Each n As String In {"P1", "P2", "P3"}
             Dim p As CubeDoc.Types.PuntoTopo = CadHost.Host.Documento.GetPuntiTopo.AddNewPoint()
             p.Nome = n : p.Pos.x = 1000 : p.Pos.y = 2000
+            If n = "P2" Then p.Pos.z = Double.NaN
         Next
+        Dim quotaMedia As String = ""
         Using avvisi As New Avvisi
             Rispondi(Of frm_arch)(Sub(f)
                                       f.Controls.Find("TxtNomeArch", True)(0).Text = "LOC"
@@ -288,13 +291,17 @@ Public Class ArchPuntiTests
                                       Clicca(f, "BtnClose")
                                   End Sub)
             Host.ArchivioPunti(1)
-            Rispondi(Of frm_Locale)(Sub(f) Clicca(f, "btnAvanti"))
+            Rispondi(Of frm_Locale)(Sub(f)
+                                        quotaMedia = f.Controls.Find("TextBoxQ", True)(0).Text
+                                        Clicca(f, "btnAvanti")
+                                    End Sub)
             Host.Esegui("Sistema locale")
         End Using
         Dim p2 As CubeDoc.Types.co3d = CadHost.Host.Documento.GetPuntiTopo.PointByIndex(2).Pos
         Assert.InRange(p2.y - 2000, 308.5, 309)
         Assert.InRange(p2.x - 1000, -0.01, 0.01)
         Assert.Equal(101, p2.z, 3)
+        Assert.Equal("100", quotaMedia)
         Dim s As CubeDoc.CubeRefSys.RefSysParams = CadHost.Host.Documento.GetRefSys.GetRefSysParams(False)
         Assert.Equal(CubeDoc.CubeRefSys.RefSysTypeEnum.Local, s.refSysType)
         Assert.Equal("P1", s.gps_local.NomePunto)
@@ -315,6 +322,14 @@ Public Class ArchPuntiTests
                                               End Sub)
                 Host.Esegui("Importa immagine")
                 Assert.Equal({foto & " " & MsgLoader.GetMsg(10564)}, avvisi.Testi)
+            End Using
+            ' The file already in the data folder, picked again, stays there.
+            Using avvisi As New Avvisi
+                Rispondi(Of frmImportUtility)(Sub(f)
+                                                  f.Controls.Find("txt_file", True)(0).Text = Path.Combine(Risorse, "Photos", "foto.png")
+                                                  Clicca(f, "btnAvanti")
+                                              End Sub)
+                Host.Esegui("Importa immagine")
             End Using
         Finally
             FolderSetter.setExternalGetDataFolder(Function() CadHost.Host.CartellaDati)

@@ -11,7 +11,7 @@ Public Class MappeInternetTests
 
     ''' <summary>
     ''' Serves, as the SRTM3 server's Eurasia folder, a zip whose one entry (named voce) is a
-    ''' 1201 x 1201 tile, and runs the host's command on N45 E011 with the steps typed. With attesa,
+    ''' 1201 x 1201 tile (no zip when voce is empty), and runs the host's command on N45 E011 with the steps typed. With attesa,
     ''' the form is left with Annulla once message attesa has been shown, and RestaAperto tells
     ''' whether it was shown with the form still open.
     ''' </summary>
@@ -20,10 +20,12 @@ Public Class MappeInternetTests
         Radice = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
         Dim zip As String = Path.Combine(Radice, "srtm", "version2_1", "SRTM3", "Eurasia", "N45E011.hgt.zip")
         Directory.CreateDirectory(Path.GetDirectoryName(zip))
-        Using z As New ZipOutputStream(File.Create(zip))
-            z.PutNextEntry(New ZipEntry(voce))
-            z.Write(New Byte(1201 * 1201 * 2 - 1) {}, 0, 1201 * 1201 * 2)
-        End Using
+        If voce <> "" Then
+            Using z As New ZipOutputStream(File.Create(zip))
+                z.PutNextEntry(New ZipEntry(voce))
+                z.Write(New Byte(1201 * 1201 * 2 - 1) {}, 0, 1201 * 1201 * 2)
+            End Using
+        End If
         Using server As New ServerLocale(Radice), avvisi As New Avvisi
             Messaggi = avvisi.Testi
             Richieste = server.Richieste
@@ -62,6 +64,13 @@ Public Class MappeInternetTests
         Assert.True(RestaAperto)
         Assert.False(File.Exists(Path.Combine(Radice, "N45E011.hgt")))
         Assert.True(File.Exists(Path.Combine(Radice, "temp", "N45E011.hgt.zip")))
+    End Sub
+
+    <Fact>
+    Public Sub TesseraMancanteMostraLErrore()
+        Assert.Null(Scarica("", "25", 45024))
+        Assert.True(RestaAperto)
+        Assert.DoesNotContain(MsgLoader.GetMsg(45058), Messaggi)
     End Sub
 
 End Class

@@ -9,10 +9,12 @@ Public Class ThEditorTests
         GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(riga, {New KeyEventArgs(Keys.Enter)})
     End Sub
 
-    ' sul disegno pulito due linee, la seconda annullata, salvato come nuovo elemento del catalogo
+    ' sul disegno pulito due linee, la seconda annullata, salvato come nuovo elemento del catalogo;
+    ' un punto scritto senza virgola non è preso e il comando resta in attesa del primo punto
     Private Shared Sub Disegna(ByVal f As Form, ByVal p1 As String, ByVal p2 As String, ByVal nome As String)
         Comando(f, AppShared.MsgLoader.GetMsg(11130))
         Comando(f, AppShared.MsgLoader.GetMsg(24))
+        Comando(f, "0.1")
         Comando(f, p1) : Comando(f, p2)
         Comando(f, "0.1,0.1") : Comando(f, "0.2,0.2")
         Comando(f, AppShared.MsgLoader.GetMsg(1998))
