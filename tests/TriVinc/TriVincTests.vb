@@ -34,4 +34,28 @@ Public Class TriVincTests
         Assert.Equal(24, xt.GetUpperBound(0) \ 3)
     End Sub
 
+    ''' <summary>
+    ''' At map coordinates the break line (0,-1)-(20,1) crosses the vertical edge (10,-5)-(10,5) of
+    ''' the first triangulation, so the edge is swapped for the break line.
+    ''' </summary>
+    <Fact>
+    Public Sub LineaDiRotturaAttraversaUnLatoVerticale()
+        CadHost.Host.Avvia()
+        Dim x() As Double = {0, 1500000, 1500020, 1500010, 1500010}
+        Dim y() As Double = {0, 4999999, 5000001, 5000005, 4999995}
+        Dim xt(), yt(), zt() As Double
+        Dim tri As New ClassTri With {.FileLog = Path.GetTempFileName}
+        Assert.True(tri.TriangolaPunti(x, y, New Double(4) {}, {0, 1, 2}, 0, {0}, {0, 2}, xt, yt, zt))
+        Dim rottura As Integer = 0
+        For n As Integer = 1 To xt.GetUpperBound(0) \ 3
+            Dim v As New List(Of String)
+            For k As Integer = n * 3 - 2 To n * 3
+                v.Add(xt(k) & ";" & yt(k))
+            Next
+            If v.Contains("1500000;4999999") And v.Contains("1500020;5000001") Then rottura += 1
+        Next
+        Assert.Equal(2, rottura)
+        Assert.Equal(2, xt.GetUpperBound(0) \ 3)
+    End Sub
+
 End Class
