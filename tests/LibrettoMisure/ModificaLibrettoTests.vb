@@ -257,4 +257,43 @@ Public Class ModificaLibrettoTests
         Assert.Equal({"Ciglio strada", ""}, griglia.Select(Function(v) If(v, "").Trim))
     End Sub
 
+    ' Point 101 read twice on face I, the first time with the faces swapped (zenith 300): the
+    ' two readings are averaged into one row with zenith 100, none out of tolerance.
+    <Fact>
+    Public Sub MediaConPrimaLetturaAFacceScambiate()
+        CadHost.Host.Avvia()
+        Dim gsi As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "scambiata.gsi")
+        File.WriteAllLines(gsi, {File.ReadAllLines(Prova("rilievo16.gsi"))(0),
+                                 "*110002+0000000000000101 21.322+0000000005000000 22.322+0000000030000000 31..00+0000000000050000 87..10+0000000000001600",
+                                 "*110003+0000000000000101 21.322+0000000005000000 22.322+0000000010000000 31..00+0000000000050000 87..10+0000000000001600"})
+        Dim griglia As List(Of String) = Nothing, fuori As Integer = -1
+        Libretto(gsi, Risponde(DialogResult.No), Su("frm_leggeFileLibretto", Sub(f)
+                                                                               griglia = Righe(f)
+                                                                               fuori = CInt(f.GetType.GetField("contaFt", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+                                                                               Voce(f, "EsceToolStripMenuItem")
+                                                                           End Sub), Risponde(DialogResult.Yes))
+        Assert.Equal(0, fuori)
+        Assert.Equal("|100|1.500|101|1.600|50.00000|100.00000|50.000", Assert.Single(griglia))
+    End Sub
+
+    ' Known points from a file whose line for 102 has no description after the line of 101
+    ' with one: 102 keeps its own (empty) description.
+    <Fact>
+    Public Sub PuntiNotiDaFileDescrizioneNonRiportata()
+        Dim file As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "noti.txt")
+        IO.File.WriteAllLines(file, {"101;1035.36;2035.36;99.9;casa", "102;1028.5;1990.7;100.8"})
+        Dim info As String() = Nothing
+        Libretto("rilievo16.gsi", Su("frm_leggeFileLibretto", Sub(f) Voce(f, "LeggeDaFileToolStripMenuItem")),
+                 Su("frmImpFileTesto", Sub(t) Clicca(t, "btnSelFile")), Scrive(file),
+                 Su("frmImpFileTesto", Sub(t)
+                                           C(Of RadioButton)(t, "op_sep2").Checked = True
+                                           Clicca(t, "btnAvanti")
+                                       End Sub), Risponde(DialogResult.OK),
+                 Su("frm_leggeFileLibretto", Sub(f)
+                                                 info = VarGlobal.FieldBook(0).InfoPunto.Take(2).Select(Function(x) If(x, "")).ToArray
+                                                 Voce(f, "EsceToolStripMenuItem")
+                                             End Sub), Risponde(DialogResult.Yes))
+        Assert.Equal({"casa", ""}, info)
+    End Sub
+
 End Class
