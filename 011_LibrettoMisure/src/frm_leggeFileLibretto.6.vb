@@ -74,6 +74,7 @@ Partial Public Class frm_leggeFileLibretto
                 myStream = New StreamWriter(ThpTempDir & "\reportlib_2.prt")
             End If
         Catch ex As Exception
+            ScriveReport = False
         End Try
 
         RigheTab = 3
@@ -416,6 +417,7 @@ Partial Public Class frm_leggeFileLibretto
             Try
                 MediaPunti()
                 ScriveInGrigliaPunti()
+                Me.Cursor = Cursors.Default
 
             Catch ex As Exception
             End Try
