@@ -126,6 +126,37 @@ Public Class Libretto2Tests
         Assert.Contains("Punto 102 codice : 1028.536", String.Join(vbLf, Finestra.Vista.Items.Cast(Of String)))
     End Sub
 
+    ' Station 100 and its points 201 and 202 known; their orientations, 399.999 and 0 gon, lie on
+    ' both sides of 0/400, so point 103 (50 gon to the right of 201, 10 m) falls north-east.
+    <Fact>
+    Public Sub CalcoloDettaglioOrientamentiSuZero()
+        Dim cartella As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+        Dim gsi As String = Path.Combine(cartella, "zero.gsi"), noti As String = Path.Combine(cartella, "noti.txt"), punto As String = Nothing
+        File.WriteAllLines(gsi, {"*110001+0000000000000100 84..10+0000000001000000 85..10+0000000002000000 86..10+0000000000100000 88..10+0000000000001500",
+                                 "*110002+0000000000000201 21.322+0000000001000000 22.322+0000000010000000 31..00+0000000000100000 87..10+0000000000001500",
+                                 "*110003+0000000000000202 21.322+0000000011000000 22.322+0000000010000000 31..00+0000000000100000 87..10+0000000000001500",
+                                 "*110004+0000000000000103 21.322+0000000006000000 22.322+0000000010000000 31..00+0000000000010000 87..10+0000000000001500"})
+        File.WriteAllLines(noti, {"100;1000;2000;100", "201;999.9984;2100;100", "202;1100;2000;100"})
+        Libretto(gsi, Su("frm_leggeFileLibretto", Sub(f) Voce(f, "LeggeDaFileToolStripMenuItem")),
+                 Su("frmImpFileTesto", Sub(t) Clicca(t, "btnSelFile")), Scrive(noti),
+                 Su("frmImpFileTesto", Sub(t)
+                                           C(Of RadioButton)(t, "op_sep2").Checked = True
+                                           Clicca(t, "btnAvanti")
+                                       End Sub), Ok(), Su("frm_leggeFileLibretto", Sub(f) Voce(f, "DettaglioToolStripMenuItem")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  Clicca(k, "btn_trasferisce")
+                                                  Clicca(k, "btnAvanti")
+                                              End Sub),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  Dim c = VarGlobal.FieldBook(0).CoordinatePunto(2)
+                                                  punto = Math.Round(c.x, 2) & ";" & Math.Round(c.y, 2)
+                                                  Clicca(k, "btn_conferma")
+                                              End Sub),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "InserisciLibrettoNelLavoroToolStripMenuItem")),
+                 Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti")))
+        Assert.Equal("1007.07;2007.07", punto)
+    End Sub
+
     ' A traverse on a made-up square loop of 100 m whose last side is 1 cm long: closed on its
     ' starting station (the misclosure in the report) or open on the first three stations. Station
     ' 2 is set up 15 cm low (0 forward, -0.15 back); point 201, seen from the last setup, is not
