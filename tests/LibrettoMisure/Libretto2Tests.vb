@@ -192,4 +192,39 @@ Public Class Libretto2Tests
         Assert.Equal(100.075, Math.Round(Val(punti.First(Function(r) r.StartsWith("Punto 2 ")).Split(";"c)(2)), 3))
     End Sub
 
+    ' The same known orientations for a traverse 1-2-3 that starts due north of station 1 (the
+    ' reading of 201) and goes straight on, 50 m a side.
+    <Fact>
+    Public Sub CalcoloPoligonaleOrientamentiSuZero()
+        Dim cartella As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+        Dim gsi As String = Path.Combine(cartella, "zero.gsi"), noti As String = Path.Combine(cartella, "noti.txt"), stazioni As String = Nothing
+        File.WriteAllLines(gsi, {"*110001+0000000000000001 84..10+0000000001000000 85..10+0000000002000000 86..10+0000000000100000 88..10+0000000000001500",
+                                 "*110002+0000000000000201 21.322+0000000001000000 22.322+0000000010000000 31..00+0000000000100000 87..10+0000000000001500",
+                                 "*110003+0000000000000202 21.322+0000000011000000 22.322+0000000010000000 31..00+0000000000100000 87..10+0000000000001500",
+                                 "*110004+0000000000000002 21.322+0000000001000000 22.322+0000000010000000 31..00+0000000000050000 87..10+0000000000001500",
+                                 "*110005+0000000000000002 84..10+0000000000000000 85..10+0000000000000000 86..10+0000000000000000 88..10+0000000000001500",
+                                 "*110006+0000000000000001 21.322+0000000000000000 22.322+0000000010000000 31..00+0000000000050000 87..10+0000000000001500",
+                                 "*110007+0000000000000003 21.322+0000000020000000 22.322+0000000010000000 31..00+0000000000050000 87..10+0000000000001500",
+                                 "*110008+0000000000000003 84..10+0000000000000000 85..10+0000000000000000 86..10+0000000000000000 88..10+0000000000001500",
+                                 "*110009+0000000000000002 21.322+0000000000000000 22.322+0000000010000000 31..00+0000000000050000 87..10+0000000000001500"})
+        File.WriteAllLines(noti, {"1;1000;2000;100", "201;999.9984;2100;100", "202;1100;2000;100"})
+        Libretto(gsi, Su("frm_leggeFileLibretto", Sub(f) Voce(f, "LeggeDaFileToolStripMenuItem")),
+                 Su("frmImpFileTesto", Sub(t) Clicca(t, "btnSelFile")), Scrive(noti),
+                 Su("frmImpFileTesto", Sub(t)
+                                           C(Of RadioButton)(t, "op_sep2").Checked = True
+                                           Clicca(t, "btnAvanti")
+                                       End Sub), Ok(), Su("frm_leggeFileLibretto", Sub(f) Voce(f, "PoligonaleToolStripMenuItem")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  For i As Integer = 0 To 2
+                                                      C(Of ListBox)(k, "lst_stazioni").SelectedIndex = i
+                                                  Next
+                                                  Clicca(k, "btnAvanti")
+                                                  stazioni = String.Join(" ", VarGlobal.FieldBook.Select(Function(b) Math.Round(b.CoordinateStazione.x, 2) & ";" & Math.Round(b.CoordinateStazione.y, 2)))
+                                                  Clicca(k, "btn_conferma")
+                                              End Sub),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "InserisciLibrettoNelLavoroToolStripMenuItem")),
+                 Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti")))
+        Assert.Equal("1000;2000 1000;2050 1000;2100", stazioni)
+    End Sub
+
 End Class
