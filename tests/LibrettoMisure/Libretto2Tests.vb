@@ -227,4 +227,27 @@ Public Class Libretto2Tests
         Assert.Equal("1000;2000 1000;2050 1000;2100", stazioni)
     End Sub
 
+    ' A height typed as letters is refused and the dialog stays open for another try; cancelled
+    ' then, the book keeps its heights.
+    <Fact>
+    Public Sub ModificaValoreRifiutaTesto()
+        Dim viste As New List(Of List(Of String))
+        Dim guarda = Function(azione As Action(Of Form)) Su("frm_leggeFileLibretto", Sub(f)
+                                                                                        viste.Add(Righe(f))
+                                                                                        azione(f)
+                                                                                    End Sub)
+        Libretto("rilievo16.gsi", guarda(Sub(f)
+                                             For Each v In {("Rmin", 0), ("Rmax", 0), ("Cmin", 4), ("Cmax", 4)}
+                                                 f.GetType.GetField(v.Item1, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, v.Item2)
+                                             Next
+                                             Voce(f, "ToolStripMenuModificaValore")
+                                         End Sub),
+                 Su("frm_modificaValore", Sub(m)
+                                              C(Of TextBox)(m, "TextBoxModifica").Text = "abc"
+                                              Clicca(m, "btnAvanti")
+                                          End Sub), Ok(), Su("frm_modificaValore", Sub(m) Clicca(m, "btnAnnulla")),
+                 guarda(Sub(f) Voce(f, "EsceToolStripMenuItem")), ("MessageBoxForm", Sub(m) m.DialogResult = DialogResult.Yes))
+        Assert.Equal(viste(0), viste(1))
+    End Sub
+
 End Class
