@@ -225,18 +225,18 @@ Partial Public Class frm_leggeFileLibretto
         If VarGlobal.NomeEllissoide = "" Then
             VarGlobal.NomeEllissoide = "WGS 84"
         End If
-        ' The ellipsoid list is loaded and the local sphere computed before RaggioSferaLocale is
-        ' displayed at 215. Moving the computation below that line would show the previous radius.
-        Leggeellissoidi()
-        VarGlobal.CalcolaSferaLocale()
-        Me.ComboBoxEllissoidi.Text = VarGlobal.NomeEllissoide
-        Me.TextBoxSferaLocale.Text = VarGlobal.MyOutFormat(VarGlobal.RaggioSferaLocale, "0.000", 0)
         '' Latitudine approssimata
         VarGlobal.LatitudineApprossimata = My.Settings.LatitudineApprossimata
         ' Zero means unset here, so a saved latitude of exactly 0 is replaced by 45.
         If VarGlobal.LatitudineApprossimata = 0 Then
             VarGlobal.LatitudineApprossimata = 45
         End If
+        ' The local sphere is computed from the latitude read above and the ellipsoid whose list is
+        ' loaded here, before RaggioSferaLocale is displayed.
+        Leggeellissoidi()
+        VarGlobal.CalcolaSferaLocale()
+        Me.ComboBoxEllissoidi.Text = VarGlobal.NomeEllissoide
+        Me.TextBoxSferaLocale.Text = VarGlobal.MyOutFormat(VarGlobal.RaggioSferaLocale, "0.000", 0)
         Me.TextBoxLatitudine.Text = VarGlobal.MyOutFormat(VarGlobal.LatitudineApprossimata, "0.00000000", 0)
         'leggo i parametri dei simboli grafici
         VarGlobal.NumeroSimboloNoto = My.Settings.NomeSimboloNoto

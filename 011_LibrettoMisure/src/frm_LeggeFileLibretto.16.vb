@@ -205,6 +205,7 @@ Partial Public Class frm_leggeFileLibretto
             Try
                 sw = New StreamWriter(FileUndo, False, System.Text.Encoding.Default)
             Catch err As Exception
+                ContaUndo -= 1
                 MessageBox.Show(GetMsg(40096) + vbCrLf + err.Message, GetMsg(458), MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
             End Try
