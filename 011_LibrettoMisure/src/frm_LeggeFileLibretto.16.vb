@@ -150,6 +150,10 @@ Partial Public Class frm_leggeFileLibretto
             sw.Dispose()
             Return True
         Catch ex As Exception
+            Try
+                sw.Dispose()
+            Catch
+            End Try
             Return False
         End Try
     End Function
@@ -201,6 +205,7 @@ Partial Public Class frm_leggeFileLibretto
             Try
                 sw = New StreamWriter(FileUndo, False, System.Text.Encoding.Default)
             Catch err As Exception
+                ContaUndo -= 1
                 MessageBox.Show(GetMsg(40096) + vbCrLf + err.Message, GetMsg(458), MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
             End Try
