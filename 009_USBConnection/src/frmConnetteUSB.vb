@@ -67,7 +67,7 @@ Public Class frmConnetteUSB
                 ComboBoxTipoFile.Text = MsgLoader.GetMsg(15413)
                 ' The defaults are restored when any saved folder is empty, or when the main
                 ' folder lacks this product's name. Switching TipoImportazione therefore discards
-                ' folders saved for another type. The r2wam branch at 111 has no name check.
+                ' folders saved for another type. The r2wam branch below has no name check.
                 If CartellaPerifericaPrincipale = "" Or CartellaPerifericaLavori = "" Or CartellaPerifericaMappe = "" Or CartellaPerifericaAltro = "" Or InStr(CartellaPerifericaPrincipale, "GeoGis") = 0 Then
                     CartellaPerifericaPrincipale = "Program Files\GeoGis"
                     CartellaPerifericaLavori = "Program Files\GeoGis\Jobs"
@@ -399,7 +399,7 @@ Public Class frmConnetteUSB
         Dim fp As Long
         Dim NomeFile2 As String = ""
         ' A TipoImportazione with no Case here (such as "raw") copies nothing, and EsteVis stays
-        ' empty, so the refresh at 526 leaves the PC list empty.
+        ' empty, so the LeggeFileComputer refresh at the end leaves the PC list empty.
         Select Case TipoImportazione
             Case "geogis"
                 Select Case ComboBoxTipoFile.Text
@@ -561,8 +561,8 @@ Public Class frmConnetteUSB
                         RAPICopyCEFileToPC(FilePalm, FileLocale)
                         EsteVis = "\*.txt"
                 End Select
-            ' The .crd companion is optional. Exit Select at 507 skips it after the .rw5 has
-            ' already been copied.
+            ' The .crd companion is optional. The Exit Select in this case skips it after the .rw5
+            ' has already been copied.
             Case "rw5"
                 RAPICopyCEFileToPC(FilePalm, FileLocale)
                 EsteVis = "\*.rw5"

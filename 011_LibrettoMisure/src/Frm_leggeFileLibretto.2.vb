@@ -36,8 +36,8 @@ Partial Public Class frm_leggeFileLibretto
             Me.CalcolaReteToolStripMenuItem.Enabled = False
         End If
         ' Setting Text, Checked and SelectedIndex below raises the controls' change events.
-        ' Noclick stays True for the whole fill from settings and is cleared at 388, so anything
-        ' added after 388 runs with it False.
+        ' Noclick stays True for the whole fill from settings and is cleared at its end, so
+        ' anything added after that runs with it False.
         Noclick = True
         ApplicaMessaggi()
         Me.Text = " "
@@ -74,7 +74,7 @@ Partial Public Class frm_leggeFileLibretto
         ' Only PanelStampa's width is used for PosPanel. A form 1000 wide with a panel 600 wide
         ' gives 200.
         PosPanel = (locx - largpanel) / 2
-        ' The symbol lists must be filled before SelectedIndex is set at 230-232. An index beyond
+        ' The symbol lists must be filled before their SelectedIndex is set below. An index beyond
         ' the list's items throws ArgumentOutOfRangeException.
         AppShared.LocalizeSimb.getSimbManager.CaricaListaSimboli(listSimbNoti)
         AppShared.LocalizeSimb.getSimbManager.CaricaListaSimboli(listSimbStazionni)
@@ -175,7 +175,7 @@ Partial Public Class frm_leggeFileLibretto
         'leggo la risoluzione numerica di LO e LV e verifico che ci sia qualcosa
         VarGlobal.Dec_LO = My.Settings.Dec_LO
         ' An empty saved precision falls back to a per-quantity default. Each default is one of
-        ' the list entries, so the combo text set at 235-243 matches an item.
+        ' the list entries, so the combo text set below matches an item.
         If VarGlobal.Dec_LO = "" Then VarGlobal.Dec_LO = "0.00000"
         VarGlobal.Dec_LV = My.Settings.Dec_LV
         If VarGlobal.Dec_LV = "" Then VarGlobal.Dec_LV = "0.00000"
@@ -287,7 +287,7 @@ Partial Public Class frm_leggeFileLibretto
         Me.TextBoxQuotaMedia.Enabled = True
 
         ' The choice between sea level and mean height only applies to spherical distances.
-        ' Otherwise both options and the mean-height box are disabled, undoing the Enable at 264.
+        ' Otherwise both options and the mean-height box are disabled, undoing the Enable above.
         If VarGlobal.DistanzaSferica Then
             If VarGlobal.DistanzaLivelloMare Then
                 Me.RadioButtonLivelloMare.Checked = True
@@ -411,7 +411,7 @@ Partial Public Class frm_leggeFileLibretto
         VarGlobal.coloreTestiFonte = My.Settings.coloreTestiFonte
         ' The text colour is not defaulted like the point colours. For the listed codes the
         ' label's foreground uses table entry 255, for all others entry 7, and the colour code
-        ' itself is shown unchanged at 386-387.
+        ' itself is shown unchanged.
         If VarGlobal.coloreTestiFonte = 7 Or VarGlobal.coloreTestiFonte = 256 Or VarGlobal.coloreTestiFonte = 257 Or VarGlobal.coloreTestiFonte = 0 Or VarGlobal.coloreTestiFonte = 258 Then
             Me.lbl_colore_txt.ForeColor = GlobalColorTable.GlobalColorTable.ColorTable(255)
         Else

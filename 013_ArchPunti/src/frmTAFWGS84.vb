@@ -22,7 +22,7 @@ Public Class frmTAFWGS84
 
     Private Sub btnDownload_Click(sender As Object, e As EventArgs) Handles btnDownload.Click
         ' The button caption doubles as the download state, so this text must stay identical to
-        ' the designer caption and to the resets at 313 and 371.
+        ' the designer caption and to the resets on cancel and after the download.
         If btnDownload.Text = "&Scarica file TAF in WGS84" Then
             'Inizia il download dell'archivio TAF in urltaf(i).Text 
             Dim url As Uri

@@ -87,7 +87,7 @@ Public Class frmMisurateWeb
     Private Sub btnDownload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDownload.Click
 
         ' The button text also records the download state. The literal, including "&", must match
-        ' the text set at 361 and 426.
+        ' the text set when the download ends or is cancelled.
         If btnDownload.Text = "&Scarica misurate" Then
 
             Try

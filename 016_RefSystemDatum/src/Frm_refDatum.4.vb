@@ -288,7 +288,7 @@ Partial Public Class Frm_refDatum
         If ComboBoxCoumtry.Text = "Italy" And ComboBoxNomi.Text = "Grigliati IGM" Then
 
             ' Nothing is inserted between GetDataFolder() and the relative part, so that path
-            ' must end with a backslash; the same holds at 259 and 420.
+            ' must end with a backslash; the same holds for the other data paths of this form.
             SubDir = FolderSetter.GetDataFolder() & "Grids\Italy"
 
             CercaFile(SubDir, "Grigliati")
@@ -492,7 +492,7 @@ Partial Public Class Frm_refDatum
         Dim IndGrid As Integer
         If Indx >= 0 Then
             ' The file name is the list item text, relative to the same Grids\Italy folder
-            ' used at 238.
+            ' that lists them.
             GrigliatoSelezionato = FolderSetter.GetDataFolder() & "Grids\Italy\" & listaGrigliati.Items(Indx)
             Dim TipoGrid As String = ""
             ' IndGrid and TipoGrid are handed to CaricaGrigliatoItaliano and then to VediMinMax. TipoGrid
