@@ -137,12 +137,7 @@ Public Class Libretto2Tests
                                  "*110003+0000000000000202 21.322+0000000011000000 22.322+0000000010000000 31..00+0000000000100000 87..10+0000000000001500",
                                  "*110004+0000000000000103 21.322+0000000006000000 22.322+0000000010000000 31..00+0000000000010000 87..10+0000000000001500"})
         File.WriteAllLines(noti, {"100;1000;2000;100", "201;999.9984;2100;100", "202;1100;2000;100"})
-        Libretto(gsi, Su("frm_leggeFileLibretto", Sub(f) Voce(f, "LeggeDaFileToolStripMenuItem")),
-                 Su("frmImpFileTesto", Sub(t) Clicca(t, "btnSelFile")), Scrive(noti),
-                 Su("frmImpFileTesto", Sub(t)
-                                           C(Of RadioButton)(t, "op_sep2").Checked = True
-                                           Clicca(t, "btnAvanti")
-                                       End Sub), Ok(), Su("frm_leggeFileLibretto", Sub(f) Voce(f, "DettaglioToolStripMenuItem")),
+        Libretto(gsi, PuntiNoti(noti).Concat({Ok(), Su("frm_leggeFileLibretto", Sub(f) Voce(f, "DettaglioToolStripMenuItem")),
                  Su("frm_CalcoliTopografici", Sub(k)
                                                   Clicca(k, "btn_trasferisce")
                                                   Clicca(k, "btnAvanti")
@@ -153,7 +148,7 @@ Public Class Libretto2Tests
                                                   Clicca(k, "btn_conferma")
                                               End Sub),
                  Su("frm_leggeFileLibretto", Sub(f) Voce(f, "InserisciLibrettoNelLavoroToolStripMenuItem")),
-                 Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti")))
+                 Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti"))}).ToArray)
         Assert.Equal("1007.07;2007.07", punto)
     End Sub
 
@@ -208,12 +203,7 @@ Public Class Libretto2Tests
                                  "*110008+0000000000000003 84..10+0000000000000000 85..10+0000000000000000 86..10+0000000000000000 88..10+0000000000001500",
                                  "*110009+0000000000000002 21.322+0000000000000000 22.322+0000000010000000 31..00+0000000000050000 87..10+0000000000001500"})
         File.WriteAllLines(noti, {"1;1000;2000;100", "201;999.9984;2100;100", "202;1100;2000;100"})
-        Libretto(gsi, Su("frm_leggeFileLibretto", Sub(f) Voce(f, "LeggeDaFileToolStripMenuItem")),
-                 Su("frmImpFileTesto", Sub(t) Clicca(t, "btnSelFile")), Scrive(noti),
-                 Su("frmImpFileTesto", Sub(t)
-                                           C(Of RadioButton)(t, "op_sep2").Checked = True
-                                           Clicca(t, "btnAvanti")
-                                       End Sub), Ok(), Su("frm_leggeFileLibretto", Sub(f) Voce(f, "PoligonaleToolStripMenuItem")),
+        Libretto(gsi, PuntiNoti(noti).Concat({Ok(), Su("frm_leggeFileLibretto", Sub(f) Voce(f, "PoligonaleToolStripMenuItem")),
                  Su("frm_CalcoliTopografici", Sub(k)
                                                   For i As Integer = 0 To 2
                                                       C(Of ListBox)(k, "lst_stazioni").SelectedIndex = i
@@ -223,7 +213,7 @@ Public Class Libretto2Tests
                                                   Clicca(k, "btn_conferma")
                                               End Sub),
                  Su("frm_leggeFileLibretto", Sub(f) Voce(f, "InserisciLibrettoNelLavoroToolStripMenuItem")),
-                 Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti")))
+                 Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti"))}).ToArray)
         Assert.Equal("1000;2000 1000;2050 1000;2100", stazioni)
     End Sub
 

@@ -161,13 +161,8 @@ Public Class ModificaLibrettoTests
         Host()
         Dim p As CubeDoc.Types.PuntoTopo = CadHost.Host.Documento.GetPuntiTopo.AddNewPoint()
         p.Nome = "102" : p.Pos.x = 1028.5 : p.Pos.y = 1990.7 : p.Pos.z = 100.8
-        Libretto("rilievo16.gsi", Su("frm_leggeFileLibretto", Sub(f) Voce(f, "LeggeDaFileToolStripMenuItem")),
-                 Su("frmImpFileTesto", Sub(t) Clicca(t, "btnSelFile")), Scrive(file),
-                 Su("frmImpFileTesto", Sub(t)
-                                           C(Of RadioButton)(t, "op_sep2").Checked = True
-                                           Clicca(t, "btnAvanti")
-                                       End Sub), Risponde(DialogResult.OK), guarda(Sub(f) Voce(f, "LeggeDaLavoroPresenteToolStripMenuItem")), Risponde(DialogResult.OK),
-                 guarda(Sub(f) Voce(f, "EsceToolStripMenuItem")), Risponde(DialogResult.Yes))
+        Libretto("rilievo16.gsi", PuntiNoti(file).Concat({Risponde(DialogResult.OK), guarda(Sub(f) Voce(f, "LeggeDaLavoroPresenteToolStripMenuItem")), Risponde(DialogResult.OK),
+                 guarda(Sub(f) Voce(f, "EsceToolStripMenuItem")), Risponde(DialogResult.Yes)}).ToArray)
         ' known (type 2): the station's east, each point's north and description
         Assert.Equal({"2 1000 2/2035.36/casa,0/0/", "2 1000 2/2035.36/casa,2/1990.7/"}, noti)
     End Sub
@@ -283,16 +278,11 @@ Public Class ModificaLibrettoTests
         Dim file As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "noti.txt")
         IO.File.WriteAllLines(file, {"101;1035.36;2035.36;99.9;casa", "102;1028.5;1990.7;100.8"})
         Dim info As String() = Nothing
-        Libretto("rilievo16.gsi", Su("frm_leggeFileLibretto", Sub(f) Voce(f, "LeggeDaFileToolStripMenuItem")),
-                 Su("frmImpFileTesto", Sub(t) Clicca(t, "btnSelFile")), Scrive(file),
-                 Su("frmImpFileTesto", Sub(t)
-                                           C(Of RadioButton)(t, "op_sep2").Checked = True
-                                           Clicca(t, "btnAvanti")
-                                       End Sub), Risponde(DialogResult.OK),
+        Libretto("rilievo16.gsi", PuntiNoti(file).Concat({Risponde(DialogResult.OK),
                  Su("frm_leggeFileLibretto", Sub(f)
                                                  info = VarGlobal.FieldBook(0).InfoPunto.Take(2).Select(Function(x) If(x, "")).ToArray
                                                  Voce(f, "EsceToolStripMenuItem")
-                                             End Sub), Risponde(DialogResult.Yes))
+                                             End Sub), Risponde(DialogResult.Yes)}).ToArray)
         Assert.Equal({"casa", ""}, info)
     End Sub
 

@@ -93,6 +93,17 @@ Public MustInherit Class ProvaLibretto
         CType(f.GetType.GetField("_" & nome, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), ToolStripMenuItem).PerformClick()
     End Sub
 
+    ' The book's known points from a text file with ";" between the fields (the message that
+    ' follows is the caller's step).
+    Protected Shared Function PuntiNoti(ByVal file As String) As (String, Action(Of Form))()
+        Return {Su("frm_leggeFileLibretto", Sub(f) Voce(f, "LeggeDaFileToolStripMenuItem")),
+                Su("frmImpFileTesto", Sub(t) Clicca(t, "btnSelFile")), Scrive(file),
+                Su("frmImpFileTesto", Sub(t)
+                                          C(Of RadioButton)(t, "op_sep2").Checked = True
+                                          Clicca(t, "btnAvanti")
+                                      End Sub)}
+    End Function
+
     Protected Shared Function Righe(ByVal f As Form) As List(Of String)
         Return C(Of DataGridView)(f, "DataGridViewMisure").Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Take(8).Select(Function(x) CStr(If(x.Value, "")).Trim))).ToList
     End Function
