@@ -838,12 +838,12 @@ Public Class ClassTri
         Dim npv, itri_vin, nlati, idp31, ipd As Short
         Dim xi1, xi2, vs As Double
         Dim test As Boolean
-        Dim ind_v1 As Short
-        Dim m5(), m6() As Short
+        Dim ind_v1 As Integer
+        Dim m5(), m6() As Integer
         Dim nppos1, nppos2, k As Short
         Dim k2 As co2d()
-        Dim n6() As Short
-        Dim ind_v2 As Int16
+        Dim n6() As Integer
+        Dim ind_v2 As Integer
 
         '< Inizializzazione valori
         itri_vin = 0
@@ -943,8 +943,7 @@ Loop3:      For tri = 1 To npv
                 End If
             Next
 
-            ' These hold point indices as Short, so indices must stay within Short range. Each
-            ' side can take at most 31998 vertices besides the two ends.
+            ' Each side can take at most 31998 vertices besides the two ends.
             ReDim m5(32000), m6(32000)     '< Vettori provvisori di dimensione max 32000 punti
 
             '< creo due nuove spezzate per dividere il gruppo di vertici in due parti
@@ -1134,12 +1133,12 @@ Loop7:
         Dim npv, itri_vin, nlati, idp31, ipd As Short
         Dim xi1, xi2, vs As Double
         Dim test As Boolean
-        Dim ind_v1 As Short
-        Dim m5(), m6() As Short
+        Dim ind_v1 As Integer
+        Dim m5(), m6() As Integer
         Dim nppos1, nppos2, k As Short
         Dim k2 As co2d()
-        Dim n6() As Short
-        Dim ind_v2 As Int16
+        Dim n6() As Integer
+        Dim ind_v2 As Integer
 
         '< Inizializzazione valori
         itri_vin = 0
@@ -1405,7 +1404,7 @@ Loop7:
     ''' a centroid inside the ring vertici. Freed slots in tri_elim are reused first. When none is
     ''' left, the triangle is appended to v and code 5 is logged.
     ''' </summary>
-    Private Sub triangola_vincolo(ByVal pti() As Short, ByVal num As Short, ByRef v() As triangle, ByRef tri_elim() As Integer, _
+    Private Sub triangola_vincolo(ByVal pti() As Integer, ByVal num As Short, ByRef v() As triangle, ByRef tri_elim() As Integer, _
                                     ByRef num_tri As Short, ByVal punti() As co3d, ByVal vertici() As co2d, ByVal nv As Short)
         'ITRIG INDICE TRIANGOLI IN V ESPANSO
         '< pti -> insieme degli indici dei punti appartenti ai triangoli da ripetere                       */

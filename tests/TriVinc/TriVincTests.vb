@@ -58,4 +58,30 @@ Public Class TriVincTests
         Assert.Equal(2, xt.GetUpperBound(0) \ 3)
     End Sub
 
+    ''' <summary>
+    ''' 33400 grid points: sorted by X, the break line (198,10)-(199,12) at the right edge joins
+    ''' points whose indices are above 32767.
+    ''' </summary>
+    <Fact>
+    Public Sub LineaDiRotturaTraPuntiOltre32767()
+        CadHost.Host.Avvia()
+        Dim n As Integer = 200 * 167
+        Dim x(n), y(n) As Double
+        For i As Integer = 1 To n
+            x(i) = (i - 1) \ 167 : y(i) = (i - 1) Mod 167
+        Next
+        Dim xt(), yt(), zt() As Double
+        Dim tri As New ClassTri With {.FileLog = Path.GetTempFileName}
+        Assert.True(tri.TriangolaPunti(x, y, New Double(n) {}, {0, 198 * 167 + 11, 199 * 167 + 13}, 0, {0}, {0, 2}, xt, yt, zt))
+        Dim rottura As Boolean = False
+        For t As Integer = 1 To xt.GetUpperBound(0) \ 3
+            Dim v As New List(Of String)
+            For k As Integer = t * 3 - 2 To t * 3
+                v.Add(xt(k) & ";" & yt(k))
+            Next
+            If v.Contains("198;10") And v.Contains("199;12") Then rottura = True
+        Next
+        Assert.True(rottura)
+    End Sub
+
 End Class
