@@ -837,12 +837,8 @@ LoopAnni:
                         PuntiTopo(Punto).Pos.x = Val(dr("x").ToString.Trim.Replace(",", "."))
                         PuntiTopo(Punto).Pos.y = Val(dr("y").ToString.Trim.Replace(",", "."))
                         PuntiTopo(Punto).Pos.z = Val(dr("q").ToString.Trim.Replace(",", "."))
-                        ' The sqmx column, shown in the list as the N tolerance, is stored in
-                        ' sqmY, and sqmy is stored in sqmX. The work file written by
-                        ' CreaFileLavoro therefore carries them in the opposite order from the
-                        ' list columns.
-                        PuntiTopo(Punto).sqmY = CType(Val(dr("sqmx").ToString.Trim.Replace(",", ".")), Single)       'tolleranza N
-                        PuntiTopo(Punto).sqmX = CType(Val(dr("sqmy").ToString.Trim.Replace(",", ".")), Single)       'tolleranza E
+                        PuntiTopo(Punto).sqmX = CType(Val(dr("sqmx").ToString.Trim.Replace(",", ".")), Single)       'tolleranza N
+                        PuntiTopo(Punto).sqmY = CType(Val(dr("sqmy").ToString.Trim.Replace(",", ".")), Single)       'tolleranza E
                         PuntiTopo(Punto).sqmZ = CType(Val(dr("sqmz").ToString.Trim.Replace(",", ".")), Single)       'tolleranza Q
                         PuntiTopo(Punto).Descrizione = descrizione
                         ' Nome is already uppercased, so names starting with "pf" also get symbol

@@ -41,7 +41,7 @@ Partial Public Class MainForm
                 Case "[punti]"
                     Dim pt As CubeDoc.Types.PuntoTopo = Host.Documento.GetPuntiTopo.AddNewPoint()
                     pt.Nome = c(0) : pt.Pos.x = Val(c(2)) : pt.Pos.y = Val(c(1)) : pt.Pos.z = Val(c(3)) : pt.Layer = 1
-                    pt.sqmX = CSng(Val(c(4))) : pt.sqmY = CSng(Val(c(5))) : pt.sqmZ = CSng(Val(c(6))) : pt.Descrizione = c(7) : pt.Simbolo = CShort(Val(c(8)))
+                    pt.sqmX = CSng(Val(c(5))) : pt.sqmY = CSng(Val(c(4))) : pt.sqmZ = CSng(Val(c(6))) : pt.Descrizione = c(7) : pt.Simbolo = CShort(Val(c(8)))
                 Case "[raster]"
                     Dim r As CubeDoc.Types.RasterImage = Host.Documento.GetEntRaster.AddNewEntRaster()
                     r.FileRaster = c(1) : r.FattScalaX = CSng(Val(c(2))) : r.FattScalaY = CSng(Val(c(3))) : r.Origine.x = Val(c(4)) : r.Origine.y = Val(c(5)) : r.Layer = 1

@@ -121,6 +121,10 @@ Public Class PregeoTests
                       "DAT: " & Path.Combine(Radice, "temp", "pregeo.dat") & " (8 righe)"}.Except(h.Vista.Items.Cast(Of String)))
         Dim r As CubeDoc.Types.RasterImage = CadHost.Host.Documento.GetEntRaster.EntRasterByIndex(CadHost.Host.Documento.GetEntRaster.GetCount)
         Assert.Equal({0.5F, 0.5F, 2311500.0F, 4641800.0F}, {r.FattScalaX, r.FattScalaY, CSng(r.Origine.x), CSng(r.Origine.y)})
+        Dim riga101() As String = File.ReadAllLines(Path.Combine(Radice, "temp", "pregeo.pnt")).First(Function(l) l.StartsWith("101" & Chr(1))).Split(Chr(1))
+        Assert.Equal({"150.21", "23.48", "0.01", "0.015"}, {riga101(1), riga101(2), riga101(4), riga101(5)})
+        Dim p101 As CubeDoc.Types.PuntoTopo = Enumerable.Range(1, CadHost.Host.Documento.GetPuntiTopo.GetCount).Select(Function(i) CadHost.Host.Documento.GetPuntiTopo.PointByIndex(i)).Last(Function(p) p.Nome = "101")
+        Assert.Equal({0.015F, 0.01F}, {p101.sqmX, p101.sqmY})
     End Sub
 
     <Fact>
