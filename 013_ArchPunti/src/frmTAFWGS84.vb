@@ -32,9 +32,9 @@ Public Class frmTAFWGS84
                 ' shown as an error message.
                 url = New Uri(ListURL.SelectedItem.ToString)
 
-                ' Every download goes to the same temp name. The province name is read from
-                ' ListProv.Text only when the download completes, not when it starts.
-                TCP.DownloadFileAsync(url, ThoposTempDir + "\filetaf.gps")
+                ' Every download goes to the same temp name. The province chosen at the start
+                ' travels with the download (UserState); the completed file is saved under it.
+                TCP.DownloadFileAsync(url, ThoposTempDir + "\filetaf.gps", ListProv.Text)
                 btnDownload.Text = "Interrompi download"
             Catch ex As Exception
                 MessageBox.Show("Errore!" + vbNewLine + ex.Message, "Errore", MessageBoxButtons.OK, MessageBoxIcon.Hand)
@@ -88,7 +88,7 @@ Public Class frmTAFWGS84
                 Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
                 'copio il file TAF in WGS84 in C:\thopos\risorse col nome della provincia  
-                File.Copy(ThoposTempDir + "\filetaf.gps", ThoposResDir + "\Taf\" + ListProv.Text + ".gps", True)
+                File.Copy(ThoposTempDir + "\filetaf.gps", ThoposResDir + "\Taf\" + CStr(e.UserState) + ".gps", True)
 
                 'rivisualizza gli archivi taf in memoria
                 VisualizzaArchiviTAF()

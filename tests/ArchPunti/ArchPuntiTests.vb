@@ -176,6 +176,38 @@ Public Class ArchPuntiTests
     End Sub
 
     ''' <summary>
+    ''' The WGS84 file of Rome, downloaded while Milan is chosen in the list, is saved as Rome's.
+    ''' </summary>
+    <Fact>
+    Public Sub TafWgs84SalvatoColNomeDellaProvinciaDiPartenza()
+        File.WriteAllText(Path.Combine(Risorse, "Taf", "urltafwgs.dat"), "Roma;http://taf.prova/Roma.gps" & vbLf & "Milano;http://taf.prova/Milano.gps" & vbLf)
+        Dim sito As String = Path.Combine(Risorse, "sito")
+        Directory.CreateDirectory(sito)
+        File.WriteAllText(Path.Combine(sito, "Roma.gps"), "PF03/0700/H501 " & vbTab & "12.4964" & vbTab & "41.9028" & vbLf)
+        Using server As New ServerLocale(sito), avvisi As New Avvisi
+            Rispondi(Of frm_arch)(Sub(f)
+                                      f.Controls.Find("TxtNomeArch", True)(0).Text = "PF"
+                                      Clicca(f, "BtnAggTable")
+                                      Rispondi(Of frmTAFWGS84)(Sub(w)
+                                                                   Clicca(w, "btnDownload")
+                                                                   DirectCast(w.Controls.Find("ListProv", True)(0), ListBox).SelectedIndex = 1
+                                                                   Dim limite As Date = Now.AddSeconds(20)
+                                                                   Do While w.Controls.Find("btnDownload", True)(0).Text <> "&Scarica file TAF in WGS84" And Now < limite
+                                                                       Application.DoEvents()
+                                                                   Loop
+                                                                   Clicca(w, "btnClose")
+                                                               End Sub)
+                                      Clicca(f, "BtnLatLonWEB")
+                                      Clicca(f, "BtnClose")
+                                  End Sub)
+            Host.ArchivioPunti(1)
+            Assert.Equal({"/Roma.gps"}, server.Richieste.Select(Function(u) New Uri(u).AbsolutePath))
+        End Using
+        Assert.Equal(File.ReadAllText(Path.Combine(sito, "Roma.gps")), File.ReadAllText(Path.Combine(Risorse, "Taf", "Roma.gps")))
+        Assert.False(File.Exists(Path.Combine(Risorse, "Taf", "Milano.gps")))
+    End Sub
+
+    ''' <summary>
     ''' Runs the ASCII wizard on righe with the options given (control names to check, text boxes
     ''' as name=text) and the roles of the columns (menu items, in column order).
     ''' </summary>
