@@ -742,14 +742,15 @@ Public Class frm_arch
             SegFrac = ""
             Sec = CInt(Sec)
         End If
-        If Min >= 60 Then
-            Gra += 1
-            Min -= 60
-        End If
-        ' The rounded seconds can reach 60. This carries them into the minutes.
+        ' The rounded seconds can reach 60. This carries them into the minutes, and those into
+        ' the degrees.
         If Sec >= 60 Then
             Min += 1
             Sec -= 60
+        End If
+        If Min >= 60 Then
+            Gra += 1
+            Min -= 60
         End If
         Prim = Min.ToString.Trim
         Seg = Sec.ToString.Trim

@@ -176,6 +176,31 @@ Public Class ArchPuntiTests
     End Sub
 
     ''' <summary>
+    ''' Whole degrees come back from radians just below the whole (44 as 43.99999999999999): the
+    ''' seconds round to 60 and carry through the minutes into the degrees.
+    ''' </summary>
+    <Fact>
+    Public Sub LatLongInteriRestanoInteri()
+        File.WriteAllLines(Path.Combine(Risorse, "Taf", "H501.taf"), Taf)
+        File.WriteAllText(Path.Combine(Risorse, "Taf", "Roma.gps"), "PF03/0700/H501 " & vbTab & "11" & vbTab & "44" & vbLf)
+        Dim righe As New List(Of String)
+        Using avvisi As New Avvisi
+            Rispondi(Of frm_arch)(Sub(f)
+                                      ImportaTaf(f, False)
+                                      Rispondi(Of frmTAFWGS84)(Sub(w)
+                                                                   DirectCast(w.Controls.Find("ListDis", True)(0), ListView).Items(0).Selected = True
+                                                                   Clicca(w, "btn_importa")
+                                                               End Sub)
+                                      Clicca(f, "BtnLatLonWEB")
+                                      righe.Add(Griglia(f)("lat", 0).Value.ToString & " " & Griglia(f)("longi", 0).Value.ToString)
+                                      Clicca(f, "BtnClose")
+                                  End Sub)
+            Host.ArchivioPunti(1)
+        End Using
+        Assert.Equal({"44° 00' 00.000000"" 11° 00' 00.000000"""}, righe)
+    End Sub
+
+    ''' <summary>
     ''' The WGS84 file of Rome, downloaded while Milan is chosen in the list, is saved as Rome's.
     ''' </summary>
     <Fact>
