@@ -245,9 +245,8 @@ Public Class FrmImpASCII_graf
             ' only.
             If Buffer.Trim() <> "" Then
                 ns += 1
-                ' nc is the 1-based start row. The first accepted line has ns = nc, so ns - nc
-                ' indexes ListDati from 0. Example: start row 3 puts the third non-blank line in
-                ' item 0.
+                ' nc is the 1-based start row (blank or 0 reads from the first line). Example: start
+                ' row 3 puts the third non-blank line in item 0.
                 If nc <= ns Then
                     ' With op_sep8, SepChar is "|", the mark SistemaRiga puts in place of space
                     ' runs. A "|" already in the line also splits fields there.
@@ -272,9 +271,9 @@ Public Class FrmImpASCII_graf
                     ' cells, so every row has exactly six columns.
                     For i = 2 To 6
                         If i <= j Then
-                            ListDati.Items(ns - nc).SubItems.Add(StrEstr(i - 1))
+                            ListDati.Items(ListDati.Items.Count - 1).SubItems.Add(StrEstr(i - 1))
                         Else
-                            ListDati.Items(ns - nc).SubItems.Add("")
+                            ListDati.Items(ListDati.Items.Count - 1).SubItems.Add("")
                         End If
                     Next
                 End If

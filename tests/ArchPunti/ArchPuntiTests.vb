@@ -268,6 +268,16 @@ Public Class ArchPuntiTests
         Assert.Equal(3, CadHost.Host.Documento.GetPuntiTopo.GetCount)
     End Sub
 
+    ' A blank start row reads from the first line.
+    <Fact>
+    Public Sub ImportazioneAsciiRigaInizialeVuota()
+        Procedura({"p1;100.0;200.0;10.5", "p2;150.0;210.0;11.0"}, {"op_sep2", "txt_riga="},
+                  {"NomePuntoToolStripMenuItem", "CoordinataXToolStripMenuItem", "CoordinataYToolStripMenuItem", "CoordinataZToolStripMenuItem"})
+        Dim p As CubeDoc.Types.PuntoTopo = CadHost.Host.Documento.GetPuntiTopo.PointByIndex(1)
+        Assert.Equal({"P1", "100", "200", "10.5"}, {p.Nome, p.Pos.x.ToString, p.Pos.y.ToString, p.Pos.z.ToString})
+        Assert.Equal(2, CadHost.Host.Documento.GetPuntiTopo.GetCount)
+    End Sub
+
     ' With the X,Y,Z order the points are numbered and X is read from the X column.
     <Fact>
     Public Sub ImportazioneAsciiOrdineXYZInPuntiCad()
