@@ -1322,7 +1322,7 @@ Public Class frm_arch
 
         Dim t As String
 
-        If IsDBNull(GridPunti.Item(e.ColumnIndex, e.RowIndex).Value) Then Exit Sub
+        If e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse IsDBNull(GridPunti.Item(e.ColumnIndex, e.RowIndex).Value) Then Exit Sub
         ' Memorizzo il nome
         NomeModif = GridPunti.Item(0, e.RowIndex).Value
         Try

@@ -97,6 +97,25 @@ Public Class ArchPuntiTests
         Assert.Equal("Punti dall'archivio Zona_1: 1", Host.Vista.Items(Host.Vista.Items.Count - 1))
     End Sub
 
+    ' A double click on a column header or a row header of the grid does nothing. The form's
+    ' handler is called with the index -1 that .NET gives it there (Mono's grid reads the cell
+    ' itself before it raises the event).
+    <Fact>
+    Public Sub DoppioClicSulleIntestazioniDellaGriglia()
+        Rispondi(Of frm_arch)(Sub(f)
+                                  f.Controls.Find("TxtNomeArch", True)(0).Text = "Zona"
+                                  Clicca(f, "BtnAggTable")
+                                  Clicca(f, "BtnAggRecord")
+                                  Scrivi(f, "nome", 0, "P1")
+                                  For Each c As DataGridViewCellEventArgs In {New DataGridViewCellEventArgs(0, -1), New DataGridViewCellEventArgs(-1, 0)}
+                                      GetType(frm_arch).GetMethod("GridPunti_CellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Griglia(f), c})
+                                  Next
+                                  Esporta(f, 0)
+                              End Sub)
+        Host.ArchivioPunti(1)
+        Assert.Equal("P1", CadHost.Host.Documento.GetPuntiTopo.PointByIndex(1).Nome)
+    End Sub
+
     ''' <summary>
     ''' The zip of Rome's TAF file, served as the address list names it, is unpacked into the Taf
     ''' folder and imported: only Rome's lines, named PFnn/sheet annex/town, precision after east.
