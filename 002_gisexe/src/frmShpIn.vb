@@ -32,8 +32,8 @@ Public Class frmShpIn
     Public NomeLayer() As String
 
     ''' <summary>
-    ''' 1-based: slot n holds the map handle of the nth opened file and matches ListLayer row n-1;
-    ''' slot 0 is never used.
+    ''' 1-based: slot n holds the map handle of the nth file added to the map and matches ListLayer
+    ''' row n-1; slot 0 is never used.
     ''' </summary>
     Private HandleLayers() As Integer
     ''' <summary>
@@ -98,9 +98,10 @@ Public Class frmShpIn
                             ShpFile(NumShp).Open(filestr)
                             HandleLayers(NumShp) = Map.AddLayer(ShpFile(NumShp), True)
 
-                            ' -1 means the layer was not added; the message is shown and the loop
-                            ' goes on with the next file.
+                            ' -1 means the layer was not added; the message is shown, the file's
+                            ' slot is given back to the next file and the loop goes on.
                             If HandleLayers(NumShp) = -1 Then
+                                NumShp -= 1
                                 MessageBox.Show(MsgLoader.GetMsg(15770), MsgLoader.GetMsg(15771), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                                 LblFile.Text = ""
                                 LblCoord.Text = ""
