@@ -124,6 +124,7 @@ Public Class frmShpIn
                         ' selection.
                         Map.RemoveAllLayers()
                         Map.SendMouseMove = False
+                        NumShp = 0
                         HandleLayers = Nothing
                     End Try
 
