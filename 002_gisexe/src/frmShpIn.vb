@@ -62,6 +62,7 @@ Public Class frmShpIn
                 Map.RemoveAllLayers()
                 NumShp = 0
                 HandleLayers = Nothing
+                ListLayer.Items.Clear()
                 Map.SendMouseMove = False
                 LblFile.Text = ""
                 LblCoord.Text = ""
