@@ -32,8 +32,8 @@ Public Class frmShpIn
     Public NomeLayer() As String
 
     ''' <summary>
-    ''' 1-based: slot n holds the map handle of the nth opened file and matches ListLayer row n-1;
-    ''' slot 0 is never used.
+    ''' 1-based: slot n holds the map handle of the nth file added to the map and matches ListLayer
+    ''' row n-1; slot 0 is never used.
     ''' </summary>
     Private HandleLayers() As Integer
     ''' <summary>
@@ -62,6 +62,7 @@ Public Class frmShpIn
                 Map.RemoveAllLayers()
                 NumShp = 0
                 HandleLayers = Nothing
+                ListLayer.Items.Clear()
                 Map.SendMouseMove = False
                 LblFile.Text = ""
                 LblCoord.Text = ""
@@ -98,9 +99,10 @@ Public Class frmShpIn
                             ShpFile(NumShp).Open(filestr)
                             HandleLayers(NumShp) = Map.AddLayer(ShpFile(NumShp), True)
 
-                            ' -1 means the layer was not added; the message is shown and the loop
-                            ' goes on with the next file.
+                            ' -1 means the layer was not added; the message is shown, the file's
+                            ' slot is given back to the next file and the loop goes on.
                             If HandleLayers(NumShp) = -1 Then
+                                NumShp -= 1
                                 MessageBox.Show(MsgLoader.GetMsg(15770), MsgLoader.GetMsg(15771), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                                 LblFile.Text = ""
                                 LblCoord.Text = ""
@@ -123,6 +125,7 @@ Public Class frmShpIn
                         ' selection.
                         Map.RemoveAllLayers()
                         Map.SendMouseMove = False
+                        NumShp = 0
                         HandleLayers = Nothing
                     End Try
 

@@ -97,6 +97,25 @@ Public Class ArchPuntiTests
         Assert.Equal("Punti dall'archivio Zona_1: 1", Host.Vista.Items(Host.Vista.Items.Count - 1))
     End Sub
 
+    ' A double click on a column header or a row header of the grid does nothing. The form's
+    ' handler is called with the index -1 that .NET gives it there (Mono's grid reads the cell
+    ' itself before it raises the event).
+    <Fact>
+    Public Sub DoppioClicSulleIntestazioniDellaGriglia()
+        Rispondi(Of frm_arch)(Sub(f)
+                                  f.Controls.Find("TxtNomeArch", True)(0).Text = "Zona"
+                                  Clicca(f, "BtnAggTable")
+                                  Clicca(f, "BtnAggRecord")
+                                  Scrivi(f, "nome", 0, "P1")
+                                  For Each c As DataGridViewCellEventArgs In {New DataGridViewCellEventArgs(0, -1), New DataGridViewCellEventArgs(-1, 0)}
+                                      GetType(frm_arch).GetMethod("GridPunti_CellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Griglia(f), c})
+                                  Next
+                                  Esporta(f, 0)
+                              End Sub)
+        Host.ArchivioPunti(1)
+        Assert.Equal("P1", CadHost.Host.Documento.GetPuntiTopo.PointByIndex(1).Nome)
+    End Sub
+
     ''' <summary>
     ''' The zip of Rome's TAF file, served as the address list names it, is unpacked into the Taf
     ''' folder and imported: only Rome's lines, named PFnn/sheet annex/town, precision after east.
@@ -176,6 +195,63 @@ Public Class ArchPuntiTests
     End Sub
 
     ''' <summary>
+    ''' Whole degrees come back from radians just below the whole (44 as 43.99999999999999): the
+    ''' seconds round to 60 and carry through the minutes into the degrees.
+    ''' </summary>
+    <Fact>
+    Public Sub LatLongInteriRestanoInteri()
+        File.WriteAllLines(Path.Combine(Risorse, "Taf", "H501.taf"), Taf)
+        File.WriteAllText(Path.Combine(Risorse, "Taf", "Roma.gps"), "PF03/0700/H501 " & vbTab & "11" & vbTab & "44" & vbLf)
+        Dim righe As New List(Of String)
+        Using avvisi As New Avvisi
+            Rispondi(Of frm_arch)(Sub(f)
+                                      ImportaTaf(f, False)
+                                      Rispondi(Of frmTAFWGS84)(Sub(w)
+                                                                   DirectCast(w.Controls.Find("ListDis", True)(0), ListView).Items(0).Selected = True
+                                                                   Clicca(w, "btn_importa")
+                                                               End Sub)
+                                      Clicca(f, "BtnLatLonWEB")
+                                      righe.Add(Griglia(f)("lat", 0).Value.ToString & " " & Griglia(f)("longi", 0).Value.ToString)
+                                      Clicca(f, "BtnClose")
+                                  End Sub)
+            Host.ArchivioPunti(1)
+        End Using
+        Assert.Equal({"44° 00' 00.000000"" 11° 00' 00.000000"""}, righe)
+    End Sub
+
+    ''' <summary>
+    ''' The WGS84 file of Rome, downloaded while Milan is chosen in the list, is saved as Rome's.
+    ''' </summary>
+    <Fact>
+    Public Sub TafWgs84SalvatoColNomeDellaProvinciaDiPartenza()
+        File.WriteAllText(Path.Combine(Risorse, "Taf", "urltafwgs.dat"), "Roma;http://taf.prova/Roma.gps" & vbLf & "Milano;http://taf.prova/Milano.gps" & vbLf)
+        Dim sito As String = Path.Combine(Risorse, "sito")
+        Directory.CreateDirectory(sito)
+        File.WriteAllText(Path.Combine(sito, "Roma.gps"), "PF03/0700/H501 " & vbTab & "12.4964" & vbTab & "41.9028" & vbLf)
+        Using server As New ServerLocale(sito), avvisi As New Avvisi
+            Rispondi(Of frm_arch)(Sub(f)
+                                      f.Controls.Find("TxtNomeArch", True)(0).Text = "PF"
+                                      Clicca(f, "BtnAggTable")
+                                      Rispondi(Of frmTAFWGS84)(Sub(w)
+                                                                   Clicca(w, "btnDownload")
+                                                                   DirectCast(w.Controls.Find("ListProv", True)(0), ListBox).SelectedIndex = 1
+                                                                   Dim limite As Date = Now.AddSeconds(20)
+                                                                   Do While w.Controls.Find("btnDownload", True)(0).Text <> "&Scarica file TAF in WGS84" And Now < limite
+                                                                       Application.DoEvents()
+                                                                   Loop
+                                                                   Clicca(w, "btnClose")
+                                                               End Sub)
+                                      Clicca(f, "BtnLatLonWEB")
+                                      Clicca(f, "BtnClose")
+                                  End Sub)
+            Host.ArchivioPunti(1)
+            Assert.Equal({"/Roma.gps"}, server.Richieste.Select(Function(u) New Uri(u).AbsolutePath))
+        End Using
+        Assert.Equal(File.ReadAllText(Path.Combine(sito, "Roma.gps")), File.ReadAllText(Path.Combine(Risorse, "Taf", "Roma.gps")))
+        Assert.False(File.Exists(Path.Combine(Risorse, "Taf", "Milano.gps")))
+    End Sub
+
+    ''' <summary>
     ''' Runs the ASCII wizard on righe with the options given (control names to check, text boxes
     ''' as name=text) and the roles of the columns (menu items, in column order).
     ''' </summary>
@@ -209,6 +285,16 @@ Public Class ArchPuntiTests
         Dim p As CubeDoc.Types.PuntoTopo = CadHost.Host.Documento.GetPuntiTopo.PointByIndex(2)
         Assert.Equal({"P2", "150", "210", "11", "palo", "nn", "1"}, {p.Nome, p.Pos.x.ToString, p.Pos.y.ToString, p.Pos.z.ToString, p.Descrizione, p.Code, p.Layer.ToString})
         Assert.Equal(3, CadHost.Host.Documento.GetPuntiTopo.GetCount)
+    End Sub
+
+    ' A blank start row reads from the first line.
+    <Fact>
+    Public Sub ImportazioneAsciiRigaInizialeVuota()
+        Procedura({"p1;100.0;200.0;10.5", "p2;150.0;210.0;11.0"}, {"op_sep2", "txt_riga="},
+                  {"NomePuntoToolStripMenuItem", "CoordinataXToolStripMenuItem", "CoordinataYToolStripMenuItem", "CoordinataZToolStripMenuItem"})
+        Dim p As CubeDoc.Types.PuntoTopo = CadHost.Host.Documento.GetPuntiTopo.PointByIndex(1)
+        Assert.Equal({"P1", "100", "200", "10.5"}, {p.Nome, p.Pos.x.ToString, p.Pos.y.ToString, p.Pos.z.ToString})
+        Assert.Equal(2, CadHost.Host.Documento.GetPuntiTopo.GetCount)
     End Sub
 
     ' With the X,Y,Z order the points are numbered and X is read from the X column.
