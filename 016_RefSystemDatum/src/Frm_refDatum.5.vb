@@ -265,9 +265,10 @@ Partial Public Class Frm_refDatum
         If MessageBox.Show(MsgLoader.GetMsg(10423) & " " & nomeOrigine, MsgLoader.GetMsg(458), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = vbNo Then Exit Sub
 
         ' CatastoItaliano is walked from index 1, so element 0 is never touched here. Deleting
-        ' only sets the Delete flag on the first entry with this name. The array keeps its size.
+        ' only sets the Delete flag on the first entry with this name not already deleted. The
+        ' array keeps its size.
         For IndS = 1 To Geodesia.CatastoItaliano.GetUpperBound(0)
-            If nomeOrigine = Geodesia.CatastoItaliano(IndS).Nomeorigine Then
+            If nomeOrigine = Geodesia.CatastoItaliano(IndS).Nomeorigine And Geodesia.CatastoItaliano(IndS).Delete = 0 Then
                 Geodesia.CatastoItaliano(IndS).Delete = 1
                 Exit For
             End If
@@ -369,10 +370,10 @@ Partial Public Class Frm_refDatum
         Geodesia.EstraeLatLonDec(varLat & "N", LatT, varLon & "E", LonT)
 
         If Trovato Then
-            ' Every array entry with this name is overwritten. There is no Exit For, and Delete is
-            ' reset to 0.
+            ' Every array entry with this name that is not deleted is overwritten. There is no
+            ' Exit For.
             For IndS = 1 To NmaxS
-                If nomeOrigine = Geodesia.CatastoItaliano(IndS).Nomeorigine Then
+                If nomeOrigine = Geodesia.CatastoItaliano(IndS).Nomeorigine And Geodesia.CatastoItaliano(IndS).Delete = 0 Then
 
                     Geodesia.CatastoItaliano(IndS).latS = varLat
                     Geodesia.CatastoItaliano(IndS).LonS = varLon
@@ -429,7 +430,7 @@ Partial Public Class Frm_refDatum
             nomeOrigine = ListBoxOrigini.Items(Ind)
 
             For IndS = 1 To Geodesia.CatastoItaliano.GetUpperBound(0)
-                If Geodesia.CatastoItaliano(IndS).Nomeorigine = nomeOrigine Then
+                If Geodesia.CatastoItaliano(IndS).Nomeorigine = nomeOrigine And Geodesia.CatastoItaliano(IndS).Delete = 0 Then
                     TextBoxNome.Text = nomeOrigine
 
                     ' The stored text has the form D°M'S. The quote is removed and the text split

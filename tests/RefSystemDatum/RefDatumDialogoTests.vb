@@ -119,6 +119,45 @@ Public Class RefDatumDialogoTests
     End Sub
 
     <Fact>
+    Public Sub OriginiCatastaliCancellataRiaggiuntaECancellata()
+        ConDatiInCopia(Sub(d)
+                           Dim host As New CadHost.MainForm
+                           Dim nord As String = ""
+                           Rispondi(Of Frm_refDatum)(Sub(f)
+                                                         C(Of ComboBox)(f, "ComboBoxCoumtry").SelectedItem = "Italy"
+                                                         C(Of ComboBox)(f, "ComboBoxNomi").SelectedItem = "Catasto"
+                                                         Dim nomi As String() = {"Nome", "LatitudineGradi", "LatitudinePrimi", "LatitudineSecondi", "LongitudineGradi", "LongitudinePrimi", "LongitudineSecondi", "Est", "Nord"}
+                                                         Dim cancella As Action = Sub()
+                                                                                      RispondiMessaggio(DialogResult.Yes)
+                                                                                      GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(C(Of PictureBox)(f, "PictureBoxCancella"), {EventArgs.Empty})
+                                                                                  End Sub
+                                                         Dim conferma As Action(Of String()) = Sub(testi)
+                                                                                                    For i As Integer = 0 To 8
+                                                                                                        C(Of TextBox)(f, "TextBox" & nomi(i)).Text = testi(i)
+                                                                                                    Next
+                                                                                                    RispondiMessaggio(DialogResult.Yes)
+                                                                                                    Clicca(f, "ButtonConferma")
+                                                                                                End Sub
+                                                         ' added, deleted, then added again under the same name with other values
+                                                         conferma({"Prova", "41", "50", "10", "3", "0", "5", "100", "200"})
+                                                         C(Of ListBox)(f, "ListBoxOrigini").SelectedItem = "Prova"
+                                                         cancella()
+                                                         conferma({"Prova", "42", "1", "2", "3", "4", "5", "111", "222"})
+                                                         nord = C(Of TextBox)(f, "TextBoxNord").Text
+                                                         ' changed, then deleted again
+                                                         C(Of TextBox)(f, "TextBoxNord").Text = "333"
+                                                         RispondiMessaggio(DialogResult.Yes)
+                                                         Clicca(f, "ButtonConferma")
+                                                         cancella()
+                                                         Clicca(f, "btnAvanti")
+                                                     End Sub)
+                           host.SistemaDiRiferimento()
+                           Assert.Equal("222.000", nord)
+                           Assert.Equal({"Roma Monte Mario", "41°55'24.3990""", "3°31'51.1310""", "0", "0.000,0.000"}, File.ReadAllLines(d & "ListaOriginiBessel.fg1"))
+                       End Sub)
+    End Sub
+
+    <Fact>
     Public Sub GrigliatoIgmMostraEstensione()
         ConDatiInCopia(Sub(d)
                            GrigliatiTests.ScriveGrigliato(Path.Combine(d, "Grids", "Italy", "prova.gk1"))
