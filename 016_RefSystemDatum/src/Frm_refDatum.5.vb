@@ -191,7 +191,7 @@ Partial Public Class Frm_refDatum
                 SQLstring = "Select * FROM Countries ;"
                 SQLcmd.CommandText = SQLstring
                 SQLdr = SQLcmd.ExecuteReader
-                sNome = ""
+                sNome = Trim(ComboBoxCoumtry.Text)
                 ' The loop ends at a row with an empty ID, or on a matching NAME. Reading a column
                 ' after Read has passed the last row throws, and the Catch ends the loop there.
                 Do
