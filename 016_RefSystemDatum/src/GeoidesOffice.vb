@@ -73,12 +73,12 @@ Public Class GeoidesOffice
       PosizioneGeoide = LatU * QuadroX + LongB - 1
 
       ' Up to 9 cells around the last read are kept. The file is read again only when the point
-      ' lies outside all of them.
+      ' lies outside all of them. A point on a shared edge belongs to the cell LatU and LongB give.
       If PosizioneInGeo > -1 Then 'controllo positizione dove si è x in uso e se è più valida passo alla lettura file
 
         Dim Esiste As Boolean = False
         For i = 1 To ContaPosizione
-          If Latitudine >= ValoriLat(i - 1, 0) And Latitudine <= ValoriLat(i - 1, 1) And Long_itudin >= ValoriLon(i - 1, 0) And Long_itudin <= ValoriLon(i - 1, 1) Then
+          If Latitudine >= ValoriLat(i - 1, 0) And Latitudine <= ValoriLat(i - 1, 1) And Latitudine <> ValoriLat(i - 1, If(Rovescio, 0, 1)) And Long_itudin >= ValoriLon(i - 1, 0) And Long_itudin < ValoriLon(i - 1, 1) Then
             iLatU = i
             Esiste = True
             Exit For

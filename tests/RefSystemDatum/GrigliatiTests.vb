@@ -71,6 +71,11 @@ Public Class GrigliatiTests
                     Assert.True(GeoidesOffice.SetGeoide(cartella & "prova" & ext))
                     Assert.True(GeoidesOffice.LetturaGeoide(41.5, 11.25, 100, q))
                     Assert.Equal(100 - Geoide(41.5, 11.25), q, 4)
+                    ' points on the edges of the cell just read belong to the cells beside it
+                    For Each p As Double() In {New Double() {41, 11.25}, New Double() {41.5, 12}}
+                        Assert.True(GeoidesOffice.LetturaGeoide(p(0), p(1), 100, q))
+                        Assert.Equal(100 - Geoide(p(0), p(1)), q, 4)
+                    Next
                     Assert.False(GeoidesOffice.LetturaGeoide(43.5, 11.25, 100, q))
                 Next
                 ' .grd (values 5 up): text, rows south to north, "N" no data; a cell with one missing corner gives the mean of the others
@@ -82,6 +87,10 @@ Public Class GrigliatiTests
                 Dim h As Double
                 Assert.True(GeoidesOffice.SetGeoide(cartella & "prova.grd"))
                 For Each p As Double() In {New Double() {41.5, 11.25}, New Double() {40.5, 11.25}, New Double() {42.5, 11.25}}
+                    Assert.True(GeoidesOffice.LetturaGeoide(p(0), p(1), 100, h))
+                    Assert.Equal(95 - Geoide(p(0), p(1)), h, 4)
+                Next
+                For Each p As Double() In {New Double() {42, 11.25}, New Double() {41.5, 12}}
                     Assert.True(GeoidesOffice.LetturaGeoide(p(0), p(1), 100, h))
                     Assert.Equal(95 - Geoide(p(0), p(1)), h, 4)
                 Next
