@@ -65,14 +65,16 @@ Partial Public Class frm_postprocessing
 
 
             ' Se RINEX v3 conta quanti SatType ci sono (ogni osserv deve essere scritta su una linea a parte) ' 
-            If InStr(RigaAppRi, "TYPES OF OBSERV") Then
+            ' A version 2 continuation line of the types leaves the count field blank, so it keeps
+            ' the count of the first line.
+            If InStr(RigaAppRi, "TYPES OF OBSERV") <> 0 AndAlso Val(Mid(RigaAppRi, 1, 6).Trim) > 0 Then
                 nobs = Val(Mid(RigaAppRi, 1, 6).Trim)
                 sto = 1
                 ' Version 2 packs several observation types per line, so one satellite record can
                 ' span more than one line. Version 3 keeps each record on one line.
                 If Versione = 2 Then
                     sto = Int(nobs / 5)
-                    If nobs - Int(nobs / 5) > 0 Then
+                    If nobs - Int(nobs / 5) * 5 > 0 Then
                         sto = sto + 1
                     End If
                 End If

@@ -148,6 +148,20 @@ Public Class PostprocessingTests
         Assert.Equal(scheda & " 12-03-2024/10:00:00.0000000 12-03-2024/10:02:55.0000000", riga)
     End Sub
 
+    ' Una base Rinex 2 senza ora di fine in testata: la fine viene dall'ultima epoca, saltando le righe
+    ' di ogni satellite (5 tipi: una riga; 11 tipi, elencati su due righe di testata: tre righe).
+    <Theory, InlineData("base2_5tipi.24o"), InlineData("base2_11tipi.24o")>
+    Public Sub LaFineDellaBaseRinex2VieneDallUltimaEpoca(ByVal base As String)
+        Dim riga As String = ""
+        Esegui(Sub(f)
+                   ScegliFile(base)
+                   Premi(f, "btnselfilerinexbase")
+                   riga = String.Join(" ", Enumerable.Range(2, 3).Select(Function(c) Ctl(Of DataGridView)(f, "DataGridViewBase").Rows(0).Cells(c).Value))
+                   Clicca(f, "btnAnnulla")
+               End Sub)
+        Assert.Equal("BASE 12-03-2024/10:00:00.0000000 12-03-2024/10:02:55.0000000", riga)
+    End Sub
+
     <Fact>
     Public Sub StopAndGoRisolveFixedAncheRilanciandoIPuntiNonCalcolati()
         Dim nd As String = "", host = Esegui(Sub(f)

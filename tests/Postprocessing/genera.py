@@ -2,7 +2,8 @@
 # Dati sintetici per il postprocessing: effemeridi broadcast GPS (base.24n), base Rinex 2.11
 # (base.24o), rover Rinex 3.02 fermo 60 s su ogni punto (rover.obs), database del controller
 # (controller.db, tabelle Point e GPSCoordinate di 008) e coordinate vere (vero.txt); le stesse
-# osservazioni del rover come log u-blox (rover.ubx, UBX-RXM-RAWX) e NovAtel (rover.log, RANGEB).
+# osservazioni del rover come log u-blox (rover.ubx, UBX-RXM-RAWX) e NovAtel (rover.log, RANGEB);
+# basi Rinex 2 senza ora di fine (base2_*.24o).
 # Codice e fase L1/L2 senza rumore né atmosfera, ambiguità intere. Uso: genera.py cartella
 import math, os, random, re, sqlite3, struct, sys, zlib
 
@@ -130,6 +131,26 @@ with open(os.path.join(dir_, 'rover.obs'), 'w') as f:
         f.write('> %4d %02d %02d %02d %02d%11.7f  0%3d\n' % (cal(t) + (len(o),)))
         for s, p, l in o:
             f.write('G%02d%14.3f  %14.3f  %14.3f  %14.3f  \n' % (s, p, l[0], l[1], p))
+
+# Basi Rinex 2 senza l'ora di fine in testata, che si prende dalle epoche: con i tipi di osservazione
+# dati (oltre 5 un satellite va su più righe, oltre 9 i tipi continuano su una seconda riga) e con
+# satelliti finti oltre gli 8 veri (oltre 12 la lista dell'epoca continua su altre righe)
+def base2(nome, tipi, finti):
+    r = ['%6d' % len(tipi) + ''.join('%6s' % t for t in tipi[:9])] + [' ' * 6 + ''.join('%6s' % t for t in tipi[k:k + 9]) for k in range(9, len(tipi), 9)]
+    with open(os.path.join(dir_, nome), 'w') as f:
+        f.write(''.join(h for h in testata(2.11, 'BASE', rb, DHB, '\n'.join('%-60s# / TYPES OF OBSERV' % x for x in r)).splitlines(True) if 'TIME OF LAST' not in h))
+        for t in epoche:
+            o = oss(rba, t)
+            o += [(20 + k, o[0][1], o[0][2]) for k in range(finti)]
+            sv = ['G%02d' % s for s, _, _ in o]
+            f.write(' 24  3 12%3d%3d%11.7f  0%3d' % (cal(t)[3:] + (len(o),)) + ('\n' + ' ' * 32).join(''.join(sv[k:k + 12]) for k in range(0, len(sv), 12)) + '\n')
+            for s, p, l in o:
+                v = [{'L1': l[0], 'L2': l[1]}.get(x, p) for x in tipi]
+                f.write(''.join('%14.3f  ' % x + ('\n' if k % 5 == 4 or k == len(v) - 1 else '') for k, x in enumerate(v)))
+
+
+base2('base2_5tipi.24o', ['C1', 'L1', 'L2', 'P1', 'P2'], 0)
+base2('base2_11tipi.24o', ['C1', 'L1', 'L2', 'P1', 'P2', 'D1', 'D2', 'S1', 'S2', 'C2', 'C5'], 0)
 
 # Log grezzi: u-blox con L1C/A e L2CL (sigId 0 e 3), trkStat pr, fase e mezzo ciclo validi, checksum
 # Fletcher; NovAtel RANGEB con L1C/A e L2P semicodeless (tipo 0 e 9), ADR = -fase, CRC-32 con
