@@ -261,7 +261,7 @@ Partial Public Class frm_postprocessing
                     If InStr(input, "MARKER TYPE") <> 0 Then
                         input = ""
                     End If
-                    If InStr(input, "ANTENNA: DELTA H / E / N") <> 0 Then
+                    If InStr(input, "ANTENNA: DELTA H/E/N") <> 0 Then
                         input = ""
                     End If
                     If InStr(input, "APPROX POSITION XYZ") <> 0 Then
@@ -498,7 +498,7 @@ Partial Public Class frm_postprocessing
                                 If InStr(input, "MARKER TYPE") <> 0 Then
                                     input = ""
                                 End If
-                                If InStr(input, "ANTENNA: DELTA H / E / N") <> 0 Then
+                                If InStr(input, "ANTENNA: DELTA H/E/N") <> 0 Then
                                     input = ""
                                 End If
                                 If InStr(input, "APPROX POSITION XYZ") <> 0 Then

@@ -162,6 +162,19 @@ Public Class PostprocessingTests
         Assert.Equal("BASE 12-03-2024/10:00:00.0000000 12-03-2024/10:02:55.0000000", riga)
     End Sub
 
+    ' Le righe di testata di un evento di nuova stazione nel rover non passano nelle osservazioni del punto.
+    <Fact>
+    Public Sub LEventoDelRoverNonPortaRigheDiTestataNelPunto()
+        Dim corpo As String() = Nothing
+        Esegui(Sub(f)
+                   Calcola(f, "Stop&Go", "fixed")
+                   corpo = File.ReadAllLines(Path.Combine(f.ThpTempDir, "RinexOut_1_Point_P1.obs")).SkipWhile(Function(r) Not r.EndsWith("END OF HEADER")).Skip(1).ToArray
+                   Clicca(f, "btnAnnulla")
+               End Sub, "rover_evento.obs")
+        Assert.Equal(12, corpo.Count(Function(r) r.StartsWith(">")))
+        Assert.DoesNotContain(corpo, Function(r) r.EndsWith("ANTENNA: DELTA H/E/N"))
+    End Sub
+
     <Fact>
     Public Sub StopAndGoRisolveFixedAncheRilanciandoIPuntiNonCalcolati()
         Dim nd As String = "", host = Esegui(Sub(f)

@@ -3,7 +3,7 @@
 # (base.24o), rover Rinex 3.02 fermo 60 s su ogni punto (rover.obs), database del controller
 # (controller.db, tabelle Point e GPSCoordinate di 008) e coordinate vere (vero.txt); le stesse
 # osservazioni del rover come log u-blox (rover.ubx, UBX-RXM-RAWX) e NovAtel (rover.log, RANGEB);
-# basi Rinex 2 senza ora di fine (base2_*.24o).
+# basi Rinex 2 senza ora di fine (base2_*.24o) e il rover con un evento di nuova stazione (rover_evento.obs).
 # Codice e fase L1/L2 senza rumore né atmosfera, ambiguità intere. Uso: genera.py cartella
 import math, os, random, re, sqlite3, struct, sys, zlib
 
@@ -151,6 +151,17 @@ def base2(nome, tipi, finti):
 
 base2('base2_5tipi.24o', ['C1', 'L1', 'L2', 'P1', 'P2'], 0)
 base2('base2_11tipi.24o', ['C1', 'L1', 'L2', 'P1', 'P2', 'D1', 'D2', 'S1', 'S2', 'C2', 'C5'], 0)
+
+# Lo stesso rover con un evento di nuova stazione (senza epoca, 5 righe di testata) dentro la
+# finestra di P1
+with open(os.path.join(dir_, 'rover.obs')) as f:
+    righe = f.readlines()
+k = [i for i, r in enumerate(righe) if r.startswith('>')][3]
+righe[k:k] = ['>%31s%3d\n' % (3, 5), '%-60sMARKER NAME\n' % 'P1', '%-60sMARKER NUMBER\n' % 'P1', '%-60sMARKER TYPE\n' % 'GEODETIC',
+              '%14.4f%14.4f%14.4f                  ANTENNA: DELTA H/E/N\n' % (HP, 0, 0),
+              '%14.4f%14.4f%14.4f                  APPROX POSITION XYZ\n' % tuple(xyz(*punti['P1']))]
+with open(os.path.join(dir_, 'rover_evento.obs'), 'w') as f:
+    f.writelines(righe)
 
 # Log grezzi: u-blox con L1C/A e L2CL (sigId 0 e 3), trkStat pr, fase e mezzo ciclo validi, checksum
 # Fletcher; NovAtel RANGEB con L1C/A e L2P semicodeless (tipo 0 e 9), ADR = -fase, CRC-32 con
