@@ -224,9 +224,11 @@ Partial Public Class frm_postprocessing
                                     StartSeconds = EndSeconds
                                 End If
                                 ' Each epoch is followed by one block per satellite, and each
-                                ' block takes sto lines, so nf * sto lines are skipped to reach
-                                ' the next epoch header.
-                                StrNum = nf * sto
+                                ' block takes sto lines. Satellites past the first 12 go on
+                                ' continuation lines of the epoch, one for every 12 more, so
+                                ' those lines and nf * sto lines are skipped to reach the next
+                                ' epoch header.
+                                StrNum = nf * sto + Int((nf - 1) / 12)
 
                                 For ir = 1 To StrNum
                                     RigaAppRi = strm.ReadLine

@@ -149,8 +149,9 @@ Public Class PostprocessingTests
     End Sub
 
     ' Una base Rinex 2 senza ora di fine in testata: la fine viene dall'ultima epoca, saltando le righe
-    ' di ogni satellite (5 tipi: una riga; 11 tipi, elencati su due righe di testata: tre righe).
-    <Theory, InlineData("base2_5tipi.24o"), InlineData("base2_11tipi.24o")>
+    ' di ogni satellite (5 tipi: una riga; 11 tipi, elencati su due righe di testata: tre righe) e quelle
+    ' che continuano la lista dei satelliti oltre il dodicesimo.
+    <Theory, InlineData("base2_5tipi.24o"), InlineData("base2_11tipi.24o"), InlineData("base2_13sat.24o")>
     Public Sub LaFineDellaBaseRinex2VieneDallUltimaEpoca(ByVal base As String)
         Dim riga As String = ""
         Esegui(Sub(f)

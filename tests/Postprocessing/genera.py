@@ -151,6 +151,7 @@ def base2(nome, tipi, finti):
 
 base2('base2_5tipi.24o', ['C1', 'L1', 'L2', 'P1', 'P2'], 0)
 base2('base2_11tipi.24o', ['C1', 'L1', 'L2', 'P1', 'P2', 'D1', 'D2', 'S1', 'S2', 'C2', 'C5'], 0)
+base2('base2_13sat.24o', ['C1', 'L1', 'L2', 'P2'], 5)
 
 # Lo stesso rover con un evento di nuova stazione (senza epoca, 5 righe di testata) dentro la
 # finestra di P1
