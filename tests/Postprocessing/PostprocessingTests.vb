@@ -148,6 +148,34 @@ Public Class PostprocessingTests
         Assert.Equal(scheda & " 12-03-2024/10:00:00.0000000 12-03-2024/10:02:55.0000000", riga)
     End Sub
 
+    ' Una base Rinex 2 senza ora di fine in testata: la fine viene dall'ultima epoca, saltando le righe
+    ' di ogni satellite (5 tipi: una riga; 11 tipi, elencati su due righe di testata: tre righe) e quelle
+    ' che continuano la lista dei satelliti oltre il dodicesimo.
+    <Theory, InlineData("base2_5tipi.24o"), InlineData("base2_11tipi.24o"), InlineData("base2_13sat.24o")>
+    Public Sub LaFineDellaBaseRinex2VieneDallUltimaEpoca(ByVal base As String)
+        Dim riga As String = ""
+        Esegui(Sub(f)
+                   ScegliFile(base)
+                   Premi(f, "btnselfilerinexbase")
+                   riga = String.Join(" ", Enumerable.Range(2, 3).Select(Function(c) Ctl(Of DataGridView)(f, "DataGridViewBase").Rows(0).Cells(c).Value))
+                   Clicca(f, "btnAnnulla")
+               End Sub)
+        Assert.Equal("BASE 12-03-2024/10:00:00.0000000 12-03-2024/10:02:55.0000000", riga)
+    End Sub
+
+    ' Le righe di testata di un evento di nuova stazione nel rover non passano nelle osservazioni del punto.
+    <Fact>
+    Public Sub LEventoDelRoverNonPortaRigheDiTestataNelPunto()
+        Dim corpo As String() = Nothing
+        Esegui(Sub(f)
+                   Calcola(f, "Stop&Go", "fixed")
+                   corpo = File.ReadAllLines(Path.Combine(f.ThpTempDir, "RinexOut_1_Point_P1.obs")).SkipWhile(Function(r) Not r.EndsWith("END OF HEADER")).Skip(1).ToArray
+                   Clicca(f, "btnAnnulla")
+               End Sub, "rover_evento.obs")
+        Assert.Equal(12, corpo.Count(Function(r) r.StartsWith(">")))
+        Assert.DoesNotContain(corpo, Function(r) r.EndsWith("ANTENNA: DELTA H/E/N"))
+    End Sub
+
     <Fact>
     Public Sub StopAndGoRisolveFixedAncheRilanciandoIPuntiNonCalcolati()
         Dim nd As String = "", host = Esegui(Sub(f)
