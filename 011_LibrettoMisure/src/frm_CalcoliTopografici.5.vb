@@ -144,8 +144,10 @@ Partial Public Class frm_CalcoliTopografici
                 lbl_avvisoOrientamenti.Text = MsgLoader.GetMsg(40240)
             End If
         Else 'se è una poligonal chiusa
-            ' For a closed traverse no orientation averaging or tolerance check is done.
+            ' For a closed traverse no orientation averaging or tolerance check is done: the
+            ' forward reading of the first station is its starting azimuth.
             EstPartenza = ListaStazioniPoliginale(0).LOAvanti
+            AzimutPrecedente = EstPartenza
         End If
 
         ' ora ci sono gli orientameti, calcola i punti

@@ -187,6 +187,32 @@ Public Class Libretto2Tests
         Assert.Equal(100.075, Math.Round(Val(punti.First(Function(r) r.StartsWith("Punto 2 ")).Split(";"c)(2)), 3))
     End Sub
 
+    ' The same loop closed on station 1 with the first setup's readings turned by 100 gon: with no
+    ' known orientation the reading to 2 (100 gon) is the starting azimuth, so 2 falls east of 1.
+    <Fact>
+    Public Sub CalcoloPoligonaleChiusaAzimutDallaLettura()
+        Dim stazioni As String = Nothing
+        Host()
+        Dim gsi As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "poligonale.gsi")
+        Dim righe As String() = File.ReadAllLines(Prova("poligonale.gsi"))
+        For Each r In {(1, "10000000"), (2, "30000000"), (3, "20000000"), (4, "00000000")}
+            righe(r.Item1) = righe(r.Item1).Substring(0, 40) & r.Item2 & righe(r.Item1).Substring(48)
+        Next
+        File.WriteAllLines(gsi, righe)
+        Libretto(gsi, Su("frm_leggeFileLibretto", Sub(f) Voce(f, "PoligonaleToolStripMenuItem")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  For i As Integer = 0 To 4
+                                                      C(Of ListBox)(k, "lst_stazioni").SelectedIndex = i
+                                                  Next
+                                                  Clicca(k, "btnAvanti")
+                                                  stazioni = String.Join(" ", VarGlobal.FieldBook.Select(Function(b) Math.Round(b.CoordinateStazione.x, 2) & ";" & Math.Round(b.CoordinateStazione.y, 2)))
+                                                  Clicca(k, "btn_conferma")
+                                              End Sub),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "InserisciLibrettoNelLavoroToolStripMenuItem")),
+                 Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti")))
+        Assert.Equal("1000;2000 1100;2000 1100;1900 1000;1900 1000;2000", stazioni)
+    End Sub
+
     ' The same known orientations for a traverse 1-2-3 that starts due north of station 1 (the
     ' reading of 201) and goes straight on, 50 m a side.
     <Fact>
