@@ -117,7 +117,7 @@ Partial Public Class frm_CalcoliTopografici
                     If tAzimutConta > 1 Then
                         Dim DiffOrientamento As Double
                         For i = 1 To ContaOrientamenti 'C'è sempre un orientamento
-                            DiffOrientamento = (NordPartenza - ListaStazioniPoliginale(ContaStazioniPoligonale - 1).LOOrientamento(i - 1))
+                            DiffOrientamento = (NordPartenza - ListaStazioniPoliginale(ContaStazioniPoligonale - 1).Azimut(i - 1))
                             If Math.Abs(DiffOrientamento) > 200 Then
                                 If DiffOrientamento < 0 Then
                                     DiffOrientamento = DiffOrientamento + 400

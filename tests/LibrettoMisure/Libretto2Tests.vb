@@ -243,6 +243,42 @@ Public Class Libretto2Tests
         Assert.Equal("1000;2000 1000;2050 1000;2100", stazioni)
     End Sub
 
+    ' A traverse 1-2-3 due north, 50 m a side, tied at both ends: station 3 known and oriented on
+    ' 301 (north, read 200 gon) and 302 (east, read 300 gon): both give azimuth 0, so the
+    ' orientations are within tolerance.
+    <Theory>
+    <InlineData("0000000030000000")>
+    Public Sub CalcoloPoligonaleVincolataOrientamentiUltimaStazione(ByVal lettura302 As String)
+        Dim cartella As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+        Dim gsi As String = Path.Combine(cartella, "vincolata.gsi"), noti As String = Path.Combine(cartella, "noti.txt")
+        Dim tipo As String = Nothing, avviso As String = Nothing
+        File.WriteAllLines(gsi, {"*110001+0000000000000001 84..10+0000000001000000 85..10+0000000002000000 86..10+0000000000100000 88..10+0000000000001500",
+                                 "*110002+0000000000000201 21.322+0000000010000000 22.322+0000000010000000 31..00+0000000000100000 87..10+0000000000001500",
+                                 "*110003+0000000000000002 21.322+0000000000000000 22.322+0000000010000000 31..00+0000000000050000 87..10+0000000000001500",
+                                 "*110004+0000000000000002 84..10+0000000000000000 85..10+0000000000000000 86..10+0000000000000000 88..10+0000000000001500",
+                                 "*110005+0000000000000001 21.322+0000000000000000 22.322+0000000010000000 31..00+0000000000050000 87..10+0000000000001500",
+                                 "*110006+0000000000000003 21.322+0000000020000000 22.322+0000000010000000 31..00+0000000000050000 87..10+0000000000001500",
+                                 "*110007+0000000000000003 84..10+0000000001000000 85..10+0000000002100000 86..10+0000000000100000 88..10+0000000000001500",
+                                 "*110008+0000000000000002 21.322+0000000000000000 22.322+0000000010000000 31..00+0000000000050000 87..10+0000000000001500",
+                                 "*110009+0000000000000301 21.322+0000000020000000 22.322+0000000010000000 31..00+0000000000100000 87..10+0000000000001500",
+                                 "*110010+0000000000000302 21.322+" & lettura302 & " 22.322+0000000010000000 31..00+0000000000100000 87..10+0000000000001500"})
+        File.WriteAllLines(noti, {"1;1000;2000;100", "201;1100;2000;100", "3;1000;2100;100", "301;1000;2200;100", "302;1100;2100;100"})
+        Libretto(gsi, PuntiNoti(noti).Concat({Ok(), Su("frm_leggeFileLibretto", Sub(f) Voce(f, "PoligonaleToolStripMenuItem")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  For i As Integer = 0 To 2
+                                                      C(Of ListBox)(k, "lst_stazioni").SelectedIndex = i
+                                                  Next
+                                                  Clicca(k, "btnAvanti")
+                                                  tipo = C(Of Label)(k, "lbl_tipo").Text
+                                                  avviso = C(Of Label)(k, "lbl_avvisoOrientamenti").Text
+                                                  Clicca(k, "btn_conferma")
+                                              End Sub),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "InserisciLibrettoNelLavoroToolStripMenuItem")),
+                 Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti"))}).ToArray)
+        Assert.Equal("POLIGONALE VINCOLATA", tipo)
+        Assert.Equal(AppShared.MsgLoader.GetMsg(40240), avviso)
+    End Sub
+
     ' A height typed as letters is refused and the dialog stays open for another try; cancelled
     ' then, the book keeps its heights.
     <Fact>
