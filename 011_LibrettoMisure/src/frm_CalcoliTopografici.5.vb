@@ -107,6 +107,11 @@ Partial Public Class frm_CalcoliTopografici
                     If temp < 0 Then temp = temp + 400
                     temp = temp + ListaStazioniPoliginale(ContaStazioniPoligonale - 1).Azimut(i - 1)
                     If temp >= 400 Then temp = temp - 400
+                    ' Taken the short way round from the first one, as on the first station.
+                    If i > 1 Then
+                        If temp - ListaStazioniPoliginale(ContaStazioniPoligonale - 1).Azimut(0) > 200 Then tAzimut = tAzimut - 400
+                        If temp - ListaStazioniPoliginale(ContaStazioniPoligonale - 1).Azimut(0) < -200 Then tAzimut = tAzimut + 400
+                    End If
                     tAzimut = tAzimut + temp
                     tAzimutConta = tAzimutConta + 1
                     ListaStazioniPoliginale(ContaStazioniPoligonale - 1).Azimut(i - 1) = temp

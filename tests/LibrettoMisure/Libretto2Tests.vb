@@ -245,9 +245,11 @@ Public Class Libretto2Tests
 
     ' A traverse 1-2-3 due north, 50 m a side, tied at both ends: station 3 known and oriented on
     ' 301 (north, read 200 gon) and 302 (east, read 300 gon): both give azimuth 0, so the
-    ' orientations are within tolerance.
+    ' orientations are within tolerance; also with 302 read 300.001 gon (azimuth 399.999, on the
+    ' other side of 0/400).
     <Theory>
     <InlineData("0000000030000000")>
+    <InlineData("0000000030000100")>
     Public Sub CalcoloPoligonaleVincolataOrientamentiUltimaStazione(ByVal lettura302 As String)
         Dim cartella As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
         Dim gsi As String = Path.Combine(cartella, "vincolata.gsi"), noti As String = Path.Combine(cartella, "noti.txt")
