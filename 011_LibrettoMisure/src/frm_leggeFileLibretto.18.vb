@@ -38,7 +38,8 @@ Partial Public Class frm_leggeFileLibretto
                 ' Nothing was deleted or modified, so the snapshot is dropped and the grid is
                 ' rebuilt.
                 If Not formMis.CancellaPunto And Not formMis.CancellaStazione _
-                   And Not formMis.ModificaPuntoControllo And Not formMis.ModificaPuntoSemplice Then
+                   And Not formMis.ModificaPuntoControllo And Not formMis.ModificaPuntoSemplice _
+                   And Not formMis.ModificaStazione Then
                     CancellaUltimoUndo(ContaUndo)
                     ContaUndo -= 1
                     formMis.Close()

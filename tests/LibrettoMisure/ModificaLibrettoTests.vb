@@ -252,6 +252,30 @@ Public Class ModificaLibrettoTests
         Assert.Equal({"Ciglio strada", ""}, griglia.Select(Function(v) If(v, "").Trim))
     End Sub
 
+    ' Only the station's description changed on the page of row 1 (point 101, 5 m away on both
+    ' faces) and confirmed: one undo step, which gives the book back as read.
+    <Fact>
+    Public Sub ModificaStazioneEAnnulla()
+        Dim info As New List(Of String), undo As New List(Of Integer)
+        Dim guarda = Function(azione As Action(Of Form)) Su("frm_leggeFileLibretto", Sub(f)
+                                                                                        info.Add(VarGlobal.FieldBook(0).InfoStazione)
+                                                                                        undo.Add(CInt(f.GetType.GetField("ContaUndo", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                                                                                        azione(f)
+                                                                                    End Sub)
+        Host()
+        Dim gsi As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "vicino.gsi")
+        File.WriteAllText(gsi, File.ReadAllText(Prova("rilievo16.gsi")).Replace("31..00+0000000000050000", "31..00+0000000000005000").Replace("31..00+0000000000050004", "31..00+0000000000005000"))
+        Libretto(gsi, guarda(Sub(f) Invoca(f, "DataGridViewMisure_CellClick", New DataGridViewCellEventArgs(0, 0))),
+                 Su("frm_PaginaLibretto", Sub(p)
+                                              C(Of TextBox)(p, "txt_infostazione").Text = "pilastro"
+                                              Clicca(p, "btnAvanti")
+                                          End Sub), Risponde(DialogResult.Yes),
+                 guarda(Sub(f) Invoca(f, "PictureBoxUndo_Click", EventArgs.Empty)), Risponde(DialogResult.OK),
+                 guarda(Sub(f) Voce(f, "EsceToolStripMenuItem")), Risponde(DialogResult.Yes))
+        Assert.Equal({"", "pilastro", ""}, info)
+        Assert.Equal({0, 1, 0}, undo)
+    End Sub
+
     ' Point 101 read twice on face I, the first time with the faces swapped (zenith 300): the
     ' two readings are averaged into one row with zenith 100, none out of tolerance.
     <Fact>
