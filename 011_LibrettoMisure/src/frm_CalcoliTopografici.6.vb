@@ -304,7 +304,7 @@ Partial Public Class frm_CalcoliTopografici
                 SRUndo.Dispose()
 
                 ' The snapshot is consumed only after a complete read. A failure earlier jumps to
-                ' the Catch, which leaves both the file and ContaUndo unchanged.
+                ' the Catch, which shows the error and leaves both the file and ContaUndo unchanged.
                 System.IO.File.Delete(FileUndo)
 
                 ContaUndo -= 1
@@ -313,7 +313,7 @@ Partial Public Class frm_CalcoliTopografici
                 If ContaUndo < 0 Then ContaUndo = 0
 
             Catch ex As Exception
-
+                MessageBox.Show(MsgLoader.GetMsg(11141) & vbCrLf & ex.Message, MsgLoader.GetMsg(458), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             End Try
 
 

@@ -276,8 +276,8 @@ Partial Public Class frm_leggeFileLibretto
                     StreamUndo.Dispose()
                     File.Delete(FileUndo)
                     ' The counter is decremented only after the whole file has been read. If any
-                    ' read throws, the empty Catch skips these lines, so the file stays on disk
-                    ' and ContaUndo still points at it.
+                    ' read throws, the Catch shows the error and skips these lines, so the file
+                    ' stays on disk and ContaUndo still points at it.
                     ContaUndo -= 1
 
                     If ContaUndo < 0 Then
@@ -293,7 +293,8 @@ Partial Public Class frm_leggeFileLibretto
                             MetteLibrettoInGriglia()
                     End Select
 
-                Catch
+                Catch ex As Exception
+                    MessageBox.Show(MsgLoader.GetMsg(11141) & vbCrLf & ex.Message, MsgLoader.GetMsg(458), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End Try
 
             End If

@@ -126,6 +126,31 @@ Public Class Libretto2Tests
         Assert.Contains("Punto 102 codice : 1028.536", String.Join(vbLf, Finestra.Vista.Items.Cast(Of String)))
     End Sub
 
+    ' The detail calculation cancelled at its starting orientation and undone, its undo snapshot
+    ' with the first point's line cut short: the restore fails and says so.
+    <Fact>
+    Public Sub CalcoloDettaglioAnnullatoConUndoRovinato()
+        Dim testo As String = Nothing
+        Libretto("rilievo16.gsi", Su("frm_leggeFileLibretto", Sub(f) Voce(f, "DettaglioToolStripMenuItem")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  Clicca(k, "btn_trasferisce")
+                                                  Clicca(k, "btnAvanti")
+                                              End Sub),
+                 Su("frm_OrientamentoPartenza", Sub(o)
+                                                    Dim undo As String = Directory.GetFiles(Finestra.CartellaTemp, "FieldBookUndo_*.tmp").OrderBy(Function(x) CInt(Val(Path.GetFileName(x).Substring(14)))).Last
+                                                    Dim righe As String() = File.ReadAllLines(undo, System.Text.Encoding.Default)
+                                                    righe(7) = String.Join(Chr(1), righe(7).Split(Chr(1)).Take(3))
+                                                    File.WriteAllLines(undo, righe.Take(8), System.Text.Encoding.Default)
+                                                    Clicca(o, "btnAnnulla")
+                                                End Sub), Risponde(DialogResult.Yes),
+                 Su("MessageBoxForm", Sub(m)
+                                          testo = CStr(m.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m))
+                                          m.DialogResult = DialogResult.OK
+                                      End Sub),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "EsceToolStripMenuItem")), Risponde(DialogResult.Yes))
+        Assert.StartsWith(AppShared.MsgLoader.GetMsg(11141), testo)
+    End Sub
+
     ' Station 100 and its points 201 and 202 known; their orientations, 399.999 and 0 gon, lie on
     ' both sides of 0/400, so point 103 (50 gon to the right of 201, 10 m) falls north-east.
     <Fact>

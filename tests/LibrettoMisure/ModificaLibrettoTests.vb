@@ -276,6 +276,31 @@ Public Class ModificaLibrettoTests
         Assert.Equal({0, 1, 0}, undo)
     End Sub
 
+    ' A new target height on the page of row 1, undone with its undo snapshot cut short in the
+    ' first point's line: the restore says it failed.
+    <Fact>
+    Public Sub AnnullaConUndoRovinato()
+        Dim testi As New List(Of String)
+        Dim messaggio = Su("MessageBoxForm", Sub(m)
+                                                 testi.Add(CStr(m.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m)))
+                                                 m.DialogResult = DialogResult.OK
+                                             End Sub)
+        Libretto("rilievo16.gsi", Su("frm_leggeFileLibretto", Sub(f) Invoca(f, "DataGridViewMisure_CellClick", New DataGridViewCellEventArgs(0, 0))),
+                 Su("frm_PaginaLibretto", Sub(p)
+                                              C(Of TextBox)(p, "txt_Hpalina").Text = "1.7"
+                                              Clicca(p, "btnAvanti")
+                                          End Sub),
+                 Su("frm_leggeFileLibretto", Sub(f)
+                                                 Dim undo As String = Directory.GetFiles(Finestra.CartellaTemp, "FieldBookUndo_*.tmp").OrderBy(Function(x) CInt(Val(Path.GetFileName(x).Substring(14)))).Last
+                                                 Dim righe As String() = File.ReadAllLines(undo, System.Text.Encoding.Default)
+                                                 righe(7) = String.Join(Chr(1), righe(7).Split(Chr(1)).Take(3))
+                                                 File.WriteAllLines(undo, righe.Take(8), System.Text.Encoding.Default)
+                                                 Invoca(f, "PictureBoxUndo_Click", EventArgs.Empty)
+                                             End Sub), messaggio, messaggio,
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "EsceToolStripMenuItem")), Risponde(DialogResult.Yes))
+        Assert.StartsWith(AppShared.MsgLoader.GetMsg(11141), testi(0))
+    End Sub
+
     ' Point 101 read twice on face I, the first time with the faces swapped (zenith 300): the
     ' two readings are averaged into one row with zenith 100, none out of tolerance.
     <Fact>
