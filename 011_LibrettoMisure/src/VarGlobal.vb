@@ -775,14 +775,15 @@ Public Module VarGlobal
             ' OC runs from the sphere centre to the instrument, raised by the height difference.
             ' The horizontal distance is laid perpendicular to it, so OP adds a curvature rise of
             ' about D²/(2R). Example: D = 1000 on a radius of 6,370,000 gives a rise near 0.078.
+            ' With no height difference (the missing-value marker) QuotaP is left as passed in.
             Dim OC As Double = RaggioSferaLocale + QuotaS + HStazione + Dislivello
             Dim OP As Double = Math.Sqrt(OC * OC + Distanza * Distanza)
-            QuotaP = OP - RaggioSferaLocale - HPrisma
+            If Dislivello <> VarGlobal.ValoreDaScartare Then QuotaP = OP - RaggioSferaLocale - HPrisma
             ' alfa is the centre angle subtended by the distance at instrument height. It is set
             ' only in this block, which always runs when DistanzaSferica is true, as the reduction
             ' below requires.
             alfa = Math.Atan(Distanza / (RaggioSferaLocale + QuotaS + HStazione))
-            QuotaP = OP - RaggioSferaLocale - HPrisma
+            If Dislivello <> VarGlobal.ValoreDaScartare Then QuotaP = OP - RaggioSferaLocale - HPrisma
         End If
         ' On the sphere, station and prism heights already entered through OC and HPrisma. The
         ' height difference is therefore taken from the two elevations, and the plane step below

@@ -244,6 +244,31 @@ Public Class LibrettoMisureTests
         Assert.StartsWith("nuovo" & Chr(1), IO.File.ReadAllLines(file)(1))
     End Sub
 
+    ' A distance-only book (1), or a height difference missing (2), with the distances or the
+    ' height differences on the local sphere: the point keeps its height, the height difference
+    ' stays missing.
+    <Theory>
+    <InlineData(1, True, False)>
+    <InlineData(2, False, True)>
+    Public Sub DistanzaSfericaSenzaDislivello(ByVal tipo As Short, ByVal distanze As Boolean, ByVal dislivelli As Boolean)
+        Dim prima = (VarGlobal.TipoLibretto, VarGlobal.DistanzaSferica, VarGlobal.DislivelloSferico, VarGlobal.RaggioSferaLocale)
+        Dim quota As Double = 123.456, distanza As Double, dislivello As Double
+        Try
+            VarGlobal.TipoLibretto = tipo
+            VarGlobal.DistanzaSferica = distanze
+            VarGlobal.DislivelloSferico = dislivelli
+            VarGlobal.RaggioSferaLocale = 6370000
+            VarGlobal.CalcolaDistanzaOrizzontale(100, VarGlobal.ValoreDaScartare, 1.5, 1.6, 100, quota, distanza, dislivello)
+        Finally
+            VarGlobal.TipoLibretto = prima.Item1
+            VarGlobal.DistanzaSferica = prima.Item2
+            VarGlobal.DislivelloSferico = prima.Item3
+            VarGlobal.RaggioSferaLocale = prima.Item4
+        End Try
+        Assert.Equal(123.456, quota)
+        Assert.Equal(VarGlobal.ValoreDaScartare, dislivello)
+    End Sub
+
     ' The instrument's USB storage: its root (FILE, CODE, ROAD, SYS) found among the mounted media,
     ' the book chosen in its FILE folder and read.
     <Fact>
