@@ -204,6 +204,32 @@ Public Class LibrettoMisureTests
         Assert.Contains(MsgLoader.GetMsg(40090), Visti(0))
     End Sub
 
+    ' A saved book whose horizontal distances and height differences, and its station's text
+    ' height (2,5), are written with a decimal comma: opened, it has the same values.
+    <Fact>
+    Public Sub ApreLibrettoConVirgolaDecimale()
+        Dim h = Host()
+        Dim file As String = Path.Combine(Radice, "virgola.cubefbk")
+        Dim valori = Function() String.Join(" ", VarGlobal.FieldBook.SelectMany(Function(b) b.DTorizzontale.Select(Function(d, i) d & ";" & b.Dislivello(i))))
+        Dim letti As String = Nothing, aperti As String = Nothing, font As Single
+        Importa(h, "Importa libretto", "rilievo8.gsi", True, New(String, Action(Of Form))() {("frm_messaggio", Sub(m) m.Close())}.Concat(Memorizza(file, Sub(f) letti = valori())).ToArray)
+        IO.File.WriteAllLines(file, IO.File.ReadAllLines(file, System.Text.Encoding.Default).Select(Function(r)
+                                                                                                        Dim campi As String() = r.Split(Chr(1))
+                                                                                                        If campi(0) = "mi" Then campi(20) = campi(20).Replace(".", ",") : campi(21) = campi(21).Replace(".", ",")
+                                                                                                        If campi(0) = "ds" Then campi(18) = "2,5"
+                                                                                                        Return String.Join(Chr(1), campi)
+                                                                                                    End Function), System.Text.Encoding.Default)
+        Passi(Scrive(file), ("frm_messaggio", Sub(m) m.Close()), Su(Sub(f)
+                                                                        aperti = valori()
+                                                                        font = VarGlobal.FieldBook(0).HFontStazione
+                                                                        Clicca(f, "btnAnnulla")
+                                                                    End Sub))
+        h.Esegui("Apri libretto")
+        Assert.Contains(",", IO.File.ReadAllText(file))
+        Assert.Equal(letti, aperti)
+        Assert.Equal(2.5F, font)
+    End Sub
+
     ' The book taken into the job comes back from the job (fromfieldbook) as it was.
     <Fact>
     Public Sub LibrettoDelLavoro()
