@@ -107,6 +107,11 @@ Partial Public Class frm_CalcoliTopografici
                     If temp < 0 Then temp = temp + 400
                     temp = temp + ListaStazioniPoliginale(ContaStazioniPoligonale - 1).Azimut(i - 1)
                     If temp >= 400 Then temp = temp - 400
+                    ' Taken the short way round from the first one, as on the first station.
+                    If i > 1 Then
+                        If temp - ListaStazioniPoliginale(ContaStazioniPoligonale - 1).Azimut(0) > 200 Then tAzimut = tAzimut - 400
+                        If temp - ListaStazioniPoliginale(ContaStazioniPoligonale - 1).Azimut(0) < -200 Then tAzimut = tAzimut + 400
+                    End If
                     tAzimut = tAzimut + temp
                     tAzimutConta = tAzimutConta + 1
                     ListaStazioniPoliginale(ContaStazioniPoligonale - 1).Azimut(i - 1) = temp
@@ -117,7 +122,7 @@ Partial Public Class frm_CalcoliTopografici
                     If tAzimutConta > 1 Then
                         Dim DiffOrientamento As Double
                         For i = 1 To ContaOrientamenti 'C'è sempre un orientamento
-                            DiffOrientamento = (NordPartenza - ListaStazioniPoliginale(ContaStazioniPoligonale - 1).LOOrientamento(i - 1))
+                            DiffOrientamento = (NordPartenza - ListaStazioniPoliginale(ContaStazioniPoligonale - 1).Azimut(i - 1))
                             If Math.Abs(DiffOrientamento) > 200 Then
                                 If DiffOrientamento < 0 Then
                                     DiffOrientamento = DiffOrientamento + 400
@@ -144,8 +149,10 @@ Partial Public Class frm_CalcoliTopografici
                 lbl_avvisoOrientamenti.Text = MsgLoader.GetMsg(40240)
             End If
         Else 'se è una poligonal chiusa
-            ' For a closed traverse no orientation averaging or tolerance check is done.
+            ' For a closed traverse no orientation averaging or tolerance check is done: the
+            ' forward reading of the first station is its starting azimuth.
             EstPartenza = ListaStazioniPoliginale(0).LOAvanti
+            AzimutPrecedente = EstPartenza
         End If
 
         ' ora ci sono gli orientameti, calcola i punti

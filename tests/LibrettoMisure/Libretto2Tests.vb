@@ -126,6 +126,31 @@ Public Class Libretto2Tests
         Assert.Contains("Punto 102 codice : 1028.536", String.Join(vbLf, Finestra.Vista.Items.Cast(Of String)))
     End Sub
 
+    ' The detail calculation cancelled at its starting orientation and undone, its undo snapshot
+    ' with the first point's line cut short: the restore fails and says so.
+    <Fact>
+    Public Sub CalcoloDettaglioAnnullatoConUndoRovinato()
+        Dim testo As String = Nothing
+        Libretto("rilievo16.gsi", Su("frm_leggeFileLibretto", Sub(f) Voce(f, "DettaglioToolStripMenuItem")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  Clicca(k, "btn_trasferisce")
+                                                  Clicca(k, "btnAvanti")
+                                              End Sub),
+                 Su("frm_OrientamentoPartenza", Sub(o)
+                                                    Dim undo As String = Directory.GetFiles(Finestra.CartellaTemp, "FieldBookUndo_*.tmp").OrderBy(Function(x) CInt(Val(Path.GetFileName(x).Substring(14)))).Last
+                                                    Dim righe As String() = File.ReadAllLines(undo, System.Text.Encoding.Default)
+                                                    righe(7) = String.Join(Chr(1), righe(7).Split(Chr(1)).Take(3))
+                                                    File.WriteAllLines(undo, righe.Take(8), System.Text.Encoding.Default)
+                                                    Clicca(o, "btnAnnulla")
+                                                End Sub), Risponde(DialogResult.Yes),
+                 Su("MessageBoxForm", Sub(m)
+                                          testo = CStr(m.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m))
+                                          m.DialogResult = DialogResult.OK
+                                      End Sub),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "EsceToolStripMenuItem")), Risponde(DialogResult.Yes))
+        Assert.StartsWith(AppShared.MsgLoader.GetMsg(11141), testo)
+    End Sub
+
     ' Station 100 and its points 201 and 202 known; their orientations, 399.999 and 0 gon, lie on
     ' both sides of 0/400, so point 103 (50 gon to the right of 201, 10 m) falls north-east.
     <Fact>
@@ -187,6 +212,32 @@ Public Class Libretto2Tests
         Assert.Equal(100.075, Math.Round(Val(punti.First(Function(r) r.StartsWith("Punto 2 ")).Split(";"c)(2)), 3))
     End Sub
 
+    ' The same loop closed on station 1 with the first setup's readings turned by 100 gon: with no
+    ' known orientation the reading to 2 (100 gon) is the starting azimuth, so 2 falls east of 1.
+    <Fact>
+    Public Sub CalcoloPoligonaleChiusaAzimutDallaLettura()
+        Dim stazioni As String = Nothing
+        Host()
+        Dim gsi As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "poligonale.gsi")
+        Dim righe As String() = File.ReadAllLines(Prova("poligonale.gsi"))
+        For Each r In {(1, "10000000"), (2, "30000000"), (3, "20000000"), (4, "00000000")}
+            righe(r.Item1) = righe(r.Item1).Substring(0, 40) & r.Item2 & righe(r.Item1).Substring(48)
+        Next
+        File.WriteAllLines(gsi, righe)
+        Libretto(gsi, Su("frm_leggeFileLibretto", Sub(f) Voce(f, "PoligonaleToolStripMenuItem")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  For i As Integer = 0 To 4
+                                                      C(Of ListBox)(k, "lst_stazioni").SelectedIndex = i
+                                                  Next
+                                                  Clicca(k, "btnAvanti")
+                                                  stazioni = String.Join(" ", VarGlobal.FieldBook.Select(Function(b) Math.Round(b.CoordinateStazione.x, 2) & ";" & Math.Round(b.CoordinateStazione.y, 2)))
+                                                  Clicca(k, "btn_conferma")
+                                              End Sub),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "InserisciLibrettoNelLavoroToolStripMenuItem")),
+                 Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti")))
+        Assert.Equal("1000;2000 1100;2000 1100;1900 1000;1900 1000;2000", stazioni)
+    End Sub
+
     ' The same known orientations for a traverse 1-2-3 that starts due north of station 1 (the
     ' reading of 201) and goes straight on, 50 m a side.
     <Fact>
@@ -215,6 +266,44 @@ Public Class Libretto2Tests
                  Su("frm_leggeFileLibretto", Sub(f) Voce(f, "InserisciLibrettoNelLavoroToolStripMenuItem")),
                  Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti"))}).ToArray)
         Assert.Equal("1000;2000 1000;2050 1000;2100", stazioni)
+    End Sub
+
+    ' A traverse 1-2-3 due north, 50 m a side, tied at both ends: station 3 known and oriented on
+    ' 301 (north, read 200 gon) and 302 (east, read 300 gon): both give azimuth 0, so the
+    ' orientations are within tolerance; also with 302 read 300.001 gon (azimuth 399.999, on the
+    ' other side of 0/400).
+    <Theory>
+    <InlineData("0000000030000000")>
+    <InlineData("0000000030000100")>
+    Public Sub CalcoloPoligonaleVincolataOrientamentiUltimaStazione(ByVal lettura302 As String)
+        Dim cartella As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+        Dim gsi As String = Path.Combine(cartella, "vincolata.gsi"), noti As String = Path.Combine(cartella, "noti.txt")
+        Dim tipo As String = Nothing, avviso As String = Nothing
+        File.WriteAllLines(gsi, {"*110001+0000000000000001 84..10+0000000001000000 85..10+0000000002000000 86..10+0000000000100000 88..10+0000000000001500",
+                                 "*110002+0000000000000201 21.322+0000000010000000 22.322+0000000010000000 31..00+0000000000100000 87..10+0000000000001500",
+                                 "*110003+0000000000000002 21.322+0000000000000000 22.322+0000000010000000 31..00+0000000000050000 87..10+0000000000001500",
+                                 "*110004+0000000000000002 84..10+0000000000000000 85..10+0000000000000000 86..10+0000000000000000 88..10+0000000000001500",
+                                 "*110005+0000000000000001 21.322+0000000000000000 22.322+0000000010000000 31..00+0000000000050000 87..10+0000000000001500",
+                                 "*110006+0000000000000003 21.322+0000000020000000 22.322+0000000010000000 31..00+0000000000050000 87..10+0000000000001500",
+                                 "*110007+0000000000000003 84..10+0000000001000000 85..10+0000000002100000 86..10+0000000000100000 88..10+0000000000001500",
+                                 "*110008+0000000000000002 21.322+0000000000000000 22.322+0000000010000000 31..00+0000000000050000 87..10+0000000000001500",
+                                 "*110009+0000000000000301 21.322+0000000020000000 22.322+0000000010000000 31..00+0000000000100000 87..10+0000000000001500",
+                                 "*110010+0000000000000302 21.322+" & lettura302 & " 22.322+0000000010000000 31..00+0000000000100000 87..10+0000000000001500"})
+        File.WriteAllLines(noti, {"1;1000;2000;100", "201;1100;2000;100", "3;1000;2100;100", "301;1000;2200;100", "302;1100;2100;100"})
+        Libretto(gsi, PuntiNoti(noti).Concat({Ok(), Su("frm_leggeFileLibretto", Sub(f) Voce(f, "PoligonaleToolStripMenuItem")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  For i As Integer = 0 To 2
+                                                      C(Of ListBox)(k, "lst_stazioni").SelectedIndex = i
+                                                  Next
+                                                  Clicca(k, "btnAvanti")
+                                                  tipo = C(Of Label)(k, "lbl_tipo").Text
+                                                  avviso = C(Of Label)(k, "lbl_avvisoOrientamenti").Text
+                                                  Clicca(k, "btn_conferma")
+                                              End Sub),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "InserisciLibrettoNelLavoroToolStripMenuItem")),
+                 Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti"))}).ToArray)
+        Assert.Equal("POLIGONALE VINCOLATA", tipo)
+        Assert.Equal(AppShared.MsgLoader.GetMsg(40240), avviso)
     End Sub
 
     ' A height typed as letters is refused and the dialog stays open for another try; cancelled

@@ -204,6 +204,32 @@ Public Class LibrettoMisureTests
         Assert.Contains(MsgLoader.GetMsg(40090), Visti(0))
     End Sub
 
+    ' A saved book whose horizontal distances and height differences, and its station's text
+    ' height (2,5), are written with a decimal comma: opened, it has the same values.
+    <Fact>
+    Public Sub ApreLibrettoConVirgolaDecimale()
+        Dim h = Host()
+        Dim file As String = Path.Combine(Radice, "virgola.cubefbk")
+        Dim valori = Function() String.Join(" ", VarGlobal.FieldBook.SelectMany(Function(b) b.DTorizzontale.Select(Function(d, i) d & ";" & b.Dislivello(i))))
+        Dim letti As String = Nothing, aperti As String = Nothing, font As Single
+        Importa(h, "Importa libretto", "rilievo8.gsi", True, New(String, Action(Of Form))() {("frm_messaggio", Sub(m) m.Close())}.Concat(Memorizza(file, Sub(f) letti = valori())).ToArray)
+        IO.File.WriteAllLines(file, IO.File.ReadAllLines(file, System.Text.Encoding.Default).Select(Function(r)
+                                                                                                        Dim campi As String() = r.Split(Chr(1))
+                                                                                                        If campi(0) = "mi" Then campi(20) = campi(20).Replace(".", ",") : campi(21) = campi(21).Replace(".", ",")
+                                                                                                        If campi(0) = "ds" Then campi(18) = "2,5"
+                                                                                                        Return String.Join(Chr(1), campi)
+                                                                                                    End Function), System.Text.Encoding.Default)
+        Passi(Scrive(file), ("frm_messaggio", Sub(m) m.Close()), Su(Sub(f)
+                                                                        aperti = valori()
+                                                                        font = VarGlobal.FieldBook(0).HFontStazione
+                                                                        Clicca(f, "btnAnnulla")
+                                                                    End Sub))
+        h.Esegui("Apri libretto")
+        Assert.Contains(",", IO.File.ReadAllText(file))
+        Assert.Equal(letti, aperti)
+        Assert.Equal(2.5F, font)
+    End Sub
+
     ' The book taken into the job comes back from the job (fromfieldbook) as it was.
     <Fact>
     Public Sub LibrettoDelLavoro()
@@ -242,6 +268,31 @@ Public Class LibrettoMisureTests
         h.Esegui("Nuovo libretto")
         Assert.Equal("|100|1.550|101|1.000|50.00000|100.00000|25.000", String.Join("|", Assert.Single(griglia).Split("|"c).Take(8)))
         Assert.StartsWith("nuovo" & Chr(1), IO.File.ReadAllLines(file)(1))
+    End Sub
+
+    ' A distance-only book (1), or a height difference missing (2), with the distances or the
+    ' height differences on the local sphere: the point keeps its height, the height difference
+    ' stays missing.
+    <Theory>
+    <InlineData(1, True, False)>
+    <InlineData(2, False, True)>
+    Public Sub DistanzaSfericaSenzaDislivello(ByVal tipo As Short, ByVal distanze As Boolean, ByVal dislivelli As Boolean)
+        Dim prima = (VarGlobal.TipoLibretto, VarGlobal.DistanzaSferica, VarGlobal.DislivelloSferico, VarGlobal.RaggioSferaLocale)
+        Dim quota As Double = 123.456, distanza As Double, dislivello As Double
+        Try
+            VarGlobal.TipoLibretto = tipo
+            VarGlobal.DistanzaSferica = distanze
+            VarGlobal.DislivelloSferico = dislivelli
+            VarGlobal.RaggioSferaLocale = 6370000
+            VarGlobal.CalcolaDistanzaOrizzontale(100, VarGlobal.ValoreDaScartare, 1.5, 1.6, 100, quota, distanza, dislivello)
+        Finally
+            VarGlobal.TipoLibretto = prima.Item1
+            VarGlobal.DistanzaSferica = prima.Item2
+            VarGlobal.DislivelloSferico = prima.Item3
+            VarGlobal.RaggioSferaLocale = prima.Item4
+        End Try
+        Assert.Equal(123.456, quota)
+        Assert.Equal(VarGlobal.ValoreDaScartare, dislivello)
     End Sub
 
     ' The instrument's USB storage: its root (FILE, CODE, ROAD, SYS) found among the mounted media,
