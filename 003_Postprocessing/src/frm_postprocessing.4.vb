@@ -372,6 +372,7 @@ Partial Public Class frm_postprocessing
                                 If DataGridViewNavigazione.Rows(ir - 1).Cells(1).Value.trim = "" Then
                                     DataGridViewNavigazione.Rows(ir - 1).Cells(0).Value = True
                                     DataGridViewNavigazione.Rows(ir - 1).Cells(1).Value = (nomefen)
+                                    fe = True
                                     Exit For
                                 End If
                             End If

@@ -115,6 +115,20 @@ Public Class PostprocessingTests
         Assert.Equal("15", elev)
     End Sub
 
+    ' Una riga di navigazione spuntata col percorso svuotato riprende il file della base, senza doppione.
+    <Fact>
+    Public Sub LaRigaDiNavigazioneSpuntataEVuotaRiprendeIlFileSenzaDoppione()
+        Dim righe As String() = Nothing
+        Esegui(Sub(f)
+                   f.DataGridViewNavigazione.Rows(0).Cells(1).Value = ""
+                   ScegliFile("base.24o")
+                   Premi(f, "btnselfilerinexbase")
+                   righe = f.DataGridViewNavigazione.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Cells(0).Value = True).Select(Function(r) CStr(r.Cells(1).Value)).ToArray
+                   Clicca(f, "btnAnnulla")
+               End Sub)
+        Assert.Equal({Path.Combine(Dati, "base.24n")}, righe)
+    End Sub
+
     ' Un database del controller senza punti GPS: l'host resta su e il form, vuoto, dà il suo avviso al calcolo.
     <Fact>
     Public Sub DatabaseSenzaPuntiGps()
