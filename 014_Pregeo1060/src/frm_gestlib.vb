@@ -362,6 +362,10 @@ LoopAnni:
 
         StreamR = New StreamReader(ThpTempDir & "\dattemp.tmp", System.Text.Encoding.Default)
 
+        RasterEDM.Origine = Nothing
+        RasterEDM.FattScalaX = 0
+        RasterEDM.FattScalaY = 0
+
         Do While StreamR.EndOfStream = False
 
             Stringa = StreamR.ReadLine
@@ -369,8 +373,8 @@ LoopAnni:
             If estrai("|", Stringa) > 4 AndAlso (StrEstr(0) = "6" And StrEstr(1) = "INQUADRAMENTO") Then
 
                 ' Field 3 goes to Origine.x and field 2 to Origine.y. A single value in field 4
-                ' sets both scale factors. When no INQUADRAMENTO record is found, RasterEDM keeps
-                ' the values from the previously selected submission.
+                ' sets both scale factors. When no INQUADRAMENTO record is found, the origin and
+                ' the scale factors stay 0, not the previous submission's values.
                 RasterEDM.Origine.x = Val(StrEstr(3))
                 RasterEDM.Origine.y = Val(StrEstr(2))
                 RasterEDM.FattScalaX = System.Convert.ToSingle(Val(StrEstr(4)))

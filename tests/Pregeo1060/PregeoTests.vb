@@ -127,6 +127,25 @@ Public Class PregeoTests
         Assert.Equal({0.015F, 0.01F}, {p101.sqmX, p101.sqmY})
     End Sub
 
+    ' A submission with an extract image but no INQUADRAMENTO record, chosen after one that has it:
+    ' its raster takes none of the previous submission's origin and scale.
+    <Fact>
+    Public Sub IlRasterSenzaInquadramentoNonRiprendeQuelloDelLibrettoPrima()
+        Dim h As CadHost.MainForm = Host()
+        Using c As New SQLiteConnection("Data Source=" & h.ArchivioPregeo), cmd As New SQLiteCommand("UPDATE arch2 SET NomeFileEstrattoPNG = 'H501_0010.png' WHERE IDLibretto = 2", c)
+            c.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Rispondi(Of frm_gestlib)(Sub(f)
+                                     Seleziona(f, "A2023;1")
+                                     Seleziona(f, "A2024;2")
+                                     Clicca(f, "btn_importa")
+                                 End Sub)
+        h.Esegui("Importa lavoro Pregeo")
+        Dim r As CubeDoc.Types.RasterImage = CadHost.Host.Documento.GetEntRaster.EntRasterByIndex(CadHost.Host.Documento.GetEntRaster.GetCount)
+        Assert.Equal({Path.Combine(Radice, "pregeo", "estratti", "H501_0010.png"), "0", "0", "0", "0"}, {r.FileRaster, r.FattScalaX.ToString, r.FattScalaY.ToString, r.Origine.x.ToString, r.Origine.y.ToString})
+    End Sub
+
     <Fact>
     Public Sub LibrettoSiSalvaSiEliminaESiLeggonoICampi()
         Dim h As CadHost.MainForm = Host(), salvato As String = Path.Combine(Radice, "salvato.dat"), anni As Integer
