@@ -369,7 +369,7 @@ Partial Public Class frm_postprocessing
                                 fe = True
                                 Exit For
                             Else
-                                If DataGridViewNavigazione.Rows(ir - 1).Cells(1).Value.trim = "" Then
+                                If Trim(DataGridViewNavigazione.Rows(ir - 1).Cells(1).Value) = "" Then
                                     DataGridViewNavigazione.Rows(ir - 1).Cells(0).Value = True
                                     DataGridViewNavigazione.Rows(ir - 1).Cells(1).Value = (nomefen)
                                     fe = True
@@ -458,7 +458,7 @@ Partial Public Class frm_postprocessing
                         Exit For
                     Else
 
-                        If DataGridViewNavigazione.Rows(ir - 1).Cells(1).Value.trim = "" Then
+                        If Trim(DataGridViewNavigazione.Rows(ir - 1).Cells(1).Value) = "" Then
                             DataGridViewNavigazione.Rows(ir - 1).Cells(0).Value = True
                             DataGridViewNavigazione.Rows(ir - 1).Cells(1).Value = (txt_filerinexnavigazione.Text)
                             fe = True

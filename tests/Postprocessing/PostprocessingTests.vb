@@ -129,6 +129,26 @@ Public Class PostprocessingTests
         Assert.Equal({Path.Combine(Dati, "base.24n")}, righe)
     End Sub
 
+    ' Una riga di navigazione spuntata e mai riempita prende il file che si sceglie dopo (base o navigazione).
+    <Fact>
+    Public Sub LaRigaDiNavigazioneSpuntataMaiRiempitaPrendeIlFileScelto()
+        File.Copy(Path.Combine(Dati, "base.24o"), Path.Combine(Dati, "altra.24o"), True)
+        File.Copy(Path.Combine(Dati, "base.24n"), Path.Combine(Dati, "altra.24n"), True)
+        File.Copy(Path.Combine(Dati, "base.24n"), Path.Combine(Dati, "terza.24n"), True)
+        Dim righe As String() = Nothing
+        Esegui(Sub(f)
+                   f.DataGridViewNavigazione.Rows(1).Cells(0).Value = True
+                   ScegliFile("altra.24o")
+                   Premi(f, "btnselfilerinexbase")
+                   f.DataGridViewNavigazione.Rows(2).Cells(0).Value = True
+                   ScegliFile("terza.24n")
+                   Premi(f, "btnselfilerinexnavigazione")
+                   righe = f.DataGridViewNavigazione.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Cells(0).Value = True).Select(Function(r) CStr(r.Cells(1).Value)).ToArray
+                   Clicca(f, "btnAnnulla")
+               End Sub)
+        Assert.Equal({"base.24n", "altra.24n", "terza.24n"}.Select(Function(n) Path.Combine(Dati, n)), righe)
+    End Sub
+
     ' Un database del controller senza punti GPS: l'host resta su e il form, vuoto, dà il suo avviso al calcolo.
     <Fact>
     Public Sub DatabaseSenzaPuntiGps()
