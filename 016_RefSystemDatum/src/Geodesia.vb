@@ -2071,6 +2071,8 @@ Public Class Geodesia
         asse1 = 6377397.155 'asse magg
         asse2 = 6356078.963 'asse minore
         eccq1 = (asse1 * asse1 - asse2 * asse2) / (asse1 * asse1) 'eccentricita' al quadrato
+        es2 = eccq1
+        ecc2 = eccq1 / (1 - eccq1) 'seconda eccentricita' al quadrato
         ecc1 = Math.Sqrt(1 - eccq1 * sin1 * sin1)
         aM1 = asse1 / ecc1
         ecc3 = ecc1 * ecc1 * ecc1 ' calcola eccentricita al cubo

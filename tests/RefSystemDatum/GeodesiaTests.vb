@@ -104,5 +104,11 @@ Public Class GeodesiaTests
         Assert.True(Math.Abs(E) < 0.05 And Math.Abs(N) < 0.05) 'the origin itself
         Geodesia.Da_Cassini_a_Gauss(E, N, 1)
         Assert.Equal(E0, E, 1) : Assert.Equal(N0, N, 1)
+        ' a point some 20 km south-west of the origin comes back as well
+        Geodesia.Da_Geografiche_a_Cartesiane("Italy", 41.75 * G, 12.25 * G, E, N)
+        E0 = E : N0 = N
+        Geodesia.da_Gauss_a_Cassini(E, N, 1)
+        Geodesia.Da_Cassini_a_Gauss(E, N, 1)
+        Assert.InRange(E, E0 - 0.05, E0 + 0.05) : Assert.InRange(N, N0 - 0.05, N0 + 0.05)
     End Sub
 End Class
