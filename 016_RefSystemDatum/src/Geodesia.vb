@@ -1514,7 +1514,8 @@ Public Class Geodesia
                 End If
 
             Catch ex As Exception
-
+                TrasformaETRF2000_ETRF89 = False
+                Exit Function
             End Try
         End With
 

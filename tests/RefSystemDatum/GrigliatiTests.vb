@@ -42,6 +42,8 @@ Public Class GrigliatiTests
         Assert.Equal(41.2 - 0.00001, fi, 9) : Assert.Equal(12.31, la, 9) : Assert.Equal(100 - 0.034, q, 9)
         fi = 41.2 : la = 11.9
         Assert.False(Geodesia.TrasformaETRF2000_ETRF89(fi, la, q, g))
+        fi = 41.6 : la = 12.31 ' north of the grid
+        Assert.False(Geodesia.TrasformaETRF2000_ETRF89(fi, la, q, g))
         File.Delete(nome)
     End Sub
 
