@@ -1695,6 +1695,11 @@ Public Class Geodesia
                 End If
 
                 'quota sul geoide
+                If Latitudine < LatMInimaPerQuota Or Latitudine > LatMassima _
+                    Or Longitudine < LonMinInAlt Or Longitudine > LonMassima Then
+                    TrasformaWGS84_Roma40 = False
+                    Exit Function
+                End If
                 Dim numeroColonne As Integer = 14
                 ' Example with 2' steps (1/30°): a point 0.05° south of LatMaxAlt and 0.05° east
                 ' of LonMinAlt gives PosLat 1, PosLonAlt 1 and Pt 16.
@@ -1732,7 +1737,8 @@ Public Class Geodesia
                 Quota = Altitudine - (QGeo0 + QGeoX * Ratax + QGeoY * Ratay + QGeoXY * Ratax * Ratay)
 
             Catch ex As Exception
-
+                TrasformaWGS84_Roma40 = False
+                Exit Function
             End Try
 
             TrasformaWGS84_Roma40 = True

@@ -37,6 +37,10 @@ Public Class GrigliatiTests
         Geodesia.TrasformaWGS84_Roma40(41.2, 12.31, 100, g, "Roma 40", True, fi, la, q)
         Assert.Equal(41.2 - 0.0005, fi, 9) ' UTM files: the ED50 shift is added back
         Assert.False(Geodesia.TrasformaWGS84_Roma40(40.9, 12.31, 100, g, "Roma 40", False, fi, la, q))
+        ' north of the shift grid, and inside it but south or north of the geoid
+        For Each lat As Double In {41.6, 41.02, 41.38}
+            Assert.False(Geodesia.TrasformaWGS84_Roma40(lat, 12.31, 100, g, "Roma 40", False, fi, la, q))
+        Next
         fi = 41.2 : la = 12.31 : q = 100
         Assert.True(Geodesia.TrasformaETRF2000_ETRF89(fi, la, q, g))
         Assert.Equal(41.2 - 0.00001, fi, 9) : Assert.Equal(12.31, la, 9) : Assert.Equal(100 - 0.034, q, 9)
