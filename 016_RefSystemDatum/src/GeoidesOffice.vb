@@ -302,7 +302,7 @@ Public Class GeoidesOffice
           fs.Close()
           r.Close()
         Catch ex As Exception
-
+          PosizioneInGeo = -1 ' cells not all read: the next call reads the file again
         End Try
 
       End If

@@ -84,6 +84,11 @@ Public Class GrigliatiTests
                     Next
                     Assert.False(GeoidesOffice.LetturaGeoide(43.5, 11.25, 100, q))
                 Next
+                ' a grid whose file is missing: no call takes the cells of the grid read before
+                Dim m As Double
+                Assert.True(GeoidesOffice.SetGeoide(cartella & "EGM2008.2_5"))
+                Assert.False(GeoidesOffice.LetturaGeoide(41.5, 11.25, 100, m))
+                Assert.False(GeoidesOffice.LetturaGeoide(41.5, 11.25, 100, m))
                 ' .grd (values 5 up): text, rows south to north, "N" no data; a cell with one missing corner gives the mean of the others
                 Dim righe As New List(Of String) From {"40", "10", "43", "13", "3", "3"}
                 For r As Integer = 0 To 3
