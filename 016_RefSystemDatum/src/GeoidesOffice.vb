@@ -117,7 +117,7 @@ Public Class GeoidesOffice
         Try
 
           ' Each node is a 4-byte Single stored at Offset_2 + index * 4.
-          Dim fs As New FileStream(FileNew, FileMode.Open)
+          Dim fs As New FileStream(FileNew, FileMode.Open, FileAccess.Read)
           Dim r As New BinaryReader(fs)
 
 
@@ -522,7 +522,7 @@ Public Class GeoidesOffice
         FileNew = AppShared.FolderSetter.GetDataFolder() & "Geoids\" & FileNew
       End If
 
-      Dim fs As New FileStream(FileNew, FileMode.Open)
+      Dim fs As New FileStream(FileNew, FileMode.Open, FileAccess.Read)
       Dim r As New BinaryReader(fs)
       fs.Position = Offset_1
       LatMin = r.ReadDouble
@@ -546,7 +546,7 @@ Public Class GeoidesOffice
       Offset_1 = 48
       Offset_2 = 106
 
-      Dim fs As New FileStream(FileNew, FileMode.Open)
+      Dim fs As New FileStream(FileNew, FileMode.Open, FileAccess.Read)
       Dim r As New BinaryReader(fs)
       fs.Position = Offset_1
       Dim sr As Short = r.ReadInt16

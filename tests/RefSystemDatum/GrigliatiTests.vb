@@ -74,8 +74,11 @@ Public Class GrigliatiTests
                         Next
                     End Using
                     Dim q As Double
-                    Assert.True(GeoidesOffice.SetGeoide(cartella & "prova" & ext))
-                    Assert.True(GeoidesOffice.LetturaGeoide(41.5, 11.25, 100, q))
+                    ' the file held by another reader that shares reading only, as a read-only file: it is only read
+                    Using lettore As New FileStream(d & "Geoids/prova" & ext, FileMode.Open, FileAccess.Read, FileShare.Read)
+                        Assert.True(GeoidesOffice.SetGeoide(cartella & "prova" & ext))
+                        Assert.True(GeoidesOffice.LetturaGeoide(41.5, 11.25, 100, q))
+                    End Using
                     Assert.Equal(100 - Geoide(41.5, 11.25), q, 4)
                     ' points on the edges of the cell just read belong to the cells beside it
                     For Each p As Double() In {New Double() {41, 11.25}, New Double() {41.5, 12}}
