@@ -1514,7 +1514,8 @@ Public Class Geodesia
                 End If
 
             Catch ex As Exception
-
+                TrasformaETRF2000_ETRF89 = False
+                Exit Function
             End Try
         End With
 
@@ -1694,6 +1695,11 @@ Public Class Geodesia
                 End If
 
                 'quota sul geoide
+                If Latitudine < LatMInimaPerQuota Or Latitudine > LatMassima _
+                    Or Longitudine < LonMinInAlt Or Longitudine > LonMassima Then
+                    TrasformaWGS84_Roma40 = False
+                    Exit Function
+                End If
                 Dim numeroColonne As Integer = 14
                 ' Example with 2' steps (1/30°): a point 0.05° south of LatMaxAlt and 0.05° east
                 ' of LonMinAlt gives PosLat 1, PosLonAlt 1 and Pt 16.
@@ -1731,7 +1737,8 @@ Public Class Geodesia
                 Quota = Altitudine - (QGeo0 + QGeoX * Ratax + QGeoY * Ratay + QGeoXY * Ratax * Ratay)
 
             Catch ex As Exception
-
+                TrasformaWGS84_Roma40 = False
+                Exit Function
             End Try
 
             TrasformaWGS84_Roma40 = True
@@ -2071,6 +2078,8 @@ Public Class Geodesia
         asse1 = 6377397.155 'asse magg
         asse2 = 6356078.963 'asse minore
         eccq1 = (asse1 * asse1 - asse2 * asse2) / (asse1 * asse1) 'eccentricita' al quadrato
+        es2 = eccq1
+        ecc2 = eccq1 / (1 - eccq1) 'seconda eccentricita' al quadrato
         ecc1 = Math.Sqrt(1 - eccq1 * sin1 * sin1)
         aM1 = asse1 / ecc1
         ecc3 = ecc1 * ecc1 * ecc1 ' calcola eccentricita al cubo

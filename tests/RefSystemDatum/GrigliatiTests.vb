@@ -37,10 +37,16 @@ Public Class GrigliatiTests
         Geodesia.TrasformaWGS84_Roma40(41.2, 12.31, 100, g, "Roma 40", True, fi, la, q)
         Assert.Equal(41.2 - 0.0005, fi, 9) ' UTM files: the ED50 shift is added back
         Assert.False(Geodesia.TrasformaWGS84_Roma40(40.9, 12.31, 100, g, "Roma 40", False, fi, la, q))
+        ' north of the shift grid, and inside it but south or north of the geoid
+        For Each lat As Double In {41.6, 41.02, 41.38}
+            Assert.False(Geodesia.TrasformaWGS84_Roma40(lat, 12.31, 100, g, "Roma 40", False, fi, la, q))
+        Next
         fi = 41.2 : la = 12.31 : q = 100
         Assert.True(Geodesia.TrasformaETRF2000_ETRF89(fi, la, q, g))
         Assert.Equal(41.2 - 0.00001, fi, 9) : Assert.Equal(12.31, la, 9) : Assert.Equal(100 - 0.034, q, 9)
         fi = 41.2 : la = 11.9
+        Assert.False(Geodesia.TrasformaETRF2000_ETRF89(fi, la, q, g))
+        fi = 41.6 : la = 12.31 ' north of the grid
         Assert.False(Geodesia.TrasformaETRF2000_ETRF89(fi, la, q, g))
         File.Delete(nome)
     End Sub
@@ -68,8 +74,11 @@ Public Class GrigliatiTests
                         Next
                     End Using
                     Dim q As Double
-                    Assert.True(GeoidesOffice.SetGeoide(cartella & "prova" & ext))
-                    Assert.True(GeoidesOffice.LetturaGeoide(41.5, 11.25, 100, q))
+                    ' the file held by another reader that shares reading only, as a read-only file: it is only read
+                    Using lettore As New FileStream(d & "Geoids/prova" & ext, FileMode.Open, FileAccess.Read, FileShare.Read)
+                        Assert.True(GeoidesOffice.SetGeoide(cartella & "prova" & ext))
+                        Assert.True(GeoidesOffice.LetturaGeoide(41.5, 11.25, 100, q))
+                    End Using
                     Assert.Equal(100 - Geoide(41.5, 11.25), q, 4)
                     ' points on the edges of the cell just read belong to the cells beside it
                     For Each p As Double() In {New Double() {41, 11.25}, New Double() {41.5, 12}}
@@ -78,6 +87,11 @@ Public Class GrigliatiTests
                     Next
                     Assert.False(GeoidesOffice.LetturaGeoide(43.5, 11.25, 100, q))
                 Next
+                ' a grid whose file is missing: no call takes the cells of the grid read before
+                Dim m As Double
+                Assert.True(GeoidesOffice.SetGeoide(cartella & "EGM2008.2_5"))
+                Assert.False(GeoidesOffice.LetturaGeoide(41.5, 11.25, 100, m))
+                Assert.False(GeoidesOffice.LetturaGeoide(41.5, 11.25, 100, m))
                 ' .grd (values 5 up): text, rows south to north, "N" no data; a cell with one missing corner gives the mean of the others
                 Dim righe As New List(Of String) From {"40", "10", "43", "13", "3", "3"}
                 For r As Integer = 0 To 3
