@@ -17,6 +17,11 @@ Public Class frmTAFWGS84
 
 #Region "Form"
     Private Sub frmTAFWGS84_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        ' A download still running is cancelled; clearing TCP unhooks the handlers, so its
+        ' completion no longer reaches the closed form.
+        TCP.CancelAsync()
+        TCP.Dispose()
+        TCP = Nothing
         Me.Dispose()
     End Sub
 

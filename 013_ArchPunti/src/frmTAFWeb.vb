@@ -21,7 +21,12 @@ Public Class frmTAFWeb
     Private WithEvents TCP As New WebClient                         'Il comando per l'esecuzione del download
     Private Sub frmTAFWeb_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' The form is disposed as soon as it closes. FileTAF, CodeCom and PregeoRTAA are plain
-        ' properties, so their values stay readable afterwards.
+        ' properties, so their values stay readable afterwards. A download still running is
+        ' cancelled; clearing TCP unhooks the handlers, so its completion no longer reaches the
+        ' closed form.
+        TCP.CancelAsync()
+        TCP.Dispose()
+        TCP = Nothing
         MyBase.Dispose()
     End Sub
 

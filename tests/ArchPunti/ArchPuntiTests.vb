@@ -252,6 +252,93 @@ Public Class ArchPuntiTests
     End Sub
 
     ''' <summary>
+    ''' Each download form closed while its download runs (the server sends the second half of the
+    ''' file only after the close, unless the client has closed the connection): the download is
+    ''' cancelled, nothing is saved and no message shows.
+    ''' </summary>
+    <Fact>
+    Public Sub DownloadInterrottoChiudendoLaFinestra()
+        Dim zip As New MemoryStream
+        Using z As New ZipOutputStream(zip)
+            z.PutNextEntry(New ZipEntry("H501.taf"))
+            Dim b As Byte() = Text.Encoding.UTF8.GetBytes(String.Join(vbLf, Taf))
+            z.Write(b, 0, b.Length)
+        End Using
+        Dim corpi As New Dictionary(Of String, Byte()) From {{"/H501.zip", zip.ToArray()}, {"/Roma.gps", Text.Encoding.ASCII.GetBytes("PF03/0700/H501 " & vbTab & "12.4964" & vbTab & "41.9028" & vbLf)}}
+        Dim ascolto As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        Dim prosegui As New Threading.AutoResetEvent(False), interrotti As Integer = 0
+        ascolto.Start()
+        Dim servitore As New Threading.Thread(Sub()
+                                                  Try
+                                                      Do
+                                                          Using cliente = ascolto.AcceptTcpClient(), flusso = cliente.GetStream(), lettore As New StreamReader(flusso)
+                                                              Dim corpo As Byte() = corpi(New Uri(lettore.ReadLine().Split(" "c)(1)).AbsolutePath)
+                                                              Do While lettore.ReadLine() <> ""
+                                                              Loop
+                                                              Dim testa As Byte() = Text.Encoding.ASCII.GetBytes("HTTP/1.0 200 OK" & vbCrLf & "Content-Length: " & corpo.Length & vbCrLf & vbCrLf)
+                                                              flusso.Write(testa, 0, testa.Length)
+                                                              flusso.Write(corpo, 0, corpo.Length \ 2)
+                                                              prosegui.WaitOne(20000)
+                                                              ' A connection the client has closed reads as ready with nothing to read.
+                                                              If cliente.Client.Poll(2000000, Net.Sockets.SelectMode.SelectRead) AndAlso cliente.Available = 0 Then
+                                                                  interrotti += 1
+                                                              Else
+                                                                  flusso.Write(corpo, corpo.Length \ 2, corpo.Length - corpo.Length \ 2)
+                                                              End If
+                                                          End Using
+                                                      Loop
+                                                  Catch ex As Exception
+                                                      ' The client closed the connection, or the listener stopped.
+                                                  End Try
+                                              End Sub) With {.IsBackground = True}
+        servitore.Start()
+        Dim proxyPrima As Net.IWebProxy = Net.WebRequest.DefaultWebProxy
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:" & CType(ascolto.LocalEndpoint, Net.IPEndPoint).Port)
+        ' Clicks the download button, lets the first half arrive, closes the form, then lets the
+        ' server send the rest and waits.
+        Dim chiudi = Sub(w As Form)
+                         Clicca(w, "btnDownload")
+                         Dim limite As Date = Now.AddSeconds(20)
+                         Do While w.Controls.Find("Label4", True)(0).Text = "" And Now < limite
+                             Application.DoEvents()
+                         Loop
+                         Clicca(w, "btnClose")
+                     End Sub
+        Dim attendi = Sub()
+                          prosegui.Set()
+                          Dim limite As Date = Now.AddSeconds(2)
+                          Do While Now < limite
+                              Application.DoEvents()
+                          Loop
+                      End Sub
+        Dim testi As List(Of String)
+        Try
+            Using avvisi As New Avvisi
+                testi = avvisi.Testi
+                Rispondi(Of frm_arch)(Sub(f)
+                                          f.Controls.Find("TxtNomeArch", True)(0).Text = "PF"
+                                          Clicca(f, "BtnAggTable")
+                                          Rispondi(Of frmTAFWGS84)(chiudi)
+                                          Clicca(f, "BtnLatLonWEB")
+                                          attendi()
+                                          Rispondi(Of frmTAFWeb)(chiudi)
+                                          Clicca(f, "BtnTAF")
+                                          attendi()
+                                          Clicca(f, "BtnClose")
+                                      End Sub)
+                Host.ArchivioPunti(1)
+            End Using
+        Finally
+            Net.WebRequest.DefaultWebProxy = proxyPrima
+            ascolto.Stop()
+        End Try
+        Assert.Empty(testi)
+        Assert.Empty(Directory.GetFiles(Path.Combine(Risorse, "Taf"), "*.gps"))
+        Assert.Empty(Directory.GetFiles(Path.Combine(Risorse, "Taf"), "*.taf"))
+        Assert.Equal(2, interrotti)
+    End Sub
+
+    ''' <summary>
     ''' Runs the ASCII wizard on righe with the options given (control names to check, text boxes
     ''' as name=text) and the roles of the columns (menu items, in column order).
     ''' </summary>
