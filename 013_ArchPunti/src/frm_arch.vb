@@ -601,7 +601,8 @@ Public Class frm_arch
     ''' <summary>
     ''' Returns one point through cpX, cpY and cpZ from the first row with a selected nome, cx, cy
     ''' or cz cell, then closes the form. Flag 2 returns plane coordinates. Flag 3 returns latitude
-    ''' and longitude in radians and qt as the height.
+    ''' and longitude in radians and qt as the height. A value not stored (DBNull) is read as empty,
+    ''' so it gives 0.
     ''' </summary>
     Private Sub EsportaCoordinate()
 
@@ -613,13 +614,13 @@ Public Class frm_arch
                 GridPunti.Item("cy", r - 1).Selected Or _
                 GridPunti.Item("cz", r - 1).Selected Then
                 If Flag = 2 Then
-                    cpX = Val(GridPunti.Item("cx", r - 1).Value)
-                    cpY = Val(GridPunti.Item("cy", r - 1).Value)
-                    cpZ = Val(GridPunti.Item("cz", r - 1).Value)
+                    cpX = Val(GridPunti.Item("cx", r - 1).Value.ToString)
+                    cpY = Val(GridPunti.Item("cy", r - 1).Value.ToString)
+                    cpZ = Val(GridPunti.Item("cz", r - 1).Value.ToString)
                 ElseIf Flag = 3 Then
-                    cpX = DegToRad(GridPunti.Item("lat", r - 1).Value)
-                    cpY = DegToRad(GridPunti.Item("longi", r - 1).Value)
-                    cpZ = Val(GridPunti.Item("qt", r - 1).Value)
+                    cpX = DegToRad(GridPunti.Item("lat", r - 1).Value.ToString)
+                    cpY = DegToRad(GridPunti.Item("longi", r - 1).Value.ToString)
+                    cpZ = Val(GridPunti.Item("qt", r - 1).Value.ToString)
                 End If
                 Me.Close()
                 Exit Sub

@@ -428,6 +428,42 @@ Public Class ArchPuntiTests
         Assert.Matches("^Lat\. 41\.90555[0-9]*°, long\. 12\.49638[0-9]*°, quota 101$", Host.Vista.Items(Host.Vista.Items.Count - 1))
     End Sub
 
+    ''' <summary>
+    ''' A TAF point (no latitude, longitude or height stored) asked for its latitude, and a new point
+    ''' left as added (nothing stored) asked for its coordinates: the form closes and the host gets
+    ''' nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub CoordinateELatLongDaArchivioNonMemorizzate()
+        File.WriteAllLines(Path.Combine(Risorse, "Taf", "H501.taf"), Taf)
+        Using avvisi As New Avvisi
+            Rispondi(Of frm_arch)(Sub(f)
+                                      ImportaTaf(f, False)
+                                      Clicca(f, "BtnAggRecord")
+                                      Clicca(f, "BtnClose")
+                                  End Sub)
+            Host.ArchivioPunti(1)
+        End Using
+        Dim errori As New List(Of String)
+        For Each c As String() In {New String() {"PF03/0700/H501", "Lat. Long. da archivio"}, New String() {"NUOVO_PUNTO3", "Coordinate da archivio"}}
+            Dim p As CubeDoc.Types.PuntoTopo = CadHost.Host.Documento.GetPuntiTopo.AddNewPoint()
+            p.Nome = c(0) : p.Sel = True
+            Rispondi(Of frm_arch)(Sub(f)
+                                      Clicca(f, "BtnFindPto")
+                                      Try
+                                          Clicca(f, "BtnEspCoord")
+                                      Catch ex As Exception
+                                          errori.Add(c(1) & ": " & ex.GetType().Name)
+                                          Clicca(f, "BtnClose")
+                                      End Try
+                                  End Sub)
+            Host.Esegui(c(1))
+            p.Sel = False
+        Next
+        Assert.Empty(errori)
+        Assert.DoesNotContain(Host.Vista.Items.Cast(Of String), Function(t) t.StartsWith("Coordinate:") Or t.StartsWith("Lat."))
+    End Sub
+
     <Fact>
     Public Sub FileDiTestoConSeparatoreScelto()
         Rispondi(Of frmImpFileTesto)(Sub(f)
