@@ -899,7 +899,7 @@ Public Class frm_arch
     Private Sub CreaFileKML()
 
         Dim KMLFile As String = Path.Combine(ThpTempDir, "elencopf.kml")
-        Using Writer As New StreamWriter(KMLFile, False, Encoding.Default)
+        Using Writer As New StreamWriter(KMLFile, False, Encoding.UTF8)
             'Scrivo l'intestazione
             Writer.WriteLine("<?xml version=""1.0"" encoding=""UTF-8""?>")
             Writer.WriteLine("<kml xmlns=""http://www.opengis.net/kml/2.2"">")

@@ -163,7 +163,7 @@ Public Class ArchPuntiTests
 
     ''' <summary>
     ''' Latitude and longitude from a .gps file (name, longitude, latitude; a line of two fields
-    ''' is skipped), then the archive as KML.
+    ''' is skipped), then the archive as KML (UTF-8, as it declares).
     ''' </summary>
     <Fact>
     Public Sub LatLongDaFileGpsEKml()
@@ -182,6 +182,7 @@ Public Class ArchPuntiTests
                                       For Each r As DataGridViewRow In Griglia(f).Rows
                                           righe.Add(r.Cells("lat").Value.ToString & " " & r.Cells("longi").Value.ToString & " " & r.Cells("datum").Value.ToString)
                                       Next
+                                      Scrivi(f, "descr", 1, "Palo in città, 90°")
                                       Clicca(f, "BtnArchGoogle")
                                       Clicca(f, "BtnClose")
                                   End Sub)
@@ -192,6 +193,7 @@ Public Class ArchPuntiTests
         Assert.Contains("<name>PF03/0700/H501</name>", kml)
         Assert.Matches("<coordinates>12.4964(0000)?[0-9]*,41.9028(0000)?[0-9]*,0.00</coordinates>", kml)
         Assert.DoesNotContain("PF01/A450/H501", kml)
+        Assert.Contains("<description>Palo in città, 90°</description>", kml)
     End Sub
 
     ''' <summary>
