@@ -418,11 +418,11 @@ Module ModuloUSB
 
                 ' Passing the element ByRef gives the native call a pointer into the array, so the
                 ' write starts at offset i.
-                CeWriteFile(FF, datapp(i), W, Written, Nothing)
+                If CeWriteFile(FF, datapp(i), W, Written, Nothing) = 0 Then Exit Do
 
                 totwr += Written
 
-                i += W
+                i += Written
 
             Loop
 
