@@ -621,8 +621,7 @@ Public Class frmConnetteUSB
     End Sub
     ''' <summary>
     ''' Rereads both lists for the current file type. Raster and text search the device with "*.*"
-    ''' and are filtered by Estensione. For "rw5" only the PC list is reread. Other types return
-    ''' without rereading either list.
+    ''' and are filtered by Estensione. Other types return without rereading either list.
     ''' </summary>
     Sub FaiRicerca()
         Dim Estensione As String = ""
@@ -660,11 +659,14 @@ Public Class frmConnetteUSB
                 ' An unmatched combo text leaves Estensione empty here, which only clears the
                 ' device list.
                 GetFilesFromDevice(FileCercato, Estensione, c, True)
-            Case "rw5"
+            Case "rw5", "r2wfg", "r2wsc", "r2wam"
                 Estensione = "\*.rw5"
+                If TipoImportazione = "r2wfg" Then Estensione = "\*.raw"
+                If TipoImportazione = "r2wam" Then Estensione = "\*.csv"
                 FileCercato = CartellaPerifericaLavori & Estensione
                 txt_cartellaperiferica.Text = CartellaPerifericaLavori
                 LeggeFileComputer(CartellaLavoroAttuale, Estensione)
+                GetFilesFromDevice(FileCercato, Estensione, c, True)
             Case Else
                 Exit Sub
         End Select

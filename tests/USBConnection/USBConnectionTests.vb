@@ -21,7 +21,10 @@ Public Class USBConnectionTests
             File.WriteAllText(p, f)
         Next
         Environment.SetEnvironmentVariable("CARTELLA_PERIFERICA", Periferica)
-        CType(GetType(UsbClass).Assembly.GetType("USBConnection.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase).Reset()
+        Dim opzioni As Configuration.ApplicationSettingsBase = CType(GetType(UsbClass).Assembly.GetType("USBConnection.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase)
+        ' Mono's Reset resets only the values already read (else those a run before saved stay).
+        opzioni.Item("CartellaPerifericaLavori") = opzioni.Item("CartellaPerifericaLavori")
+        opzioni.Reset()
     End Sub
 
     ''' <summary>
@@ -140,6 +143,30 @@ Public Class USBConnectionTests
             Assert.Equal(nome, elenco)
             Assert.Equal(libretto, File.ReadAllText(lavoro))
             Assert.Equal("nuovo", SulCe(Path.GetDirectoryName(libretto.Replace("\"c, "/"c)) & "/N" & nome))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub CopiaILibrettiDallaCartellaScelta()
+        For Each voce As String In {"r2wfg=Storage Card\FieldGenius\FG Projects\A.raw", "r2wsc=Storage Card\SurvCE\Data\A.rw5", "r2wam=Storage Card\A.csv", "rw5=Program Files\SurvCE\Data\A.rw5"}
+            Dim cartella As String = voce.Split("="c, "\"c)(1) & "\Altri"
+            Prepara(voce.Split("="c)(1), cartella & "\B" & Path.GetExtension(voce))
+            Dim visto As String = ""
+            Rispondi(Of frmConnetteUSB)(Sub(f)
+                                             Clicca(f, "btnSelFilePerif")
+                                             Dim albero As TreeView = DirectCast(f.Controls.Find("TreeViewAlbero", True)(0), TreeView)
+                                             albero.SelectedNode = albero.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Altri")
+                                             RispondiA("MessageBoxForm", Sub(m) m.Controls.OfType(Of Button).First(Function(b) b.Text = "Yes").PerformClick())
+                                             Clicca(f, "btnConferma")
+                                             visto = f.Controls.Find("txt_cartellaperiferica", True)(0).Text & " " & Voci(f, "ListBoxFilePeriferica")
+                                             Using New Avvisi
+                                                 Copia(f, "ListBoxFilePeriferica", "B" & Path.GetExtension(voce), "btn_copia_a_computer")
+                                             End Using
+                                             Clicca(f, "btnAnnulla")
+                                         End Sub)
+            Dim lavoro As String = New CadHost.MainForm With {.CartellaLavoro = Computer}.CollegamentoUSB(voce.Split("="c)(0))
+            Assert.Equal(cartella & " B" & Path.GetExtension(voce), visto)
+            Assert.Equal(cartella & "\B" & Path.GetExtension(voce), File.ReadAllText(lavoro))
         Next
     End Sub
 
