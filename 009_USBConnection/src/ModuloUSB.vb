@@ -185,7 +185,7 @@ Module ModuloUSB
 
     ''' <summary>
     ''' Copies a device file to the desktop in 32 KB chunks and calls cb after each chunk. Returns
-    ''' True in every case, even after an exception has been shown in a message box.
+    ''' False, with no desktop file left, when the copy fails; the error is shown in a message box.
     ''' </summary>
     Public Function copyFileToDesktop(ByVal deskTopFileName As String, _
      ByVal PDAFileName As String, _
@@ -210,12 +210,13 @@ Module ModuloUSB
             ' count actually read, and a read of 0 bytes ends the loop.
             Dim bytesAvailable As Integer = BUFFER_SIZE
             PDAHandle = CeCreateFile(PDAFileName, GENERIC_READ, 0, secAttr, OPEN_EXISTING, FILE_ATTRIBUTE_NORMAL, 0)
+            If PDAHandle = INVALID_HANDLE_VALUE Then Throw New System.ComponentModel.Win32Exception(CeGetLastError())
             ' Used only as the total passed to the callback.
             Dim dataLength As Integer = CeGetFileSize(PDAHandle, 0)
             Dim bytesToRead As Integer = BUFFER_SIZE
             Dim bytesRead = 0
             While bytesAvailable > 0
-                CeReadFile(PDAHandle, data, bytesToRead, bytesAvailable, 0)
+                If CeReadFile(PDAHandle, data, bytesToRead, bytesAvailable, 0) = 0 Then Throw New System.ComponentModel.Win32Exception(CeGetLastError())
                 deskTopFile.Write(data, 0, bytesAvailable)
                 bytesRead += bytesAvailable
                 If Not (cb Is Nothing) Then
@@ -226,6 +227,9 @@ Module ModuloUSB
             CeCloseHandle(PDAHandle)
         Catch exc As Exception
             MessageBox.Show(exc.Message)
+            If Not (deskTopFile Is Nothing) Then deskTopFile.Close() : File.Delete(deskTopFileName)
+            CeCloseHandle(PDAHandle)
+            Return False
         End Try
 
         Return True

@@ -171,6 +171,19 @@ Public Class USBConnectionTests
     End Sub
 
     <Fact>
+    Public Sub CopiaSulDesktopDiUnFileMancanteNonRiesce()
+        Prepara("Program Files\GeoGis\Jobs\A.gps")
+        Dim copia As Reflection.MethodInfo = GetType(UsbClass).Assembly.GetType("USBConnection.ModuloUSB").GetMethod("copyFileToDesktop")
+        Using avvisi As New Avvisi
+            Assert.True(CBool(copia.Invoke(Nothing, {Computer & "A.gps", "Program Files\GeoGis\Jobs\A.gps", Nothing})))
+            Assert.False(CBool(copia.Invoke(Nothing, {Computer & "B.gps", "Program Files\GeoGis\Jobs\B.gps", Nothing})))
+            Assert.Single(avvisi.Testi)
+        End Using
+        Assert.Equal("Program Files\GeoGis\Jobs\A.gps", File.ReadAllText(Computer & "A.gps"))
+        Assert.False(File.Exists(Computer & "B.gps"))
+    End Sub
+
+    <Fact>
     Public Sub CopiaNellaPerifericaLavoroEShapefile()
         Prepara("Program Files\GeoGis\Jobs\Vecchio.gps", "Program Files\GeoGis\Maps\Pianta.dxf")
         Dim grande As String = String.Concat(Enumerable.Range(0, 1500).Select(Function(i) i & ","))
