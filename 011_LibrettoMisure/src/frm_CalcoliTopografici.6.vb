@@ -89,11 +89,11 @@ Partial Public Class frm_CalcoliTopografici
                                  VarGlobal.FieldBook(i - 1).SimboloStazione)
                 ' The point count goes on its own line before the points. The reader uses it both
                 ' to size the point arrays and to know how many lines belong to this station.
-                SWUndo.WriteLine(VarGlobal.FieldBook(i - 1).NomePunto.Length.ToString)
+                SWUndo.WriteLine(If(VarGlobal.FieldBook(i - 1).NomePunto Is Nothing, 0, VarGlobal.FieldBook(i - 1).NomePunto.Length).ToString)
                 ''******************************************************
                 ''Dati puntovarLib sequenza delle battute
                 ''*****************************************************
-                For j = 1 To VarGlobal.FieldBook(i - 1).NomePunto.Length
+                For j = 1 To If(VarGlobal.FieldBook(i - 1).NomePunto Is Nothing, 0, VarGlobal.FieldBook(i - 1).NomePunto.Length)
                     Dim MieStringhe As String
                     ' These 48 fields, indices 0 to 47, must stay in the same order as the StrEstr
                     ' indices in leggeUndo.

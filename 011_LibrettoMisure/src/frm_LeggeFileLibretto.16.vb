@@ -233,11 +233,10 @@ Partial Public Class frm_leggeFileLibretto
                     Chr(1) + FieldBook(j - 1).ColoreTxtStazione.ToString + Chr(1) + FieldBook(j - 1).DimSimbStazione.ToString.Replace(",", ".") + Chr(1) + FieldBook(j - 1).RotSimbStazione.ToString.Replace(",", ".") + Chr(1) + _
                     FieldBook(j - 1).HFontStazione.ToString.Replace(",", ".") + Chr(1) + FieldBook(j - 1).NomeFontStazione + _
                     Chr(1) + FieldBook(j - 1).OffsetStazione.x.ToString.Replace(",", ".") + Chr(1) + FieldBook(j - 1).OffsetStazione.y.ToString.Replace(",", ".") + Chr(1) + CStr(FieldBook(j - 1).SimboloStazione))
-                    ' Each station's point count comes before its points. NomePunto must not be
-                    ' Nothing here, because there is no fallback to zero. If it is Nothing, the
-                    ' error is caught silently and the snapshot stops at that station.
-                    sw.WriteLine(FieldBook(j - 1).NomePunto.Length.ToString)
-                    For k = 1 To FieldBook(j - 1).NomePunto.Length
+                    ' Each station's point count comes before its points. A station whose
+                    ' NomePunto is Nothing (no readings) is written with zero points.
+                    sw.WriteLine(If(FieldBook(j - 1).NomePunto Is Nothing, 0, FieldBook(j - 1).NomePunto.Length).ToString)
+                    For k = 1 To If(FieldBook(j - 1).NomePunto Is Nothing, 0, FieldBook(j - 1).NomePunto.Length)
                         sw.WriteLine(FieldBook(j - 1).NomePunto(k - 1) + Chr(1) + FieldBook(j - 1).HpPunto(k - 1).ToString.Replace(",", ".") + Chr(1) + FieldBook(j - 1).InfoPunto(k - 1) + Chr(1) + FieldBook(j - 1).CodicePunto(k - 1) + Chr(1) + FieldBook(j - 1).LOdiritta(k - 1).ToString.Replace(",", ".") + Chr(1) + FieldBook(j - 1).LOrovescia(k - 1).ToString.Replace(",", ".") + _
                         Chr(1) + FieldBook(j - 1).LOmedia(k - 1).ToString.Replace(",", ".") + Chr(1) + FieldBook(j - 1).LOcorretta(k - 1).ToString.Replace(",", ".") + Chr(1) + FieldBook(j - 1).LOcalcolo(k - 1).ToString.Replace(",", ".") + _
                         Chr(1) + FieldBook(j - 1).LVdiritta(k - 1).ToString.Replace(",", ".") + Chr(1) + FieldBook(j - 1).LVrovescia(k - 1).ToString.Replace(",", ".") + _
@@ -256,10 +255,18 @@ Partial Public Class frm_leggeFileLibretto
                 ' Runs only when the whole snapshot has been written without an exception.
                 Call RiempieBoxPoint()
             Catch ex As Exception
+                Try
+                    sw.Dispose()
+                Catch
+                End Try
+                File.Delete(FileUndo)
+                ContaUndo -= 1
+                MessageBox.Show(GetMsg(40096) + vbCrLf + ex.Message, GetMsg(458), MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
             End Try
         End If
         ' Both branches reach this point with an open writer, because the book branch exits early
-        ' if the open fails.
+        ' if the open or a write fails.
         sw.Close()
         sw.Dispose()
 End Sub

@@ -742,7 +742,7 @@ Partial Public Class frm_leggeFileLibretto
             End If
 
             '*** punti in battuta
-            For k = 1 To FieldBook(i - 1).NomePunto.Length
+            For k = 1 To If(FieldBook(i - 1).NomePunto Is Nothing, 0, FieldBook(i - 1).NomePunto.Length)
                 boxstaz = FieldBook(i - 1).NomePunto(k - 1)
                 trovato = False
                 For ppp = boxPoint.Count To 1 Step -1

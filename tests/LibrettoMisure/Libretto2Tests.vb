@@ -126,6 +126,38 @@ Public Class Libretto2Tests
         Assert.Contains("Punto 102 codice : 1028.536", String.Join(vbLf, Finestra.Vista.Items.Cast(Of String)))
     End Sub
 
+    ' The same detail calculation on the book with a last station (200) that has no readings: no
+    ' error on the way, the same points into the job.
+    <Fact>
+    Public Sub CalcoloDettaglioConStazioneSenzaLetture()
+        Dim testi As New List(Of String), t As New Timer With {.Interval = 100}
+        ' any message box on the way is noted and closed
+        AddHandler t.Tick, Sub()
+                               For Each m In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso x.GetType.Name = "MessageBoxForm" AndAlso x.DialogResult = DialogResult.None).ToList
+                                   testi.Add(CStr(m.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m)))
+                                   m.DialogResult = DialogResult.OK
+                               Next
+                           End Sub
+        Host()
+        Dim gsi As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "vuota.gsi")
+        File.WriteAllText(gsi, File.ReadAllText(Prova("rilievo16.gsi")) & "*110006+0000000000000200 84..10+0000000001050000 85..10+0000000002000000 86..10+0000000000100000 88..10+0000000000001500" & vbCrLf)
+        Libretto(gsi, Su("frm_leggeFileLibretto", Sub(f) Voce(f, "DettaglioToolStripMenuItem")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  Clicca(k, "btn_trasferisce")
+                                                  t.Start()
+                                                  Clicca(k, "btnAvanti")
+                                              End Sub), Su("frm_OrientamentoPartenza", Sub(o) Clicca(o, "btnAvanti")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  t.Stop()
+                                                  Clicca(k, "btn_conferma")
+                                              End Sub),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "InserisciLibrettoNelLavoroToolStripMenuItem")),
+                 Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti")))
+        Assert.Empty(testi)
+        Assert.Contains("Punto 101 codice : 1035.357", String.Join(vbLf, Finestra.Vista.Items.Cast(Of String)))
+        Assert.Contains("Punto 102 codice : 1028.536", String.Join(vbLf, Finestra.Vista.Items.Cast(Of String)))
+    End Sub
+
     ' The detail calculation cancelled at its starting orientation and undone, its undo snapshot
     ' with the first point's line cut short: the restore fails and says so.
     <Fact>

@@ -301,6 +301,45 @@ Public Class ModificaLibrettoTests
         Assert.StartsWith(AppShared.MsgLoader.GetMsg(11141), testi(0))
     End Sub
 
+    ' A book whose last station (200) has no readings, a station 300 added by hand after it, then
+    ' a new target height on the page of row 1, undone: the book comes back whole, no error.
+    <Fact>
+    Public Sub AnnullaConStazioneSenzaLetture()
+        Dim viste As New List(Of List(Of String)), testi As New List(Of String), nomi As String = ""
+        Dim guarda = Function(azione As Action(Of Form)) Su("frm_leggeFileLibretto", Sub(f)
+                                                                                        viste.Add(Righe(f))
+                                                                                        azione(f)
+                                                                                    End Sub)
+        Host()
+        Dim gsi As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "vuota.gsi")
+        File.WriteAllText(gsi, File.ReadAllText(Prova("rilievo16.gsi")) & "*110006+0000000000000200 84..10+0000000001050000 85..10+0000000002000000 86..10+0000000000100000 88..10+0000000000001500" & vbCrLf)
+        Libretto(gsi, guarda(Sub(f) Voce(f, "ToolStripMenuManuale")), guarda(Sub(f) Clicca(f, "btn_NuovaStazione")),
+                 Su("frm_PaginaLibretto", Sub(p)
+                                              C(Of TextBox)(p, "txt_nomestazione").Text = "300"
+                                              C(Of TextBox)(p, "txt_NomePunto").Text = "301"
+                                              Clicca(p, "btnAvanti")
+                                          End Sub),
+                 guarda(Sub(f) Invoca(f, "DataGridViewMisure_CellClick", New DataGridViewCellEventArgs(0, 0))),
+                 Su("frm_PaginaLibretto", Sub(p)
+                                              C(Of TextBox)(p, "txt_Hpalina").Text = "1.7"
+                                              Clicca(p, "btnAvanti")
+                                          End Sub),
+                 guarda(Sub(f) Invoca(f, "PictureBoxUndo_Click", EventArgs.Empty)),
+                 Su("MessageBoxForm", Sub(m)
+                                          testi.Add(CStr(m.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m)))
+                                          m.DialogResult = DialogResult.OK
+                                      End Sub),
+                 guarda(Sub(f)
+                            nomi = String.Join(" ", VarGlobal.FieldBook.Select(Function(b) b.NomeStazione))
+                            Voce(f, "EsceToolStripMenuItem")
+                        End Sub), Risponde(DialogResult.Yes))
+        Assert.Equal("100 200 300", nomi)
+        Assert.Equal("301", viste(2).Last.Split("|"c)(3))
+        Assert.Equal("1.700", viste(3)(0).Split("|"c)(4))
+        Assert.Equal({AppShared.MsgLoader.GetMsg(40215)}, testi)
+        Assert.Equal(viste(2), viste(4))
+    End Sub
+
     ' Point 101 read twice on face I, the first time with the faces swapped (zenith 300): the
     ' two readings are averaged into one row with zenith 100, none out of tolerance.
     <Fact>
