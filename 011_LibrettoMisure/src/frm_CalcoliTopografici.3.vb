@@ -446,8 +446,8 @@ Partial Public Class frm_CalcoliTopografici
 
     Public Sub AnnullaPuntiCalcolati()
 
-        ' Any exception, such as a station with no NomePunto, ends the reset at that station, and
-        ' later stations stay unchanged.
+        ' A station with no NomePunto has no points to reset. Any exception ends the reset at that
+        ' station, and later stations stay unchanged.
         Try
 
             For i = 1 To FieldBook.Length
@@ -455,7 +455,7 @@ Partial Public Class frm_CalcoliTopografici
                 ' Type 2 entries are kept. Every other station and point type returns to 0.
                 If FieldBook(i - 1).TipoStazione <> CompDoc.opPuntoMis.TP_Noto Then FieldBook(i - 1).TipoStazione = CompDoc.opPuntoMis.TP_Misurato
 
-                For k = 1 To FieldBook(i - 1).NomePunto.Length
+                For k = 1 To If(FieldBook(i - 1).NomePunto Is Nothing, 0, FieldBook(i - 1).NomePunto.Length)
 
                     If FieldBook(i - 1).TipoPunto(k - 1) <> CompDoc.opPuntoMis.TP_Noto Then FieldBook(i - 1).TipoPunto(k - 1) = CompDoc.opPuntoMis.TP_Misurato
 

@@ -158,6 +158,45 @@ Public Class Libretto2Tests
         Assert.Contains("Punto 102 codice : 1028.536", String.Join(vbLf, Finestra.Vista.Items.Cast(Of String)))
     End Sub
 
+    ' On that book a station 101 added by hand (after 200), reading 102: the detail calculation
+    ' places it from 100; the reading of 101 from 100 deleted, calculated again: 101 is no longer
+    ' placed and does not go into the job.
+    <Fact>
+    Public Sub CalcoloDettaglioRipetutoDopoStazioneSenzaLetture()
+        Dim calcolo = {Su("frm_leggeFileLibretto", Sub(f) Voce(f, "DettaglioToolStripMenuItem")),
+                       Su("frm_CalcoliTopografici", Sub(k)
+                                                        Clicca(k, "btn_trasferisce")
+                                                        Clicca(k, "btnAvanti")
+                                                    End Sub), Su("frm_OrientamentoPartenza", Sub(o) Clicca(o, "btnAvanti")),
+                       Su("frm_CalcoliTopografici", Sub(k) Clicca(k, "btn_conferma"))}
+        Dim tipi As New List(Of Short)
+        Host()
+        Dim gsi As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "vuota.gsi")
+        File.WriteAllText(gsi, File.ReadAllText(Prova("rilievo16.gsi")) & "*110006+0000000000000200 84..10+0000000001050000 85..10+0000000002000000 86..10+0000000000100000 88..10+0000000000001500" & vbCrLf)
+        Libretto(gsi, {Su("frm_leggeFileLibretto", Sub(f) Voce(f, "ToolStripMenuManuale")), Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btn_NuovaStazione")),
+                 Su("frm_PaginaLibretto", Sub(p)
+                                              C(Of TextBox)(p, "txt_nomestazione").Text = "101"
+                                              C(Of TextBox)(p, "txt_NomePunto").Text = "102"
+                                              Clicca(p, "btnAvanti")
+                                          End Sub)}.Concat(calcolo).Concat(
+                 {Su("frm_leggeFileLibretto", Sub(f)
+                                                  tipi.Add(VarGlobal.FieldBook(2).TipoStazione)
+                                                  For Each v In {("Rmin", 0), ("Rmax", 0), ("Cmin", 0), ("Cmax", 0)}
+                                                      f.GetType.GetField(v.Item1, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, v.Item2)
+                                                  Next
+                                                  Voce(f, "ToolStripMenuCancellaRigheSelezionate")
+                                              End Sub), ("MessageBoxForm", Sub(m) m.DialogResult = DialogResult.Yes)}).Concat(calcolo).Concat(
+                 {Su("frm_leggeFileLibretto", Sub(f)
+                                                  tipi.Add(VarGlobal.FieldBook(2).TipoStazione)
+                                                  Voce(f, "InserisciLibrettoNelLavoroToolStripMenuItem")
+                                              End Sub),
+                  Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti"))}).ToArray)
+        Assert.Equal({1S, 0S}, tipi)
+        Dim punti = Finestra.Vista.Items.Cast(Of String).Where(Function(r) r.StartsWith("Punto ")).ToList
+        Assert.Contains(punti, Function(r) r.StartsWith("Punto 102 codice : 1028.536"))
+        Assert.DoesNotContain(punti, Function(r) r.StartsWith("Punto 101 "))
+    End Sub
+
     ' The detail calculation cancelled at its starting orientation and undone, its undo snapshot
     ' with the first point's line cut short: the restore fails and says so.
     <Fact>
