@@ -586,7 +586,7 @@ Partial Public Class frm_CalcoliTopografici
                     ' Type above 0 means a position was set, here or by propagation. The
                     ' orientation point must also be of type 1 or 2.
                     If FieldBook(IndStaz - 1).TipoStazione > 0 Then
-                        For jj = 1 To FieldBook(IndStaz - 1).NomePunto.Length
+                        For jj = 1 To If(FieldBook(IndStaz - 1).NomePunto Is Nothing, 0, FieldBook(IndStaz - 1).NomePunto.Length)
                             If FieldBook(IndStaz - 1).AttivoPunto(jj - 1) > -10 And _
                                 FieldBook(IndStaz - 1).LOcalcolo(jj - 1) > -1 And _
                                 FieldBook(IndStaz - 1).NomePunto(jj - 1) <> "" And _

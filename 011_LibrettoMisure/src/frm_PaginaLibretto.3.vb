@@ -425,7 +425,7 @@ Partial Public Class frm_PaginaLibretto
                             FieldBook(iz - 1).CoordinateStazione.z = QuotaStazione
                             FieldBook(iz - 1).TipoStazione = TipoStazione
                         End If
-                        For ipi As Integer = 1 To FieldBook(iz - 1).NomePunto.Length
+                        For ipi As Integer = 1 To If(FieldBook(iz - 1).NomePunto Is Nothing, 0, FieldBook(iz - 1).NomePunto.Length)
                             If FieldBook(iz - 1).NomePunto(ipi - 1) = NomeStazione Then
                                 FieldBook(iz - 1).CoordinatePunto(ipi - 1).x = EstStaz
                                 FieldBook(iz - 1).CoordinatePunto(ipi - 1).y = NordStaz
@@ -472,7 +472,7 @@ Partial Public Class frm_PaginaLibretto
                             FieldBook(iz - 1).TipoStazione = TipoPunto
                         End If
                         Dim Kcont As Int16 = -1
-                        For ipi As Integer = 1 To FieldBook(iz - 1).NomePunto.Length
+                        For ipi As Integer = 1 To If(FieldBook(iz - 1).NomePunto Is Nothing, 0, FieldBook(iz - 1).NomePunto.Length)
                             If FieldBook(iz - 1).NomePunto(ipi - 1) = NomePunto Then
                                 Kcont += 1
                                 If Kcont > 1 Then EsistonoMedie = True

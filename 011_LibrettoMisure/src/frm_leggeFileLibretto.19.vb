@@ -291,7 +291,7 @@ Partial Public Class frm_leggeFileLibretto
 
                             End Try
 
-                            For k = 1 To FieldBook(i - 1).NomePunto.Length
+                            For k = 1 To If(FieldBook(i - 1).NomePunto Is Nothing, 0, FieldBook(i - 1).NomePunto.Length)
                                 If FieldBook(i - 1).NomePunto(k - 1) = StrStaz Then
                                     FieldBook(i - 1).CoordinatePunto(k - 1).x = Cx
                                     FieldBook(i - 1).CoordinatePunto(k - 1).y = Cy
@@ -377,7 +377,7 @@ Partial Public Class frm_leggeFileLibretto
             If FieldBook(i - 1).TipoStazione = CompDoc.opPuntoMis.TP_Noto Then
                 FieldBook(i - 1).TipoStazione = CompDoc.opPuntoMis.TP_Misurato
             End If
-            For k = 1 To FieldBook(i - 1).NomePunto.Length
+            For k = 1 To If(FieldBook(i - 1).NomePunto Is Nothing, 0, FieldBook(i - 1).NomePunto.Length)
 
                 If FieldBook(i - 1).TipoPunto(k - 1) = CompDoc.opPuntoMis.TP_Noto Then
 

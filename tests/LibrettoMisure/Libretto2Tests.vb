@@ -197,6 +197,32 @@ Public Class Libretto2Tests
         Assert.DoesNotContain(punti, Function(r) r.StartsWith("Punto 101 "))
     End Sub
 
+    ' Station 100 reads 200, and 200 is set up last with no readings: the calculation places 200
+    ' from 100, lists it as not calculated and ends; 200 goes into the job.
+    <Fact>
+    Public Sub CalcoloDettaglioUltimaStazioneSenzaLetture()
+        Dim nonCalcolate As List(Of String) = Nothing
+        Host()
+        Dim gsi As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "vuota.gsi")
+        File.WriteAllText(gsi, File.ReadAllText(Prova("rilievo16.gsi")) & "*110006+0000000000000200 21.322+0000000010000000 22.322+0000000010000000 31..00+0000000000050000 87..10+0000000000001600" & vbCrLf &
+                          "*110007+0000000000000200 21.322+0000000030000000 22.322+0000000030000000 31..00+0000000000050000 87..10+0000000000001600" & vbCrLf &
+                          "*110008+0000000000000200 84..10+0000000000000000 85..10+0000000000000000 86..10+0000000000000000 88..10+0000000000001500" & vbCrLf)
+        Libretto(gsi, Su("frm_leggeFileLibretto", Sub(f) Voce(f, "DettaglioToolStripMenuItem")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  Clicca(k, "btn_trasferisce")
+                                                  Clicca(k, "btnAvanti")
+                                              End Sub), Su("frm_OrientamentoPartenza", Sub(o) Clicca(o, "btnAvanti")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  nonCalcolate = C(Of ListBox)(k, "lst_nonCalcolate").Items.Cast(Of String).ToList
+                                                  Clicca(k, "btn_conferma")
+                                              End Sub),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "InserisciLibrettoNelLavoroToolStripMenuItem")),
+                 Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti")))
+        Assert.Equal({"200"}, nonCalcolate)
+        Dim valori = Finestra.Vista.Items.Cast(Of String).First(Function(r) r.StartsWith("Punto 200 codice : ")).Split(":"c)(1).Split(";"c)
+        Assert.Equal("1050;2000", String.Join(";", valori.Take(2).Select(Function(v) Math.Round(Val(v), 3))))
+    End Sub
+
     ' The detail calculation cancelled at its starting orientation and undone, its undo snapshot
     ' with the first point's line cut short: the restore fails and says so.
     <Fact>

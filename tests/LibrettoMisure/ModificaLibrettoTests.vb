@@ -340,6 +340,55 @@ Public Class ModificaLibrettoTests
         Assert.Equal(viste(2), viste(4))
     End Sub
 
+    ' Known points 100 and 101 from a file on a book whose last station (200) has no readings,
+    ' then the known points undone: both are loaded, then all back to measured.
+    <Fact>
+    Public Sub PuntiNotiConStazioneSenzaLettureEAnnulla()
+        Dim file As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "noti.txt")
+        IO.File.WriteAllLines(file, {"100;1000;2000;100", "101;1035.36;2035.36;99.9"})
+        Dim gsi As String = Path.Combine(Path.GetDirectoryName(file), "vuota.gsi"), tipi As New List(Of String), testo As String = Nothing
+        Dim guarda = Function(azione As Action(Of Form)) Su("frm_leggeFileLibretto", Sub(f)
+                                                                                        tipi.Add(VarGlobal.FieldBook(0).TipoStazione & " " & VarGlobal.FieldBook(0).TipoPunto(0) & " " & VarGlobal.FieldBook(0).CoordinatePunto(0).x)
+                                                                                        azione(f)
+                                                                                    End Sub)
+        Host()
+        IO.File.WriteAllText(gsi, IO.File.ReadAllText(Prova("rilievo16.gsi")) & "*110006+0000000000000200 84..10+0000000001050000 85..10+0000000002000000 86..10+0000000000100000 88..10+0000000000001500" & vbCrLf)
+        Libretto(gsi, PuntiNoti(file).Concat({Risponde(DialogResult.OK), guarda(Sub(f) Voce(f, "AnnullaPuntiNotiToolStripMenuItem")),
+                 Su("MessageBoxForm", Sub(m)
+                                          testo = CStr(m.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m))
+                                          m.DialogResult = DialogResult.OK
+                                      End Sub),
+                 guarda(Sub(f) Voce(f, "EsceToolStripMenuItem")), Risponde(DialogResult.Yes)}).ToArray)
+        Assert.Equal({"2 2 1035.36", "0 0 1035.36"}, tipi)
+        Assert.Equal(AppShared.MsgLoader.GetMsg(40200), testo)
+    End Sub
+
+    ' On that book a station 101 added by hand after 200, reading 100; station 100 moved on the
+    ' page of row 1: point 100 of station 101 moves with it.
+    <Fact>
+    Public Sub StazioneSpostataDopoStazioneSenzaLetture()
+        Dim est As Double = 0
+        Host()
+        Dim gsi As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "vuota.gsi")
+        File.WriteAllText(gsi, File.ReadAllText(Prova("rilievo16.gsi")) & "*110006+0000000000000200 84..10+0000000001050000 85..10+0000000002000000 86..10+0000000000100000 88..10+0000000000001500" & vbCrLf)
+        Libretto(gsi, Su("frm_leggeFileLibretto", Sub(f) Voce(f, "ToolStripMenuManuale")), Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btn_NuovaStazione")),
+                 Su("frm_PaginaLibretto", Sub(p)
+                                              C(Of TextBox)(p, "txt_nomestazione").Text = "101"
+                                              C(Of TextBox)(p, "txt_NomePunto").Text = "100"
+                                              Clicca(p, "btnAvanti")
+                                          End Sub),
+                 Su("frm_leggeFileLibretto", Sub(f) Invoca(f, "DataGridViewMisure_CellClick", New DataGridViewCellEventArgs(0, 0))),
+                 Su("frm_PaginaLibretto", Sub(p)
+                                              C(Of TextBox)(p, "txt_estStazione").Text = "1010"
+                                              Clicca(p, "btnAvanti")
+                                          End Sub), Risponde(DialogResult.Yes),
+                 Su("frm_leggeFileLibretto", Sub(f)
+                                                 est = VarGlobal.FieldBook(2).CoordinatePunto(0).x
+                                                 Voce(f, "EsceToolStripMenuItem")
+                                             End Sub), Risponde(DialogResult.Yes))
+        Assert.Equal(1010.0, est)
+    End Sub
+
     ' Point 101 read twice on face I, the first time with the faces swapped (zenith 300): the
     ' two readings are averaged into one row with zenith 100, none out of tolerance.
     <Fact>
