@@ -216,7 +216,7 @@ Partial Public Class frm_leggeFileLibretto
                                 ' value stays.
                                 Temperatura = Val(StrEstr(12).Replace(",", ".")) / 10
                                 If UnitàTemperatura = 2 Then
-                                    Temperatura *= 0.4716981132075472
+                                    Temperatura = (Temperatura - 32) / 1.8
                                 End If
                             Catch ex As Exception
                             End Try

@@ -172,6 +172,24 @@ Public Class LibrettoMisureTests
         Assert.Equal({"100 Point", "101 Point", "102 Point", "102 Point"}, Punti())
     End Sub
 
+    ' A FOIF book whose header gives the temperature in Fahrenheit (unit 2), its station read at
+    ' 68 °F: every reading is stored at 20 °C.
+    <Fact>
+    Public Sub LibrettoFoifInFahrenheit()
+        Dim h = Host()
+        Dim file As String = Path.Combine(Radice, "fahrenheit.dat"), temperature As List(Of Double) = Nothing
+        Dim righe As String() = IO.File.ReadAllLines(Prova("rilievo.dat"))
+        righe(0) = righe(0).Replace(",0,0,20,760", ",2,0,68,760")
+        righe(1) = righe(1).Replace(",200,7600", ",680,7600")
+        IO.File.WriteAllLines(file, righe)
+        Importa(h, "Importa libretto", file, True, ("frm_messaggio", Sub(m) m.Close()),
+                Su(Sub(f)
+                       temperature = VarGlobal.FieldBook(0).Temperatura.Select(Function(t) Math.Round(CDbl(t), 3)).Distinct.ToList
+                       Clicca(f, "btnAnnulla")
+                   End Sub), Risponde(DialogResult.Yes))
+        Assert.Equal({20.0}, temperature)
+    End Sub
+
     ' The book saved from the menu (Memorizza libretto) under the name given in the dialog; letto
     ' acts on the book with its header shown.
     Private Shared Function Memorizza(ByVal file As String, ByVal letto As Action(Of frm_leggeFileLibretto)) As (String, Action(Of Form))()
