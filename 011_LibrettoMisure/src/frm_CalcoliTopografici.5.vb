@@ -546,7 +546,7 @@ Partial Public Class frm_CalcoliTopografici
             ' Only a non-empty name of an existing file replaces NomeReport.
             If ss <> "" And IO.File.Exists(ss) = True Then
                 'La cartella di lavoro poteva cambiare per un cambio Sito da visualizzazione 2d3d
-                NomeReport = Replace(ss.ToLower, CartellaLavoroAttuale.ToLower, "") 'elimina la cartella completepercheè le stampavano e trovava i files con path perdenti
+                NomeReport = Replace(ss, CartellaLavoroAttuale, "", , , CompareMethod.Text) 'elimina la cartella completepercheè le stampavano e trovava i files con path perdenti
 
             End If
         Catch ex8 As Exception

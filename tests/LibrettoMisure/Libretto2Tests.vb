@@ -223,6 +223,39 @@ Public Class Libretto2Tests
         Assert.Equal("1050;2000", String.Join(";", valori.Take(2).Select(Function(v) Math.Round(Val(v), 3))))
     End Sub
 
+    ' The calculation's report saved over itself in the viewer: the form keeps that file as its
+    ' report and shows it again.
+    <Fact>
+    Public Sub CalcoloDettaglioReportSalvatoERivisto()
+        Dim visti As New List(Of String), salvato As String = Nothing
+        Dim vedi = Function(azione As Action(Of ThEditor.frmEditor)) Su("frmEditor", Sub(v)
+                                                                                         Dim ed = CType(v, ThEditor.frmEditor)
+                                                                                         visti.Add(ed.TypeFile & " " & ed.OpenFile & " " & File.Exists(ed.OpenFile))
+                                                                                         azione(ed)
+                                                                                         v.Close()
+                                                                                     End Sub)
+        Libretto("rilievo16.gsi", Su("frm_leggeFileLibretto", Sub(f) Voce(f, "DettaglioToolStripMenuItem")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  Clicca(k, "btn_trasferisce")
+                                                  Clicca(k, "btnAvanti")
+                                              End Sub), Su("frm_OrientamentoPartenza", Sub(o) Clicca(o, "btnAvanti")),
+                 Su("frm_CalcoliTopografici", Sub(k) Clicca(k, "btn_report")),
+                 vedi(Sub(e)
+                          e.SalvaReport(e.OpenFile)
+                          salvato = e.NomeReport
+                      End Sub),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  Assert.Equal(salvato, CType(k, frm_CalcoliTopografici).NomeReport)
+                                                  Clicca(k, "btn_report")
+                                              End Sub), vedi(Sub(e) Return),
+                 Su("frm_CalcoliTopografici", Sub(k) Clicca(k, "btn_conferma")),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "InserisciLibrettoNelLavoroToolStripMenuItem")),
+                 Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti")))
+        Assert.Equal(2, visti.Count)
+        Assert.Equal(visti(0), visti(1))
+        Assert.EndsWith("reportDetail.prt True", visti(1))
+    End Sub
+
     ' The detail calculation cancelled at its starting orientation and undone, its undo snapshot
     ' with the first point's line cut short: the restore fails and says so.
     <Fact>
