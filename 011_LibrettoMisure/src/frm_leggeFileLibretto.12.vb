@@ -63,9 +63,9 @@ Partial Public Class frm_leggeFileLibretto
                 nomeFile = ""
             End If
             If nomeFile <> "" Then
-                ' Entries are stored lowercased and relative to the job folder. For example,
+                ' Entries are stored relative to the job folder, found in any case. For example,
                 ' c:\job\rep1.prt becomes rep1.prt when the folder is c:\job\.
-                Dim nomeRel As String = Replace(nomeFile.ToLower, CartellaLavoroAttuale.ToLower, "")
+                Dim nomeRel As String = Replace(nomeFile, CartellaLavoroAttuale, "", , , CompareMethod.Text)
                 For k As Integer = 0 To ContaReport - 1
                     If String.Equals(ListaReport(k), nomeRel, StringComparison.OrdinalIgnoreCase) Then Exit Sub
                 Next

@@ -686,10 +686,10 @@ Partial Public Class frm_leggeFileLibretto
                     ' its length.
                     ContaReport += 1
                     ReDim Preserve ListaReport(ContaReport - 1)
-                    ' The path is stored lowercased with the current work folder removed, so
-                    ' reports inside it become relative. AllReport keeps the same entries joined
+                    ' The path is stored with the current work folder removed (found in any case),
+                    ' so reports inside it become relative. AllReport keeps the same entries joined
                     ' with "|".
-                    ListaReport(ContaReport - 1) = Replace(Fileout.ToLower, CartellaLavoroAttuale.ToLower, "")
+                    ListaReport(ContaReport - 1) = Replace(Fileout, CartellaLavoroAttuale, "", , , CompareMethod.Text)
                     AllReport += ListaReport(ContaReport - 1) & "|"
                 End If
 

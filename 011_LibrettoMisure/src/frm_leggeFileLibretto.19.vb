@@ -69,9 +69,9 @@ Partial Public Class frm_leggeFileLibretto
             If NomeReportDettaglio <> "" Then
                 ContaReport += 1
                 ReDim Preserve ListaReport(ContaReport - 1)
-                ' The name is stored lower-case with the job folder removed. "c:\job\rep\a.txt" in
+                ' The name is stored with the job folder removed, in any case. "c:\job\rep\a.txt" in
                 ' job "c:\job" becomes "\rep\a.txt".
-                ListaReport(ContaReport - 1) = Replace(NomeReportDettaglio.ToLower, CartellaLavoroAttuale.ToLower, "")
+                ListaReport(ContaReport - 1) = Replace(NomeReportDettaglio, CartellaLavoroAttuale, "", , , CompareMethod.Text)
                 ' AllReport holds every name followed by "|", for example "\a.txt|\b.txt|".
                 AllReport += (ListaReport(ContaReport - 1)) & "|"
 

@@ -233,6 +233,30 @@ Public Class ModificaLibrettoTests
         Directory.Delete(h.CartellaLavoro, True)
     End Sub
 
+    ' The import's report saved in the book's folder under a name with capitals: the book's list
+    ' of reports gives that name and opens the file.
+    <Fact>
+    Public Sub ReportDelLibrettoConMaiuscole()
+        Dim h = Host(), visti As New List(Of String)
+        h.CartellaLavoro = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "Lavori", Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(h.CartellaLavoro)
+        File.Copy(Ripetuto(), h.CartellaLavoro & "ripetuto.gsi")
+        Dim vedi = Function(azione As Action(Of ThEditor.frmEditor)) Su("frmEditor", Sub(e)
+                                                                                         Dim ed = CType(e, ThEditor.frmEditor)
+                                                                                         visti.Add(ed.OpenFile & " " & File.Exists(ed.OpenFile))
+                                                                                         azione(ed)
+                                                                                         e.Close()
+                                                                                     End Sub)
+        Libretto(h.CartellaLavoro & "ripetuto.gsi", {Risponde(DialogResult.Yes), vedi(Sub(e) e.SalvaReport(h.CartellaLavoro & "Relazione.prt")),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "VisualizzaReprortToolStripMenuItem")),
+                 Su("frm_selezionaReport", Sub(s)
+                                               Assert.Equal({"Relazione.prt"}, C(Of ListBox)(s, "ListBoxReport").Items.Cast(Of String))
+                                               Clicca(s, "btnAvanti")
+                                           End Sub), vedi(Sub(e) Return)}.Concat(Esce()).ToArray)
+        Assert.Equal(h.CartellaLavoro & "Relazione.prt True", visti(1))
+        Directory.Delete(h.CartellaLavoro, True)
+    End Sub
+
     ' The description of point 101 picked from the list of descriptions (data/geo_info.txt).
     <Fact>
     Public Sub DescrizioneDallaLista()
