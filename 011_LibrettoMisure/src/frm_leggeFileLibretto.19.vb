@@ -69,9 +69,9 @@ Partial Public Class frm_leggeFileLibretto
             If NomeReportDettaglio <> "" Then
                 ContaReport += 1
                 ReDim Preserve ListaReport(ContaReport - 1)
-                ' The name is stored lower-case with the job folder removed. "c:\job\rep\a.txt" in
+                ' The name is stored with the job folder removed, in any case. "c:\job\rep\a.txt" in
                 ' job "c:\job" becomes "\rep\a.txt".
-                ListaReport(ContaReport - 1) = Replace(NomeReportDettaglio.ToLower, CartellaLavoroAttuale.ToLower, "")
+                ListaReport(ContaReport - 1) = Replace(NomeReportDettaglio, CartellaLavoroAttuale, "", , , CompareMethod.Text)
                 ' AllReport holds every name followed by "|", for example "\a.txt|\b.txt|".
                 AllReport += (ListaReport(ContaReport - 1)) & "|"
 
@@ -291,7 +291,7 @@ Partial Public Class frm_leggeFileLibretto
 
                             End Try
 
-                            For k = 1 To FieldBook(i - 1).NomePunto.Length
+                            For k = 1 To If(FieldBook(i - 1).NomePunto Is Nothing, 0, FieldBook(i - 1).NomePunto.Length)
                                 If FieldBook(i - 1).NomePunto(k - 1) = StrStaz Then
                                     FieldBook(i - 1).CoordinatePunto(k - 1).x = Cx
                                     FieldBook(i - 1).CoordinatePunto(k - 1).y = Cy
@@ -377,7 +377,7 @@ Partial Public Class frm_leggeFileLibretto
             If FieldBook(i - 1).TipoStazione = CompDoc.opPuntoMis.TP_Noto Then
                 FieldBook(i - 1).TipoStazione = CompDoc.opPuntoMis.TP_Misurato
             End If
-            For k = 1 To FieldBook(i - 1).NomePunto.Length
+            For k = 1 To If(FieldBook(i - 1).NomePunto Is Nothing, 0, FieldBook(i - 1).NomePunto.Length)
 
                 If FieldBook(i - 1).TipoPunto(k - 1) = CompDoc.opPuntoMis.TP_Noto Then
 
@@ -742,7 +742,7 @@ Partial Public Class frm_leggeFileLibretto
             End If
 
             '*** punti in battuta
-            For k = 1 To FieldBook(i - 1).NomePunto.Length
+            For k = 1 To If(FieldBook(i - 1).NomePunto Is Nothing, 0, FieldBook(i - 1).NomePunto.Length)
                 boxstaz = FieldBook(i - 1).NomePunto(k - 1)
                 trovato = False
                 For ppp = boxPoint.Count To 1 Step -1

@@ -126,6 +126,136 @@ Public Class Libretto2Tests
         Assert.Contains("Punto 102 codice : 1028.536", String.Join(vbLf, Finestra.Vista.Items.Cast(Of String)))
     End Sub
 
+    ' The same detail calculation on the book with a last station (200) that has no readings: no
+    ' error on the way, the same points into the job.
+    <Fact>
+    Public Sub CalcoloDettaglioConStazioneSenzaLetture()
+        Dim testi As New List(Of String), t As New Timer With {.Interval = 100}
+        ' any message box on the way is noted and closed
+        AddHandler t.Tick, Sub()
+                               For Each m In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso x.GetType.Name = "MessageBoxForm" AndAlso x.DialogResult = DialogResult.None).ToList
+                                   testi.Add(CStr(m.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m)))
+                                   m.DialogResult = DialogResult.OK
+                               Next
+                           End Sub
+        Host()
+        Dim gsi As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "vuota.gsi")
+        File.WriteAllText(gsi, File.ReadAllText(Prova("rilievo16.gsi")) & "*110006+0000000000000200 84..10+0000000001050000 85..10+0000000002000000 86..10+0000000000100000 88..10+0000000000001500" & vbCrLf)
+        Libretto(gsi, Su("frm_leggeFileLibretto", Sub(f) Voce(f, "DettaglioToolStripMenuItem")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  Clicca(k, "btn_trasferisce")
+                                                  t.Start()
+                                                  Clicca(k, "btnAvanti")
+                                              End Sub), Su("frm_OrientamentoPartenza", Sub(o) Clicca(o, "btnAvanti")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  t.Stop()
+                                                  Clicca(k, "btn_conferma")
+                                              End Sub),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "InserisciLibrettoNelLavoroToolStripMenuItem")),
+                 Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti")))
+        Assert.Empty(testi)
+        Assert.Contains("Punto 101 codice : 1035.357", String.Join(vbLf, Finestra.Vista.Items.Cast(Of String)))
+        Assert.Contains("Punto 102 codice : 1028.536", String.Join(vbLf, Finestra.Vista.Items.Cast(Of String)))
+    End Sub
+
+    ' On that book a station 101 added by hand (after 200), reading 102: the detail calculation
+    ' places it from 100; the reading of 101 from 100 deleted, calculated again: 101 is no longer
+    ' placed and does not go into the job.
+    <Fact>
+    Public Sub CalcoloDettaglioRipetutoDopoStazioneSenzaLetture()
+        Dim calcolo = {Su("frm_leggeFileLibretto", Sub(f) Voce(f, "DettaglioToolStripMenuItem")),
+                       Su("frm_CalcoliTopografici", Sub(k)
+                                                        Clicca(k, "btn_trasferisce")
+                                                        Clicca(k, "btnAvanti")
+                                                    End Sub), Su("frm_OrientamentoPartenza", Sub(o) Clicca(o, "btnAvanti")),
+                       Su("frm_CalcoliTopografici", Sub(k) Clicca(k, "btn_conferma"))}
+        Dim tipi As New List(Of Short)
+        Host()
+        Dim gsi As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "vuota.gsi")
+        File.WriteAllText(gsi, File.ReadAllText(Prova("rilievo16.gsi")) & "*110006+0000000000000200 84..10+0000000001050000 85..10+0000000002000000 86..10+0000000000100000 88..10+0000000000001500" & vbCrLf)
+        Libretto(gsi, {Su("frm_leggeFileLibretto", Sub(f) Voce(f, "ToolStripMenuManuale")), Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btn_NuovaStazione")),
+                 Su("frm_PaginaLibretto", Sub(p)
+                                              C(Of TextBox)(p, "txt_nomestazione").Text = "101"
+                                              C(Of TextBox)(p, "txt_NomePunto").Text = "102"
+                                              Clicca(p, "btnAvanti")
+                                          End Sub)}.Concat(calcolo).Concat(
+                 {Su("frm_leggeFileLibretto", Sub(f)
+                                                  tipi.Add(VarGlobal.FieldBook(2).TipoStazione)
+                                                  For Each v In {("Rmin", 0), ("Rmax", 0), ("Cmin", 0), ("Cmax", 0)}
+                                                      f.GetType.GetField(v.Item1, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, v.Item2)
+                                                  Next
+                                                  Voce(f, "ToolStripMenuCancellaRigheSelezionate")
+                                              End Sub), ("MessageBoxForm", Sub(m) m.DialogResult = DialogResult.Yes)}).Concat(calcolo).Concat(
+                 {Su("frm_leggeFileLibretto", Sub(f)
+                                                  tipi.Add(VarGlobal.FieldBook(2).TipoStazione)
+                                                  Voce(f, "InserisciLibrettoNelLavoroToolStripMenuItem")
+                                              End Sub),
+                  Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti"))}).ToArray)
+        Assert.Equal({1S, 0S}, tipi)
+        Dim punti = Finestra.Vista.Items.Cast(Of String).Where(Function(r) r.StartsWith("Punto ")).ToList
+        Assert.Contains(punti, Function(r) r.StartsWith("Punto 102 codice : 1028.536"))
+        Assert.DoesNotContain(punti, Function(r) r.StartsWith("Punto 101 "))
+    End Sub
+
+    ' Station 100 reads 200, and 200 is set up last with no readings: the calculation places 200
+    ' from 100, lists it as not calculated and ends; 200 goes into the job.
+    <Fact>
+    Public Sub CalcoloDettaglioUltimaStazioneSenzaLetture()
+        Dim nonCalcolate As List(Of String) = Nothing
+        Host()
+        Dim gsi As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName, "vuota.gsi")
+        File.WriteAllText(gsi, File.ReadAllText(Prova("rilievo16.gsi")) & "*110006+0000000000000200 21.322+0000000010000000 22.322+0000000010000000 31..00+0000000000050000 87..10+0000000000001600" & vbCrLf &
+                          "*110007+0000000000000200 21.322+0000000030000000 22.322+0000000030000000 31..00+0000000000050000 87..10+0000000000001600" & vbCrLf &
+                          "*110008+0000000000000200 84..10+0000000000000000 85..10+0000000000000000 86..10+0000000000000000 88..10+0000000000001500" & vbCrLf)
+        Libretto(gsi, Su("frm_leggeFileLibretto", Sub(f) Voce(f, "DettaglioToolStripMenuItem")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  Clicca(k, "btn_trasferisce")
+                                                  Clicca(k, "btnAvanti")
+                                              End Sub), Su("frm_OrientamentoPartenza", Sub(o) Clicca(o, "btnAvanti")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  nonCalcolate = C(Of ListBox)(k, "lst_nonCalcolate").Items.Cast(Of String).ToList
+                                                  Clicca(k, "btn_conferma")
+                                              End Sub),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "InserisciLibrettoNelLavoroToolStripMenuItem")),
+                 Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti")))
+        Assert.Equal({"200"}, nonCalcolate)
+        Dim valori = Finestra.Vista.Items.Cast(Of String).First(Function(r) r.StartsWith("Punto 200 codice : ")).Split(":"c)(1).Split(";"c)
+        Assert.Equal("1050;2000", String.Join(";", valori.Take(2).Select(Function(v) Math.Round(Val(v), 3))))
+    End Sub
+
+    ' The calculation's report saved over itself in the viewer: the form keeps that file as its
+    ' report and shows it again.
+    <Fact>
+    Public Sub CalcoloDettaglioReportSalvatoERivisto()
+        Dim visti As New List(Of String), salvato As String = Nothing
+        Dim vedi = Function(azione As Action(Of ThEditor.frmEditor)) Su("frmEditor", Sub(v)
+                                                                                         Dim ed = CType(v, ThEditor.frmEditor)
+                                                                                         visti.Add(ed.TypeFile & " " & ed.OpenFile & " " & File.Exists(ed.OpenFile))
+                                                                                         azione(ed)
+                                                                                         v.Close()
+                                                                                     End Sub)
+        Libretto("rilievo16.gsi", Su("frm_leggeFileLibretto", Sub(f) Voce(f, "DettaglioToolStripMenuItem")),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  Clicca(k, "btn_trasferisce")
+                                                  Clicca(k, "btnAvanti")
+                                              End Sub), Su("frm_OrientamentoPartenza", Sub(o) Clicca(o, "btnAvanti")),
+                 Su("frm_CalcoliTopografici", Sub(k) Clicca(k, "btn_report")),
+                 vedi(Sub(e)
+                          e.SalvaReport(e.OpenFile)
+                          salvato = e.NomeReport
+                      End Sub),
+                 Su("frm_CalcoliTopografici", Sub(k)
+                                                  Assert.Equal(salvato, CType(k, frm_CalcoliTopografici).NomeReport)
+                                                  Clicca(k, "btn_report")
+                                              End Sub), vedi(Sub(e) Return),
+                 Su("frm_CalcoliTopografici", Sub(k) Clicca(k, "btn_conferma")),
+                 Su("frm_leggeFileLibretto", Sub(f) Voce(f, "InserisciLibrettoNelLavoroToolStripMenuItem")),
+                 Su("frm_leggeFileLibretto", Sub(f) Clicca(f, "btnAvanti")))
+        Assert.Equal(2, visti.Count)
+        Assert.Equal(visti(0), visti(1))
+        Assert.EndsWith("reportDetail.prt True", visti(1))
+    End Sub
+
     ' The detail calculation cancelled at its starting orientation and undone, its undo snapshot
     ' with the first point's line cut short: the restore fails and says so.
     <Fact>
